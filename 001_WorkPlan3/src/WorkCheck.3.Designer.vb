@@ -1,0 +1,49 @@
+Partial Class WorkCheck
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents セルデータ編集ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem20 As ToolStripSeparator
+    Friend WithEvents 簡易データ入力ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 本年データを次年データにCioyして追加ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 重複データの削除ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents NumericUpDown3 As NumericUpDown
+    Friend WithEvents NumericUpDown2 As NumericUpDown
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Button21 As Button
+    Friend WithEvents Button20 As Button
+    Friend WithEvents ResetToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 設定を初期値に戻すToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Install時に戻すToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents 本年データを丸ごとコピーして次年度に追加 As ToolStripMenuItem
+    Friend WithEvents 詳しい解説たそがれ企画ホームページToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents 最新のToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToVectorWorkPlan3PageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents プロジェクト関連画像表示ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Button24 As Button
+    Friend WithEvents Label17 As Label
+    Friend WithEvents PJごとWorkCheckToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 削除時保存データ表示ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PJごとWorkCheckToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents 登録画像フォルダ内整理プロジェクトに関連しない画像の削除整理ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents 最近使用したファイルからドロップToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents エクスプローラからドロップ As ToolStripMenuItem
+    Friend WithEvents OpenFileDialogから選択 As ToolStripMenuItem
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents GroupSelectList As ListBox
+    Friend WithEvents 表示グループの指定ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Button25 As Button
+    Friend WithEvents Label18 As Label
+    Private WithEvents Label15 As Label
+    Friend WithEvents グループ名再抽出ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Workinglist As ListBox
+    Friend WithEvents Label19 As Label
+End Class
