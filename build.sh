@@ -4,7 +4,8 @@
 set -e
 cd "$(dirname "$0")"
 export LANG=ja_JP.UTF-8 MONO_IOMAP=all
-for p in 00?_*/src/*.*proj; do
+for p in 00?_*/src/*.*proj stubs/*/*.*proj; do
+  [ -f "$p" ] || continue
   dotnet build "$p" -c Release -nologo -v q
 done
 [ "$1" = test ] || exit 0

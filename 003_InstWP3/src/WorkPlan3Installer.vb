@@ -22,6 +22,7 @@ Public Class WorkPlan3Installer
         If answer = MsgBoxResult.Yes Then
             'インストール先フォルダ c:\workplan3
             siteifolder = "c:\WorkPlan3"
+            If Path.DirectorySeparatorChar = "/" Then siteifolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "WorkPlan3")
         Else
             FolderBrowserDialog1.Description = "インストール先フォルダを指定してください。" & vbCrLf &
                                             "特にこだわりが無ければ，フォルダ「C:\WorkPlan3」を作ってそこにインストールしてください。"
@@ -59,8 +60,7 @@ Public Class WorkPlan3Installer
         filecount = 0
         For Each filename In Directory.GetFiles(UsbDir)
             ' The last segment of the path is the bare name, e.g. "E:\setup\a.dat" gives "a.dat".
-            Dim wa As Array = Split(filename, "\")
-            Dim ya As String = wa(UBound(wa))
+            Dim ya As String = Path.GetFileName(filename)
             If ya = "autorun.inf" Then Continue For
 
             ' These program and help files are replaced whatever the user answered about data
@@ -89,8 +89,7 @@ Public Class WorkPlan3Installer
 
         Dim dircount As Integer = 0
         For Each dirname As String In System.IO.Directory.GetDirectories(UsbDir)
-            Dim wa As Array = Split(dirname, "\")
-            Dim ya As String = wa(UBound(wa))
+            Dim ya As String = Path.GetFileName(dirname)
 
             ' A subfolder that already exists at the target is left as it is, even if the media
             ' holds newer files in it.
@@ -108,21 +107,21 @@ Public Class WorkPlan3Installer
         ' Note: The path must already exist before calling CreateShortcut.
         Dim shortLocation As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "WorkPlan3+Img.lnk")
         Dim exeLocation As String = siteifolder
-        ' Get the Windows Script Host Shell object type.
-        Dim shellType As Type = Type.GetTypeFromCLSID(New Guid("72C24DD5-D70A-438B-8A42-98424B88AFB8"))
         ' Create the Windows Script Host Shell object instance.
-        Dim shellInstance = Activator.CreateInstance(shellType)
+        Dim shellInstance = CreateObject("WScript.Shell")
+        ' Get the Windows Script Host Shell object type.
+        Dim shellType As Type = shellInstance.GetType()
         ' Call the CreateShortcut method of the shell object to create the shortcut object.
         Dim shortcutInstance = shellType.InvokeMember(
           "CreateShortcut", BindingFlags.InvokeMethod, Nothing, shellInstance, {shortLocation})
         ' Set the target path property of the shortcut to the location of the executable file.
-        shellType.InvokeMember(
+        shortcutInstance.GetType().InvokeMember(
           "TargetPath", BindingFlags.SetProperty, Nothing, shortcutInstance, {exeLocation & "\WorkPlan3+Img.exe"})
         ' Set the icon property of the shortcut.
-        shellType.InvokeMember(
+        shortcutInstance.GetType().InvokeMember(
           "IconLocation", BindingFlags.SetProperty, Nothing, shortcutInstance, {My.Resources.GonIcon})
         ' Save the shortcut object to disk.
-        shellType.InvokeMember(
+        shortcutInstance.GetType().InvokeMember(
           "Save", BindingFlags.InvokeMethod, Nothing, shortcutInstance, Nothing)
         ' Release the automation objects that were created.
         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(shortcutInstance)
