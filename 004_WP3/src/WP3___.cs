@@ -63,7 +63,7 @@ public partial class WP3メモ帳 : Form
 				MemotyoBas.メモ帳PassWord = "NOPassWord";
 				// Fresh data arrays are sized for one group and 11 columns, matching index 0
 				// unused plus group 1.
-				MemotyoBas.WP3MemoDataFile = Application.StartupPath + "\\WP3MemoData.wp3m";
+				MemotyoBas.WP3MemoDataFile = Path.Combine(Application.StartupPath, "WP3MemoData.wp3m");
 				Text = Application.ProductName + "V." + Application.ProductVersion + "    表示メモ帳ファイル : " + MemotyoBas.WP3MemoDataFile;
 				MemotyoBas.MemoRowsu = new int[2];
 				MemotyoBas.MemoColumntitle = new string[6, 11];
@@ -523,8 +523,8 @@ public partial class WP3メモ帳 : Form
 		// The new row is inserted above the current one; the current row index then points one
 		// lower, so the cursor moves back by one to land on the inserted row.
 		DataGridView1.Rows.Insert(DataGridView1.CurrentRow.Index, 1);
-		DataGridView1[10, DataGridView1.CurrentRow.Index].Value = "Off";
 		DataGridView1.CurrentCell = DataGridView1[0, DataGridView1.CurrentRow.Index - 1];
+		DataGridView1[10, DataGridView1.CurrentRow.Index].Value = "Off";
 		MemotyoBas.Memodatachange = true;
 	}
 
@@ -563,7 +563,7 @@ public partial class WP3メモ帳 : Form
 				{
 					// Declining to save restores the registry entry to the primary data file and
 					// ends the application immediately, so the cleanup below does not run.
-					RegistryKey registryKey = Registry.CurrentUser.CreateSubKey(Application.StartupPath);
+					RegistryKey registryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName());
 					registryKey.SetValue("WP3MemotyoFile", PrimaryWP3MemoDataFile);
 					registryKey.Close();
 					ProjectData.EndApp();
