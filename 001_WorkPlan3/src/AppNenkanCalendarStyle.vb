@@ -19,7 +19,7 @@ Partial Public Class 月別表示カレンダー
 
         regkey = Microsoft.Win32.Registry.CurrentUser
         NumericUpDown1.Minimum = DataStartYear
-        regkey = regkey.OpenSubKey(Application.StartupPath)
+        regkey = regkey.OpenSubKey(RegistryKeyName())
         ' Default size is kept when the saved values can't be read; a missing value converts to 0
         ' and is caught by the check below.
         Me.Width = 1073 : Me.Height = 763

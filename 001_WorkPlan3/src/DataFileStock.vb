@@ -125,7 +125,7 @@ Public Class DataFileStock
         On Error GoTo L1
         ' The key is named after the startup folder under HKEY_CURRENT_USER, so each install
         ' location keeps its own window settings.
-        reg = reg.OpenSubKey(Application.StartupPath)
+        reg = reg.OpenSubKey(RegistryKeyName())
         LastStockX = CInt(reg.GetValue("FStockX"))
         LastStockY = CInt(reg.GetValue("FStockY"))
         ' A saved position of 0 on either axis counts as no saved data, so a window placed at the
@@ -405,7 +405,7 @@ L1:
             StockData記録()
         End If
 
-        reg = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        reg = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
         reg.SetValue("FStockX", DesktopLocation.X)
         reg.SetValue("FStockY", DesktopLocation.Y)
         reg.SetValue("FStockWidth", Me.Width)
@@ -1235,7 +1235,7 @@ L0:
             Next
             ListBox1.Visible = False
             ToolStripComboBox1.Enabled = True
-            Dim reg As RegistryKey = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+            Dim reg As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
             reg.SetValue("FStockWidth", Me.Width)
             reg.SetValue("FStockHeight", Me.Height)
             reg.SetValue("LastCBindex", ToolStripComboBox1.SelectedIndex)

@@ -65,7 +65,8 @@ Partial Public Class Imagehyozi
         For num As Integer = 0 To 19
             If 表示Startthumbnailnum + num > ImgSu Then Exit For
             Imgfilename = ListBox1.Items(表示Startthumbnailnum - 1 + num)
-            Picturethumbnail(num).Image = Image.FromFile(TreeView1.SelectedNode.FullPath & "\" & Imgfilename)
+            ' A stream, since GDI+ under Mono does not take a "\" path.
+            Picturethumbnail(num).Image = System.Drawing.Image.FromStream(New System.IO.FileStream(TreeView1.SelectedNode.FullPath & "\" & Imgfilename, System.IO.FileMode.Open, System.IO.FileAccess.Read))
             Picturethumbnail(num).Name = Imgfilename
             ' Tag holds the 0-based position of the picture in ListBox1, stored as text here.
             Picturethumbnail(num).Tag = (表示Startthumbnailnum - 1 + num).ToString
@@ -136,7 +137,7 @@ Partial Public Class Imagehyozi
         For num As Integer = 0 To 19
             If toutukimgSu + num > ImgSu Then Exit For
             Imgfilename = ListBox1.Items(toutukimgSu + num - 1)
-            Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).Image = Image.FromFile(TreeView1.SelectedNode.FullPath & "\" & Imgfilename)
+            Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).Image = System.Drawing.Image.FromStream(New System.IO.FileStream(TreeView1.SelectedNode.FullPath & "\" & Imgfilename, System.IO.FileMode.Open, System.IO.FileAccess.Read))
             Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).Name = (Imgfilename)
             ' Tag holds the 0-based ListBox1 position here as well, but as a number.
             Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).Tag = toutukimgSu + num - 1
@@ -490,12 +491,12 @@ Partial Public Class Imagehyozi
         EntryMemoToArry()
     End Sub
 
-    Private Sub Button2_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub Button2_MouseEnter(sender As Object, e As EventArgs) Handles Button2.MouseEnter
         Label8.Visible = True
         Label8.Text = Space(5) & "登録したフォルダを表示します。"
     End Sub
 
-    Private Sub Button2_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub Button2_MouseLeave(sender As Object, e As EventArgs) Handles Button2.MouseLeave
         Label8.Visible = False
         Label8.Text = Nothing
     End Sub
@@ -574,19 +575,19 @@ Partial Public Class Imagehyozi
     End Sub
 
 
-    Private Sub TreeView1_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub TreeView1_MouseEnter(sender As Object, e As EventArgs) Handles TreeView1.MouseEnter
         Label8.Text = Space(5) & "イメージファイルのあるフォルダを指定してください。" & "   ドライブ　or フォルダをダブルクリックしてください。　bmp, jpg, gif, tiff, png，ico 画像を表示します。　" & vbCrLf &
         Space(5) & "フォルダの記録は，フォルダをクリックした後，Alt+Enterで指定します。"
         Label8.Visible = True
     End Sub
 
-    Private Sub TreeView1_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub TreeView1_MouseLeave(sender As Object, e As EventArgs) Handles TreeView1.MouseLeave
         Label8.Text = ""
         Label8.Visible = False
     End Sub
 
 
-    Private Sub TreeView1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TreeView1_KeyDown(sender As Object, e As KeyEventArgs) Handles TreeView1.KeyDown
         If e.KeyCode = Keys.Enter AndAlso Control.ModifierKeys = Keys.Alt Then
             ListBox2.Items.Add(TreeView1.SelectedNode.FullPath)
 

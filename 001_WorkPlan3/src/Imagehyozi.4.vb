@@ -115,9 +115,10 @@ Partial Public Class Imagehyozi
         For Each drv In Directory.GetLogicalDrives
             ' Drive text loses its backslash ("C:\" becomes "C:"), so FullPath joins as "C:\Work"
             ' and matches LastFolder built with "\".
-            nodDrv = New TreeNode(drv.Replace("\", ""), 0, 1)
+            ' The root "/" of a Unix file system has an empty text, so that FullPath gives "\dir\..".
+            nodDrv = New TreeNode(drv.Replace("\", "").TrimEnd("/"c), 0, 1)
             Me.TreeView1.Nodes.Add(nodDrv)
-            If TargetFolder <> "" And drv.Replace("\", "") = DirSplit(0) Then
+            If TargetFolder <> "" And drv.Replace("\", "").TrimEnd("/"c) = DirSplit(0) Then
                 Me.TreeView1.SelectedNode = nodDrv
                 nodDrv.Expand()
                 Dim LastFolder As String = DirSplit(0)
@@ -187,7 +188,7 @@ Partial Public Class Imagehyozi
         End If
     End Sub
 
-    Private Sub Imagehyozi_ResizeEnd(sender As Object, e As EventArgs)
+    Private Sub Imagehyozi_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         ' Layout is skipped while the form is still loading.
         If firstload Then Exit Sub
         ResizeControl()
@@ -309,7 +310,7 @@ Partial Public Class Imagehyozi
 
     End Sub
 
-    Private Sub PictureBox1_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub PictureBox1_MouseEnter(sender As Object, e As EventArgs) Handles PictureBox1.MouseEnter
         Label8.Text = Space(5) & "右クリック⇒フォルダツリーの表示    左ダブルクリック=>画像拡大表示"
         Label8.Visible = True
     End Sub
@@ -317,7 +318,7 @@ Partial Public Class Imagehyozi
     ''' <summary>
     ''' The enlarged picture covers the whole form with the control box hidden.
     ''' </summary>
-    Private Sub PictureBox1_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub PictureBox1_DoubleClick(sender As Object, e As EventArgs) Handles PictureBox1.DoubleClick
         TreeView1.Visible = False
         Me.ControlBox = False
         With PictureBox1
@@ -338,7 +339,7 @@ Partial Public Class Imagehyozi
         Label8.Visible = False
     End Sub
 
-    Private Sub Imagehyozi_ResizeBegin(sender As Object, e As EventArgs)
+    Private Sub Imagehyozi_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         Label7.Visible = False
     End Sub
 
@@ -419,7 +420,8 @@ Partial Public Class Imagehyozi
         ' DrawImage stretches to the full bitmap, so the source aspect ratio is not kept; Zoom
         ' only affects PictureTmp's own display.
         newBmp = New Bitmap(PictureTmp.Width, PictureTmp.Height)
-        PictureTmp.Image = Image.FromFile(SelectedImageFile1)
+        ' A stream, since GDI+ under Mono does not take a "\" path.
+        PictureTmp.Image = System.Drawing.Image.FromStream(New System.IO.FileStream(SelectedImageFile1, System.IO.FileMode.Open, System.IO.FileAccess.Read))
         'Graphicsオブジェクトの作成
         Backupg = Graphics.FromImage(newBmp)
         'Bitmapを作成  
@@ -454,6 +456,201 @@ Partial Public Class Imagehyozi
         Label13.Text = Trim(Label13.Text)
         DataGridView1.Select()
         Panel2.Visible = False
+    End Sub
+
+    Private Sub Imagehyozi_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        firstload = True
+        ReDim SelectedPJIndex(3)
+        ' Image data not read yet in this session (PerProjectCheck reads it when it opens).
+        If ImgPJgotoTorokusu Is Nothing Then PerProjectCheck.WP3ImageDataPF読込()
+        ' A key never written keeps the designer geometry, and so does a size below 100.
+        Try
+            ReadRegistry()
+        Catch ex As Exception
+        End Try
+        If Me.Width < 100 Or Me.Height < 100 Then
+            Me.Width = 1012
+            Me.Height = 685
+        End If
+        preMeWidth = Me.Width
+        preMeHeight = Me.Height
+        選択グループ名を表示し配列GListIndexSelectedを更新する()
+        一覧表示(TopgyoIndex)
+        ListBox2.Items.Clear()
+        For i As Integer = 1 To UBound(ImgFolder)
+            ListBox2.Items.Add(ImgFolder(i))
+        Next
+        ' The folder tree starts at the data file's folder ("/" of a Unix path taken as "\").
+        指定フォルダへの移行(Replace(My.Computer.FileSystem.GetParentPath(WP3DataPF), "/", "\"))
+        firstload = False
+    End Sub
+
+    Private Sub TreeView1_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles TreeView1.AfterSelect
+        ' Subfolders are read when their folder is first selected, as in WP3各種設定.
+        If e.Node.GetNodeCount(False) = 0 Then
+            Try
+                For Each NewDir As DirectoryInfo In New DirectoryInfo(e.Node.FullPath & "\").GetDirectories()
+                    e.Node.Nodes.Add(New TreeNode(NewDir.Name))
+                Next
+            Catch ex As Exception
+                'アクセス拒否などの例外が発生したときは，何もしない
+            End Try
+        End If
+        ListFolderItems(e.Node.FullPath)
+    End Sub
+
+    Private Sub RadioButton2_Click(sender As Object, e As EventArgs) Handles RadioButton2.Click
+        ' The registered pictures of the current project are shown where the folder's thumbnails were.
+        Picturethumbnail配列の削除()
+        Dgvclick()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the folder's image files (bmp, jpg, gif, tiff, png, ico) in ListBox1 and shows the first
+    ''' 20 * サムネイル表示段数 of them as thumbnails under the project list, 20 to a row; Button12/13
+    ''' page through the rest. Pictures already registered to the current project are orange.
+    ''' </summary>
+    Private Sub ListFolderItems(ByVal FolderPath As String)
+        Dim Dir As DirectoryInfo = New DirectoryInfo(FolderPath & "\")
+        Picturethumbnail配列の削除()
+        Picturethumbnail = Nothing
+        ListBox1.Items.Clear()
+        ImgSu = 0
+        Label7.Text = ""
+        Button12.Visible = False
+        Button13.Visible = False
+        ' A folder that cannot be read shows no thumbnails.
+        On Error GoTo L0
+        For Each FileInfo As FileInfo In Dir.GetFiles()
+            Select Case LCase(FileInfo.Extension)
+                Case ".bmp", ".jpg", ".jpeg", ".gif", ".tif", ".tiff", ".png", ".ico"
+                    ListBox1.Items.Add(FileInfo.Name)
+            End Select
+        Next
+        ImgSu = ListBox1.Items.Count
+        If ImgSu = 0 Then Exit Sub
+        表示Startthumbnailnum = 1
+        表示Endthumbnailnum = Math.Min(ImgSu, 20 * サムネイル表示段数)
+
+        Dim torkimgNZYuu As New List(Of String)
+        Dim PjIndex As Integer = DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value
+        For tataku As Integer = 1 To ImgPJgotoTorokusu(PjIndex)
+            torkimgNZYuu.Add(Mid(Img登録DataName(PjIndex, tataku), 6))
+        Next
+        Dim wid As Integer = (DataGridView1.Width - 40) / 20
+        Dim hei As Integer = (CheckBox2.Top - CheckBox1.Top - CheckBox1.Height) * 0.9
+        ReDim Picturethumbnail(20 * サムネイル表示段数 - 1)
+        Me.SuspendLayout()
+        For num As Integer = 0 To UBound(Picturethumbnail)
+            Picturethumbnail(num) = New PictureBox
+            With Picturethumbnail(num)
+                .Size = New Size(wid - 2, hei)
+                .Location = New Point(10 + (num Mod 20) * wid, CheckBox1.Top + CheckBox1.Height + (num \ 20) * (CheckBox2.Top - CheckBox1.Top))
+                .SizeMode = PictureBoxSizeMode.Zoom
+                .BackColor = Me.BackColor
+                .Padding = New Padding(2)
+                If num < ImgSu Then
+                    ' A stream, since GDI+ under Mono does not take a "\" path.
+                    .Image = System.Drawing.Image.FromStream(New System.IO.FileStream(FolderPath & "\" & ListBox1.Items(num), System.IO.FileMode.Open, System.IO.FileAccess.Read))
+                    .Name = ListBox1.Items(num)
+                    ' Tag is the 0-based position of the picture in ListBox1, as Button12/13 keep it.
+                    .Tag = num.ToString
+                    If torkimgNZYuu.Contains(ListBox1.Items(num)) Then .BackColor = Color.Orange
+                End If
+            End With
+            AddHandler Picturethumbnail(num).Click, AddressOf Picturethumbnail_Click
+        Next
+        Me.Controls.AddRange(Picturethumbnail)
+        For Each PB In Picturethumbnail
+            PB.BringToFront()
+        Next
+        Me.ResumeLayout(False)
+        Button13.Visible = ImgSu > 表示Endthumbnailnum
+        Label7.Text = 表示Startthumbnailnum & " ～ " & 表示Endthumbnailnum & "     　総数:" & ImgSu
+        Label7.Visible = True
+L0:
+    End Sub
+
+    ''' <summary>
+    ''' A thumbnail click selects that picture for registration: it is shown in place of the folder
+    ''' tree with its date taken and the size its copy gets in the reduction mode chosen.
+    ''' </summary>
+    Private Sub Picturethumbnail_Click(sender As Object, e As EventArgs)
+        If sender.Tag Is Nothing Then Exit Sub
+        SelectedthumbnailIndex = CInt(sender.Tag)
+        SelectedImageFile1 = TreeView1.SelectedNode.FullPath & "\" & ListBox1.Items(SelectedthumbnailIndex)
+        取出し元File = SelectedImageFile1
+        Dim 撮影日時 As String
+        Using fs As New FileStream(SelectedImageFile1, FileMode.Open, FileAccess.Read)
+            Dim img As Image = Image.FromStream(fs)
+            ' The date taken is the Exif DateTimeOriginal (0x9003) "yyyy:MM:dd HH:mm:ss"; a picture
+            ' without it takes the file's date.
+            If Array.IndexOf(img.PropertyIdList, &H9003) >= 0 Then
+                Dim exif As String = System.Text.Encoding.ASCII.GetString(img.GetPropertyItem(&H9003).Value).TrimEnd(Chr(0))
+                撮影日時 = Replace(Strings.Left(exif, 10), ":", "/") & Mid(exif, 11)
+            Else
+                撮影日時 = File.GetLastWriteTime(SelectedImageFile1).ToString("yyyy/MM/dd HH:mm:ss")
+            End If
+            PictureBox1.Image = CType(img.Clone, Bitmap)
+        End Using
+        TreeView1.Visible = False
+        PictureBox1.Visible = True
+        Button1.Text = "画像登録"
+        Button1.BackColor = SystemColors.Control
+        Button15.Visible = True
+        GroupBox2.Visible = True
+        GroupBox3.Visible = False
+        Label1.Visible = True
+        Label2.Visible = True
+        Label9.Visible = True
+        Label1.Text = "撮影日時：" & 撮影日時
+        TextBox1.Text = "備考　メモ"
+        TextBox1.ForeColor = Color.Silver
+        送出File = ListBox1.Items(SelectedthumbnailIndex)
+        CurrentSelectedEntry = 0
+        ' Label2, Label9 and Label10 follow the reduction mode chosen last.
+        If RadioButton3.Checked Then
+            RadioButton3_Click(sender, e)
+        ElseIf RadioButton4.Checked Then
+            RadioButton4_Click(sender, e)
+        ElseIf RadioButton5.Checked Then
+            RadioButton5_Click(sender, e)
+        Else
+            RadioButton6_Click(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the copy of the selected picture into Wp3ImgFolder under the name in Label2
+    ''' (Wp3S-/Wp3M-/Wp3L-/Wp3N- and the file name): for RadioButton3 to 5 the JPEG of the size
+    ''' Get縮小サイズ measured, for RadioButton6 (no reduction) the file itself.
+    ''' </summary>
+    Private Sub ビットマップの作成と保存()
+        Dim raito As Integer
+        If Not My.Computer.FileSystem.DirectoryExists(Wp3ImgFolder) Then
+            My.Computer.FileSystem.CreateDirectory(Wp3ImgFolder)
+        End If
+        If RadioButton3.Checked Then
+            raito = 1
+        ElseIf RadioButton4.Checked Then
+            raito = 3
+        ElseIf RadioButton5.Checked Then
+            raito = 5
+        Else
+            My.Computer.FileSystem.CopyFile(SelectedImageFile1, Wp3ImgFolder & "\" & Label2.Text, True)
+            Exit Sub
+        End If
+        ' Files go through streams, since GDI+ under Mono does not take a "\" path.
+        Using fs As New FileStream(SelectedImageFile1, FileMode.Open, FileAccess.Read), BackupPic As Image = Image.FromStream(fs),
+              newBmp As New Bitmap(PictureBox1.Width * raito, PictureBox1.Height * raito)
+            Using Backupg As Graphics = Graphics.FromImage(newBmp)
+                Backupg.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
+                Backupg.DrawImage(BackupPic, 0, 0, newBmp.Width, newBmp.Height)
+            End Using
+            Using outfs As New FileStream(Wp3ImgFolder & "\" & Label2.Text, FileMode.Create)
+                newBmp.Save(outfs, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
+        End Using
     End Sub
 
 End Class

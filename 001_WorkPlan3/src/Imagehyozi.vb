@@ -54,6 +54,10 @@ Partial Public Class Imagehyozi
     Dim 登録Imgデータ変更回数 As Integer
     Dim EntryPictureWidth As Integer
     Dim a, b, d As Integer
+    Dim c As Integer
+    Dim ImgSu As Integer    'ListBox1に並べたフォルダ内の画像ファイル数
+    Dim 表示Endthumbnailnum As Integer
+    Dim SelectedImageFile2, SelectedImageFile3 As String
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
@@ -284,7 +288,7 @@ Partial Public Class Imagehyozi
         Next
     End Sub
 
-    Private Sub Imagehyozi_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Imagehyozi_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         TopgyoIndex = DataGridView1.FirstDisplayedScrollingRowIndex
         CurrentHyoziPJIndex = DataGridView1.CurrentRow.Index + 1
         Dim ImgRecNo As Integer
@@ -313,13 +317,16 @@ Partial Public Class Imagehyozi
         ' The form reopens in register mode.
         firstload = True
         RadioButton1.Checked = True
+        ' Opened with Show only by WorkCheck's menu, which hid WorkCheck; the ShowDialog callers show
+        ' themselves again.
+        If Not Me.Modal Then WorkCheck.Show()
 
     End Sub
 
     Private Sub RegistrySet()
         ' The key is named after the program's start folder, so each install location keeps its
         ' own window settings. CreateSubKey opens the key or creates it.
-        Dim reg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        Dim reg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
         reg.SetValue("ImgFormTop", Me.Top)
         reg.SetValue("ImgFormLeft", Me.Left)
         reg.SetValue("ImagehyoziTopgyoIndex", TopgyoIndex)
@@ -332,7 +339,7 @@ Partial Public Class Imagehyozi
         Dim reg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser
         ' OpenSubKey returns Nothing if RegistrySet has never run for this folder, so it must have
         ' run once before. A missing value converts to 0.
-        reg = reg.OpenSubKey(Application.StartupPath)
+        reg = reg.OpenSubKey(RegistryKeyName())
         Me.Top = reg.GetValue("ImgFormTop")
         Me.Left = reg.GetValue("ImgFormLeft")
         TopgyoIndex = reg.GetValue("ImagehyoziTopgyoIndex")
@@ -358,7 +365,7 @@ Partial Public Class Imagehyozi
 
     End Sub
 
-    Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' A right click toggles. At tree width the picture is already enlarged, so the tree
             ' view comes back; otherwise the picture covers the tree area, leaving GroupBox2's

@@ -20,7 +20,7 @@ Partial Public Class 一覧表形式Calendar
         '最初の日からの年（窓に表示する）
         NumericUpDown1.Minimum = DataStartYear
         Button4.Text = "２週間表示へ"
-        gg = gg.OpenSubKey(Application.StartupPath)
+        gg = gg.OpenSubKey(RegistryKeyName())
         Me.Width = gg.GetValue("一覧Width")
         Me.Height = gg.GetValue("一覧Height")
         ' A missing or very small stored size falls back to 1000 x 600.

@@ -15,7 +15,7 @@ Public Class PassWordInp
             DataFilePassWordOK = True
             RecognizedUser = True
             'レジストリに弊社正規登録を記録
-            Dim rootKey6 As RegistryKey = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+            Dim rootKey6 As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
             rootKey6.SetValue("RegularUser", TextBox2.Text)
             rootKey6.Close()
 

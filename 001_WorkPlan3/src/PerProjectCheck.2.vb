@@ -17,6 +17,15 @@ Partial Public Class PerProjectCheck
     Dim EndRowIndex As Integer
     Dim SelectedImageTag1 As Integer
     Dim firstload As Boolean
+    Dim k As Integer
+    Dim SelectedImageFile1 As String
+    Dim TxtChangeFromEntryPicture As Boolean
+    Dim CurrentSelectedEntry, CurrentEntryImgNum As Integer
+    Dim Xresio, Yresio As Single
+    Dim preMeWidth, preMeHeight As Integer
+    Dim 登録Imgデータ変更回数 As Integer
+    Dim DFCopyMove, DragTarget As String
+    Dim 外部アプリ実行終了 As Boolean
 
     ''' <summary>
     ''' The border and header colours show which grid has focus. Button11 follows DataGridView2.

@@ -253,7 +253,7 @@ Partial Public Class PerProjectCheck
         Dim rrk = Registry.CurrentUser
         ' CreateSubKey opens the key if it already exists and creates it otherwise. The key is
         ' named after the startup folder, so each install folder keeps its own values.
-        rrk = rrk.CreateSubKey(Application.StartupPath)
+        rrk = rrk.CreateSubKey(RegistryKeyName())
         rrk.SetValue("PerProjectFormTop", Me.Top)
         rrk.SetValue("PerProjectFormLeft", Me.Left)
         rrk.SetValue("PerProjectTopgyoIndex", DataGridView1.FirstDisplayedScrollingRowIndex)
@@ -269,7 +269,7 @@ Partial Public Class PerProjectCheck
         ' error that Resume Next skips, so the form keeps its designer size and position. A value
         ' that is missing from an existing key comes back as Nothing, which sets that property to
         ' 0.
-        rrk = rrk.OpenSubKey(Application.StartupPath)
+        rrk = rrk.OpenSubKey(RegistryKeyName())
         Me.Top = rrk.GetValue("PerProjectFormTop")
         Me.Left = rrk.GetValue("PerProjectFormLeft")
         If PerProjectFirstLoad Then

@@ -42,4 +42,49 @@ Partial Public Class PerProjectCheck
 
     End Sub
 
+    ''' <summary>
+    ''' Reads &lt;name&gt;Image.dat in the order WorkCheck.Wp3ImageDataPF書込 writes it: PJsu, the
+    ''' number of recorded folders and the folders, then per project the mark, the count and each
+    ''' {file name, date taken, memo}. Without the file every project has no images. Image data
+    ''' changed and not yet written is kept.
+    ''' </summary>
+    Friend Shared Sub WP3ImageDataPF読込()
+        If 登録Imgデータの変更 = True Then Exit Sub
+        Dim FilePJsu, FolderSu As Integer
+        Maxtorokusu = 0
+        ReDim ImgPJgotoTorokusu(PJsu)
+        ReDim ImgMarkCheck(PJsu)
+        ReDim Img登録DataName(PJsu, Maxtorokusu)
+        ReDim Img撮影日時(PJsu, Maxtorokusu)
+        ReDim ImgEntryMemo(PJsu, Maxtorokusu)
+        ReDim ImgFolder(0)
+        If Not My.Computer.FileSystem.FileExists(WP3ImageDataPF) Then Exit Sub
+        ' A file written for more projects than there are now stops at the first one past PJsu.
+        On Error GoTo errtn
+        FileOpen(3, WP3ImageDataPF, OpenMode.Input)
+        Input(3, FilePJsu)
+        Input(3, FolderSu)
+        ReDim ImgFolder(FolderSu)
+        For i = 1 To FolderSu
+            Input(3, ImgFolder(i))
+        Next
+        For ii = 1 To FilePJsu
+            Input(3, ImgMarkCheck(ii))
+            Input(3, ImgPJgotoTorokusu(ii))
+            If ImgPJgotoTorokusu(ii) > Maxtorokusu Then
+                Maxtorokusu = ImgPJgotoTorokusu(ii)
+                ReDim Preserve Img登録DataName(PJsu, Maxtorokusu)
+                ReDim Preserve Img撮影日時(PJsu, Maxtorokusu)
+                ReDim Preserve ImgEntryMemo(PJsu, Maxtorokusu)
+            End If
+            For jj = 1 To ImgPJgotoTorokusu(ii)
+                Input(3, Img登録DataName(ii, jj))
+                Input(3, Img撮影日時(ii, jj))
+                Input(3, ImgEntryMemo(ii, jj))
+            Next
+        Next
+errtn:
+        FileClose(3)
+    End Sub
+
 End Class

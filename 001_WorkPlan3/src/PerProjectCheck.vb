@@ -60,8 +60,11 @@ Partial Public Class PerProjectCheck
             Me.Width = 1012
             Me.Height = 685
         End If
-        ReSizeSosa()
+        ' The thumbnails are made for the first page, whose first image is 1.
         StartImgNumber1 = 1
+        ReSizeSosa()
+        ' The tasks of the current project, also when its row was current before the grid was filled.
+        作業内容とEntryPicture1の表示()
         Label11.Text = WP3bas.ImgPJgotoTorokusu(Me.SelectedPJIndex)
         Label8.Text = WP3bas.PjSyurui(WP3bas.CurrentPJindex) & "　　実施日:" & WP3bas.PjZissibi(WP3bas.CurrentPJindex)
         Me.Visible = True

@@ -31,7 +31,7 @@ Partial Public Class StartSplash
         Visible = False
         ' The subkey is the startup folder under HKCU, so each install location keeps its own
         ' size, position and registration value.
-        regkey2 = regkey2.OpenSubKey(Application.StartupPath)
+        regkey2 = regkey2.OpenSubKey(RegistryKeyName())
         Dim ltop As Integer
         Dim lleft As Integer
         If regkey2 IsNot Nothing Then
@@ -149,7 +149,7 @@ Partial Public Class StartSplash
         ' size.
         StImgWidth = Width  'Imgを大きめにした大きさをデフォルトとする
         StImgHeight = Height
-        regkey = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        regkey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
         regkey.SetValue("StImgWidth", StImgWidth)
         regkey.SetValue("StImgHeight", StImgHeight)
         '規定位置保存

@@ -23,7 +23,7 @@ Public Class WP3Input
         Dim IKeyLeft As Integer
         Dim IKeyTop As Integer
         On Error GoTo L0
-        regKey = Registry.CurrentUser.OpenSubKey(Application.StartupPath)
+        regKey = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
         IWidth = CInt(regKey.GetValue("入力画面Width"))
         IHeight = CInt(regKey.GetValue("入力画面Height"))
         IKeyLeft = CInt(regKey.GetValue("入力画面Left"))
@@ -604,31 +604,31 @@ L0:
 
         Select Case ListBox2.SelectedIndex
             Case 0
-                TextBox3.Text = DateAdd(DateInterval.Month, -2, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Month, -2, CDate(TextBox4.Text))
             Case 1
-                TextBox3.Text = DateAdd(DateInterval.Month, -1, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Month, -1, CDate(TextBox4.Text))
             Case 2
-                TextBox3.Text = DateAdd(DateInterval.Day, -14, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, -14, CDate(TextBox4.Text))
             Case 3
-                TextBox3.Text = DateAdd(DateInterval.Day, -10, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, -10, CDate(TextBox4.Text))
             Case 4
-                TextBox3.Text = DateAdd(DateInterval.Day, -7, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, -7, CDate(TextBox4.Text))
             Case 5
-                TextBox3.Text = DateAdd(DateInterval.Day, -3, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, -3, CDate(TextBox4.Text))
             Case 6
                 TextBox3.Text = TextBox4.Text
             Case 7
-                TextBox3.Text = DateAdd(DateInterval.Day, 3, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, 3, CDate(TextBox4.Text))
             Case 8
-                TextBox3.Text = DateAdd(DateInterval.Day, 7, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, 7, CDate(TextBox4.Text))
             Case 9
-                TextBox3.Text = DateAdd(DateInterval.Day, 10, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, 10, CDate(TextBox4.Text))
             Case 10
-                TextBox3.Text = DateAdd(DateInterval.Day, 14, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Day, 14, CDate(TextBox4.Text))
             Case 11
-                TextBox3.Text = DateAdd(DateInterval.Month, 1, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Month, 1, CDate(TextBox4.Text))
             Case 12
-                TextBox3.Text = DateAdd(DateInterval.Month, 2, TextBox4.Text)
+                TextBox3.Text = DateAdd(DateInterval.Month, 2, CDate(TextBox4.Text))
             Case 13
                 TextBox3.Text = FormatDateTime(Today.ToShortDateString, DateFormat.GeneralDate)
         End Select
@@ -728,7 +728,7 @@ L0:
     Private Sub WP3Input_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim regKey As RegistryKey
         '最後の終了時のForm状態を記録
-        regKey = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        regKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
         regKey.SetValue("入力画面Width", Me.Width)
         regKey.SetValue("入力画面Height", Me.Height)
         regKey.SetValue("入力画面Left", Me.DesktopLocation.X)

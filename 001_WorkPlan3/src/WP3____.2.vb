@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Math
 Imports System.Security.Cryptography
-Imports WorkPlan3.Win32API
 
 
 Partial Public Class WP3各種設定
@@ -41,10 +40,11 @@ Partial Public Class WP3各種設定
         For Each di In System.IO.Directory.GetLogicalDrives()
             ' Selecting a node raises AfterSelect, which loads its subfolders, so each node must
             ' be selected before its Nodes collection is searched on the next step; that is what
-            ' lets the loop below walk down level by level.
-            Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", ""), 0, 1)
+            ' lets the loop below walk down level by level. A Unix root "/" gives an empty node, so
+            ' the paths below it read "\tmp\..." like a drive's "C:\...".
+            Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", "").TrimEnd("/"c), 0, 1)
             CtrlTreeViewName.Nodes.Add(Node1)
-            If System.IO.File.Exists(targetfile) And di.Replace("\", "") = dirs(0) Then
+            If System.IO.File.Exists(targetfile) And di.Replace("\", "").TrimEnd("/"c) = dirs(0) Then
                 CtrlTreeViewName.SelectedNode = Node1
                 Node1.Expand()  'ドライブノードも展開
                 Dim targetpath As String = dirs(0)
@@ -131,9 +131,9 @@ Partial Public Class WP3各種設定
         CtrlListViewName = ListView1
         CtrlTreeViewName.Visible = False
         For Each di In System.IO.Directory.GetLogicalDrives()
-            Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", ""), 0, 1)
+            Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", "").TrimEnd("/"c), 0, 1)
             CtrlTreeViewName.Nodes.Add(Node1)
-            If System.IO.Directory.Exists(targetfolder) And di.Replace("\", "") = dirs(0) Then
+            If System.IO.Directory.Exists(targetfolder) And di.Replace("\", "").TrimEnd("/"c) = dirs(0) Then
                 CtrlTreeViewName.SelectedNode = Node1
                 Node1.Expand()  'ドライブノードも展開
                 Dim targetpath As String = dirs(0)
@@ -449,7 +449,7 @@ L0:
                     Dim di As String
                     Dim Node1 As System.Windows.Forms.TreeNode
                     For Each di In System.IO.Directory.GetLogicalDrives()
-                        Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", ""), 0, 1)
+                        Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", "").TrimEnd("/"c), 0, 1)
                         CtrlTreeViewName.Nodes.Add(Node1)
                     Next
                 Else

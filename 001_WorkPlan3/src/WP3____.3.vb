@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 Partial Public Class WP3各種設定
     Inherits System.Windows.Forms.Form
 
-    Private ReadOnly UseFileDic As Generic.Dictionary(Of String, String)
+    Private ReadOnly UseFileDic As New Generic.Dictionary(Of String, String)
     Private ST1 As String
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -15,7 +15,7 @@ Partial Public Class WP3各種設定
         KeyReg = Registry.CurrentUser
         ' The subkey under HKEY_CURRENT_USER is the start-up folder path itself, so each install
         ' location keeps its own settings.
-        KeyReg2 = KeyReg.CreateSubKey(Application.StartupPath)
+        KeyReg2 = KeyReg.CreateSubKey(RegistryKeyName())
         '-------------
         '初めてのデータファイルの場合
         If WP3bas.NewWP3DataPF = True Then
@@ -90,7 +90,7 @@ Partial Public Class WP3各種設定
         ' first "."; for example, C:\data\plan.wp3 gives C:\data\planImgFolder here and
         ' C:\data\planImage.dat on the next line.
         WP3bas.Wp3ImgFolder = My.Computer.FileSystem.GetParentPath(WP3bas.WP3DataPF) & "\" _
-                                & Left(My.Computer.FileSystem.GetName(WP3bas.WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3bas.WP3DataPF), ".") - 1) _
+                                & Strings.Left(My.Computer.FileSystem.GetName(WP3bas.WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3bas.WP3DataPF), ".") - 1) _
                                 & "ImgFolder"
         WP3bas.WP3ImageDataPF = Replace(WP3bas.Wp3ImgFolder, "ImgFolder", "Image.dat")
         ' The dialog closes whether or not any settings changed.
@@ -132,7 +132,7 @@ Partial Public Class WP3各種設定
 
         Dim KeyReg As RegistryKey   'レジストリキーを設定
         KeyReg = Registry.CurrentUser
-        KeyReg = KeyReg.OpenSubKey(Application.StartupPath)
+        KeyReg = KeyReg.OpenSubKey(RegistryKeyName())
         tmpMemofile = KeyReg.GetValue("WP3MemotyoFile")
 
         KeyReg.Close()
@@ -174,11 +174,12 @@ Partial Public Class WP3各種設定
             If WP3bas.HyozimodeFontStyle(I) = Nothing _
         Then DataGridView2.Item(4, I - 1).Value = System.Drawing.FontStyle.Regular Else DataGridView2.Item(4, I - 1).Value = WP3bas.HyozimodeFontStyle(I)
         Next
-        ' This copies the five display-mode font settings before editing. The Tmp arrays are
-        ' indexed from 1, so each needs at least six elements.
+        ' This copies the five display-mode font settings before editing, name and size as the grid
+        ' shows them (with the resource defaults). The Tmp arrays are indexed from 1, so each needs
+        ' at least six elements.
         For I As Integer = 1 To 5
-            TmpHyoziModeFontName(I) = WP3bas.HyoziModeFontName(I)
-            TmpHyoziModeFontSize(I) = WP3bas.HyoziModeFontSize(I)
+            TmpHyoziModeFontName(I) = DataGridView2.Item(1, I - 1).Value
+            TmpHyoziModeFontSize(I) = DataGridView2.Item(2, I - 1).Value
             TmpHyoziModeFontColor(I) = WP3bas.HyoziModeFontColor(I)
             TmpHyozimodeFontStyle(I) = WP3bas.HyozimodeFontStyle(I)
         Next
@@ -326,7 +327,7 @@ Partial Public Class WP3各種設定
         End If
         ' WorkCheckCellStyle is 1-based and the list index is 0-based; 設定変更 adds the 1 back.
         ListBox3.SelectedIndex = WP3bas.WorkCheckCellStyle - 1
-        Button10.BackColor = WP3bas.WorkCheckGridColor
+        Button10.ForeColor = WP3bas.WorkCheckGridColor
 
 
         TextBox6.Text = WP3bas.WPCalendarBackImage

@@ -586,11 +586,11 @@ L0:
     End Sub
 
     Private Sub CheckBox11_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox11.CheckedChanged
-        ' ColWidthAutoAdjust is always the opposite of CheckBox11.
+        ' ColWidthAutoAdjust follows CheckBox11, as 各種設定表示 and 設定変更 have it.
         If CheckBox11.Checked = True Then
-            ColWidthAutoAdjust = False
-        Else
             ColWidthAutoAdjust = True
+        Else
+            ColWidthAutoAdjust = False
         End If
     End Sub
 
@@ -667,6 +667,151 @@ L0:
         RadioButton7.ForeColor = Color.DarkSeaGreen
         Label4.Visible = False
         NumericUpDown4.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Takes the path just put into the box of the checked radio button into use. A data file other
+    ''' than the one in use is read at once and the form shows its settings; Cancel (Button2) reads the
+    ''' previous file back. The memo file and the backup folder stay in their boxes until OK.
+    ''' </summary>
+    Private Sub FileFolderSet()
+        If RadioButton1.Checked AndAlso TextBox1.Text <> WP3DataPF AndAlso System.IO.File.Exists(TextBox1.Text) Then
+            WP3DataPF = TextBox1.Text
+            NewWP3DataPF = False
+            WP3DFChanged = True
+            WorkCheck.各種設定とデータの読み込み()
+            各種設定表示()
+        End If
+    End Sub
+
+    'Primaryに戻す
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
+        If WP3DFChanged = True Then
+            ' A data file created in this dialog is deleted, as Cancel does.
+            If NewWP3DataPF = True Then System.IO.File.Delete(WP3DataPF)
+            WP3DataPF = PrimaryWp3dataPF
+            NewWP3DataPF = False
+            WorkCheck.各種設定とデータの読み込み()
+            各種設定表示()
+            WP3DFChanged = False
+        End If
+        TextBox1.Text = PrimaryWp3dataPF
+        TextBox2.Text = PrimaryWP3MemoDataFile
+        TextBox4.Text = PrimaryWP3dataBackUpFolder
+    End Sub
+
+    ' The box of the checked radio button is yellow; the Click handlers rebuild the tree.
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
+        If RadioButton1.Checked Then
+            TextBox1.BackColor = Color.Yellow
+            ListView1.Enabled = True
+        Else
+            TextBox1.BackColor = Color.White
+        End If
+    End Sub
+
+    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton2.CheckedChanged
+        If RadioButton2.Checked Then
+            TextBox2.BackColor = Color.Yellow
+            ListView1.Enabled = True
+        Else
+            TextBox2.BackColor = Color.White
+        End If
+    End Sub
+
+    Private Sub RadioButton4_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton4.CheckedChanged
+        If RadioButton4.Checked Then
+            TextBox4.BackColor = Color.Yellow
+            ListView1.Enabled = False
+        Else
+            TextBox4.BackColor = Color.White
+            ListView1.Enabled = True
+        End If
+    End Sub
+
+    Private Sub TextBox1_Click(sender As Object, e As EventArgs) Handles TextBox1.Click
+        If RadioButton1.Checked = False Then
+            RadioButton1.Checked = True
+            RadioButton1_Click(RadioButton1, EventArgs.Empty)
+        End If
+    End Sub
+
+    Private Sub TextBox2_Click(sender As Object, e As EventArgs) Handles TextBox2.Click
+        If RadioButton2.Checked = False Then
+            RadioButton2.Checked = True
+            RadioButton2_Click(RadioButton2, EventArgs.Empty)
+        End If
+    End Sub
+
+    Private Sub TextBox4_Click(sender As Object, e As EventArgs) Handles TextBox4.Click
+        If RadioButton4.Checked = False Then
+            RadioButton4.Checked = True
+            RadioButton4_Click(RadioButton4, EventArgs.Empty)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes the typed data file; a name that is not there yet is made, after asking, as an
+    ''' empty .wp3p file (OK keeps it, Cancel deletes it). Esc puts the primary data file back.
+    ''' </summary>
+    Private Sub TextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox1.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            Dim fname As String = Trim(TextBox1.Text)
+            ' A folder alone: the project name is still to be typed after the backslash.
+            If fname = "" Or Strings.Right(fname, 1) = "\" Then Exit Sub
+            If LCase(Strings.Right(fname, 5)) <> ".wp3p" Then fname = fname & ".wp3p"
+            TextBox1.Text = fname
+            RadioButton1.Checked = True
+            If System.IO.File.Exists(fname) Then
+                FileFolderSet()
+            Else
+                If MsgBox(fname & "　は，指定のフォルダに有りません" & vbCrLf &
+                          "新しいデータファイルを作りますか ?", vbQuestion + vbYesNo) <> MsgBoxResult.Yes Then Exit Sub
+                If InStrRev(fname, "\") > 1 Then System.IO.Directory.CreateDirectory(Strings.Left(fname, InStrRev(fname, "\") - 1))
+                System.IO.File.Create(fname).Close()
+                FileFolderSet()
+                NewWP3DataPF = True
+            End If
+            targetfile = fname
+            ShowDriveNodes(targetfile)
+        ElseIf e.KeyCode = Keys.Escape Then
+            TextBox1.Text = PrimaryWp3dataPF
+            FileFolderSet()
+        End If
+    End Sub
+
+    Private Sub TextBox2_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox2.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            On Error Resume Next
+            Dim Memoexisted As Boolean = System.IO.File.Exists(TextBox2.Text)
+            RadioButton2.Checked = True
+            ' ShowDriveNodes asks to create a memo file that is not there.
+            MemoFileHyozi()
+            If Not Memoexisted And System.IO.File.Exists(TextBox2.Text) Then NewWP3MemoDataFile = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            TextBox2.Text = PrimaryWP3MemoDataFile
+        End If
+    End Sub
+
+    Private Sub TextBox4_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox4.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            Dim Folderexisted As Boolean = System.IO.Directory.Exists(TextBox4.Text)
+            RadioButton4.Checked = True
+            ' ShowDriveNodesfolder asks to create a folder that is not there.
+            RadioButton4_Click(RadioButton4, EventArgs.Empty)
+            If Not Folderexisted And System.IO.Directory.Exists(TextBox4.Text) Then NewWP3dataBackUpFolder = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            TextBox4.Text = PrimaryWP3dataBackUpFolder
+        End If
+    End Sub
+
+    Private Sub TreeView1_MouseEnter(sender As Object, e As EventArgs) Handles TreeView1.MouseEnter
+        Label7.Text = "ダブルクリック or Enterで確定します　Shift+Deleteで空のフォルダを削除します"
+        Label7.Visible = True
+    End Sub
+
+    Private Sub TreeView1_MouseLeave(sender As Object, e As EventArgs) Handles TreeView1.MouseLeave
+        Label7.Text = Nothing
     End Sub
 
 End Class

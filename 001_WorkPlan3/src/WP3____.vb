@@ -34,17 +34,17 @@ Partial Public Class WP3各種設定
 
     Private firstload As Boolean
 
-    Private ReadOnly UseAppDic As Dictionary(Of String, String)
+    Private ReadOnly UseAppDic As New Dictionary(Of String, String)
 
-    Private TmpHyoziModeFontName() As String
-    Private TmpHyoziModeFontSize() As Integer
-    Private TmpHyoziModeFontColor() As Color
-    Private TmpHyozimodeFontStyle() As FontStyle
+    Private TmpHyoziModeFontName(5) As String
+    Private TmpHyoziModeFontSize(5) As Integer
+    Private TmpHyoziModeFontColor(5) As Color
+    Private TmpHyozimodeFontStyle(5) As FontStyle
     Private CtrlTreeViewName As TreeView
     Private CtrlListViewName As ListView
     Private targetfile As String
 
-    Private Sub WP3各種設定_Load(sender As Object, e As EventArgs)
+    Private Sub WP3各種設定_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' With Resume Next, a missing registry key or value makes the reads below fail silently
         ' and loading carries on with the values already held.
@@ -63,7 +63,7 @@ Partial Public Class WP3各種設定
 
         ' The subkey path is the startup folder, so each install location under the current user
         ' keeps its own settings.
-        openreg = openreg.OpenSubKey(Application.StartupPath)
+        openreg = openreg.OpenSubKey(RegistryKeyName())
 
         メモ帳PassWord = openreg.GetValue("メモ帳PassWord")
 

@@ -129,7 +129,7 @@ errorProcess:
             HyoziTop = DataGridView1.FirstDisplayedScrollingRowIndex
         End If
         RegKey = Microsoft.Win32.Registry.CurrentUser
-        RegKey = RegKey.CreateSubKey(Application.StartupPath)
+        RegKey = RegKey.CreateSubKey(RegistryKeyName())
         ' SetValue rejects Nothing, so an unset image file is saved as the text 指定なし.
         If WP3StartImageFile = Nothing Then WP3StartImageFile = "指定なし"
         RegKey.SetValue("StartImage", WP3StartImageFile)
@@ -408,7 +408,7 @@ err_:
         My.Computer.FileSystem.CopyFile(WP3MemoDataFile, OutBackupMemoFile, True)
         On Error GoTo 0
         'Data File登録データのバックアップ
-        Dim tmpWP3DataStockFolder As String = Left(My.Computer.FileSystem.GetName(WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3DataPF), ".") - 1) & "FileDataStock"
+        Dim tmpWP3DataStockFolder As String = Strings.Left(My.Computer.FileSystem.GetName(WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3DataPF), ".") - 1) & "FileDataStock"
         Dim OutBackupDataStockFolder As String = WP3dataBackUpFolder & "\" & tmpWP3DataStockFolder & ".bak"
         My.Computer.FileSystem.CopyFile(Application.StartupPath & "\" & tmpWP3DataStockFolder, OutBackupDataStockFolder, True)
     End Sub

@@ -198,7 +198,7 @@ Partial Public Class WorkCheck
         ' DeleteSubKey throws when the key under HKCU named after the startup path is missing or
         ' has subkeys. On Error Resume Next lets the reset go on regardless, and it stays active
         ' for the rest of the method.
-        Shianrem.DeleteSubKey(Application.StartupPath)
+        Shianrem.DeleteSubKey(RegistryKeyName())
         設定を初期値に変更()
         プロジェクト順表示()
         wp3datachange = True
@@ -208,7 +208,7 @@ Partial Public Class WorkCheck
         On Error Resume Next
         Dim Shianrem As RegistryKey = Registry.CurrentUser
 
-        Shianrem.DeleteSubKey(Application.StartupPath)
+        Shianrem.DeleteSubKey(RegistryKeyName())
         RecognizedUser = False
         DataFilePassWordOK = False
         RegistryPassWord = "123456789"

@@ -364,6 +364,10 @@ NextRecord:
 End Class
 
 Module WP3bas
+    ''' <summary>The settings key under HKCU for this program's folder (Mono refuses a name that begins with "/").</summary>
+    Public Function RegistryKeyName() As String
+        Return Application.StartupPath.TrimStart("/"c)
+    End Function
     Public QuickInpEdt As String = Nothing
     Public 起動時表示行NearToday As Boolean = True
     Public NewWP3DataPF As Boolean = False

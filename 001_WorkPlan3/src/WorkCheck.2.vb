@@ -150,7 +150,7 @@ Partial Public Class WorkCheck
     End If
 
     ' This is the same key under HKCU, named after the startup folder, that FormClosing writes.
-    regkey = regkey.OpenSubKey(Application.StartupPath)
+    regkey = regkey.OpenSubKey(RegistryKeyName())
     With regkey
       ' Errors are skipped here. A missing value reads as Nothing, which becomes 0 for the
       ' integers, so the size and position check below falls back to 1035 x 700 at 0,0.
@@ -303,7 +303,7 @@ Partial Public Class WorkCheck
       ' Even without changes, the start-up file paths are written so that the next start opens the
       ' same files.
       Dim regkey As RegistryKey = Registry.CurrentUser
-      regkey = regkey.CreateSubKey(Application.StartupPath)
+      regkey = regkey.CreateSubKey(RegistryKeyName())
       regkey.SetValue("WP3ProjectData", PrimaryWp3dataPF) : regkey.SetValue("WP3MemotyoFile", PrimaryWP3MemoDataFile) : regkey.SetValue("WP3BackupFolder", PrimaryWP3dataBackUpFolder)
       regkey.Close()
     End If

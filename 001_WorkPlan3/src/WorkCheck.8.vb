@@ -358,7 +358,7 @@ Partial Public Class WorkCheck
         KL = Microsoft.Win32.Registry.CurrentUser
         ' The key is named after the startup path under HKEY_CURRENT_USER. CreateSubKey opens the
         ' key if it exists and creates it otherwise.
-        KL = KL.CreateSubKey(Application.StartupPath)
+        KL = KL.CreateSubKey(RegistryKeyName())
 
         ' The registry is written only when the value differs from the one already held in the
         ' Primary variable.

@@ -52,7 +52,7 @@ Partial Public Class WorkCheck
 
     End Sub
 
-    Private Sub ListBox4_DoubleClick(sender As Object, e As Windows.Input.MouseEventArgs) Handles ListBox4.DoubleClick
+    Private Sub ListBox4_DoubleClick(sender As Object, e As EventArgs) Handles ListBox4.DoubleClick
 
         Dim DataType As String = "よく使う"
 
@@ -367,7 +367,7 @@ Partial Public Class WorkCheck
 
     End Sub
 
-    Private Sub Textbox4_DoubleClick(sender As Object, e As Windows.Input.MouseEventArgs) Handles TextBox4.DoubleClick
+    Private Sub Textbox4_DoubleClick(sender As Object, e As EventArgs) Handles TextBox4.DoubleClick
 
         If CurrentColumn = 0 Or CurrentColumn = 2 Or CurrentColumn = 4 Then
             Select Case CurrentColumn
@@ -450,7 +450,7 @@ Partial Public Class WorkCheck
         ' The settings key under HKEY_CURRENT_USER is named by the startup path itself. If the key
         ' is missing, WP3Key is Nothing and the error jumps to 1 with the local values still
         ' Nothing.
-        WP3Key = KeyName.OpenSubKey(Application.StartupPath)
+        WP3Key = KeyName.OpenSubKey(RegistryKeyName())
 
         WP3DF = WP3Key.GetValue("WP3ProjectData")
         WP3MemoDF = WP3Key.GetValue("WP3MemotyoFile")
@@ -583,7 +583,7 @@ Partial Public Class WorkCheck
         Waribiki = True
         ' This flag in the same registry key lets the notepad program know it was started from
         ' here. This form stays hidden until the notepad's Exited event.
-        WP3Key = KeyName.CreateSubKey(Application.StartupPath)
+        WP3Key = KeyName.CreateSubKey(RegistryKeyName())
         WP3Key.SetValue("メモ帳起動fromWP3", Waribiki)
         WP3Key.Close()
 
@@ -614,7 +614,7 @@ Partial Public Class WorkCheck
 
         ElseIf Process1.StartInfo.FileName = Application.StartupPath & "\" & "WP3DataFileEdit.exe" Then
 
-            Dim WP3Key As RegistryKey = Registry.CurrentUser.OpenSubKey(Application.StartupPath)
+            Dim WP3Key As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
 
             ' The form is reloaded only when the editor saved the same file that is currently
             ' open.

@@ -99,7 +99,7 @@ Partial Public Class WorkCheck
     ''' </summary>
     Private ReadOnly MouseLR As String
     Dim 出力範囲 As String
-    Dim 各行表示 As Boolean
+    Dim Otherrows As Integer
     Dim AppFile As String
     Private ReadOnly TmpWP3File As String
     Dim DragTarget As String

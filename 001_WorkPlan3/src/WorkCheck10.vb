@@ -30,7 +30,7 @@ Partial Public Class WorkCheck
 
         ' The subkey under HKEY_CURRENT_USER is named by the startup path. It stays open until the
         ' window geometry values near the end have been read.
-        tmpkey0 = tmpkey0.OpenSubKey(Application.StartupPath)
+        tmpkey0 = tmpkey0.OpenSubKey(RegistryKeyName())
         WP3bas.WP3MemoDataFile = tmpkey0.GetValue("WP3MemotyoFile")
         FileOpen(1, WP3bas.WP3DataPF, OpenMode.Binary)
 

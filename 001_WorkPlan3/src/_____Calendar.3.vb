@@ -666,7 +666,7 @@ Partial Public Class 一覧表形式Calendar
 
             ' The row comes from the position in the window, (weekNo - 1) Mod 7, not from the
             ' weekday.
-            YStart1 = 列タイトル高 + ((weekNo - 1) Mod 7 * OneDayheight) + 1
+            YStart1 = 列タイトル高 + (((weekNo - 1) Mod 7) * OneDayheight) + 1
 
             ' A memo's line number is the day's project and yearly lines plus its own position, so
             ' memos stack beneath those items. A memo is drawn only while that total still fits.
@@ -720,7 +720,7 @@ Partial Public Class 一覧表形式Calendar
             Else
                 XStart1 = 144 + OneDayWidth
             End If
-            YStart1 = 列タイトル高 + ((weekNo - 1) Mod 7 * OneDayheight) + 1
+            YStart1 = 列タイトル高 + (((weekNo - 1) Mod 7) * OneDayheight) + 1
             Dim PjAndmemo As Integer = PJkankeigyosu(weekNo) + monthmemoint(weekNo)
             If monthmemoint(weekNo) > 0 Then
                 ' XStart1 - 55 places the icon in the date column, left of the text area.

@@ -54,7 +54,7 @@ Partial Public Class 一覧表形式Calendar
         End If
     End Sub
 
-    Private Sub GoWorkCheckToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GoWorkCheckToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GoWorkCheckToolStripMenuItem.Click
         Me.Close()
         WorkCheck.Show()
     End Sub
@@ -193,7 +193,7 @@ Partial Public Class 一覧表形式Calendar
     Private Sub RegistrySet()
         Dim RegistrySubKey As Microsoft.Win32.RegistryKey
 
-        RegistrySubKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        RegistrySubKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
         RegistrySubKey.SetValue("一覧Width", Me.Width)
         RegistrySubKey.SetValue("一覧Height", Me.Height)
         RegistrySubKey.SetValue("一覧Top", Me.DesktopLocation.Y)

@@ -353,7 +353,7 @@ L0:     MemoCopyMove = vbNullString
         Clipboard.SetDataObject(TukigotoMemoText(TukigotoMemoIndex))
         ' The source text is emptied here. The pasting click then writes a new entry from the
         ' clipboard.
-        TukigotoMemoText(TukigotoMemoIndex) = Nothing
+        TukigotoMemoText(TukigotoMemoIndex) = ""
         GetTextLabelIti()
         Label7.Text = "MemoMove"
         Label7.BringToFront()
@@ -501,7 +501,7 @@ L0:     MemoCopyMove = vbNullString
 
         TukigotoMemoYear(Tukigotomemolabelsu) = Year(TargetYMDserial)
         TukigotoMemoMonth(Tukigotomemolabelsu) = Month(TargetYMDserial)
-        TukigotoMemoDay(Tukigotomemolabelsu) = Day(TargetYMDserial)
+        TukigotoMemoDay(Tukigotomemolabelsu) = DateAndTime.Day(TargetYMDserial)
 
         If MemoCopyMove = "MemoCopy" Or MemoCopyMove = "MemoMove" Then
             TukigotoMemoText(Tukigotomemolabelsu) = Clipboard.GetText

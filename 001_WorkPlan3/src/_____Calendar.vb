@@ -46,6 +46,7 @@ Partial Public Class 一覧表形式Calendar
     Private ynen As Integer
     Private mtuki As Integer
     Private 列タイトル高 As Integer = 20
+    Private 日付部の幅 As Integer = 72                            '日付と曜日の欄（罫線36と72）
     Private OneDayWidth As Integer
     Private OneDayheight As Integer
     Private YMChange As Boolean = False

@@ -41,7 +41,7 @@ Public Class 進捗状況表示
 
         ' If the key is missing, the reads fail under On Error Resume Next and the size defaults
         ' below take over.
-        Rk = Rk.OpenSubKey(Application.StartupPath)
+        Rk = Rk.OpenSubKey(RegistryKeyName())
         Me.Width = CInt(Rk.GetValue("進捗状況Width"))
         If Me.Width < 200 Then Me.Width = 985
         ' Registry value names are case-insensitive, so this matches 進捗状況Height written at
@@ -588,7 +588,7 @@ Public Class 進捗状況表示
 
     Private Sub 進捗状況表示_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         '----2021-02-23
-        Dim Rk As RegistryKey = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        Dim Rk As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
 
         Rk.SetValue("進捗状況Width", Me.Width)
         Rk.SetValue("進捗状況Height", Me.Height)

@@ -217,7 +217,7 @@ L0:
     Private Sub RegistrySet()
         ' The key path is the startup folder under HKEY_CURRENT_USER, so each install folder keeps
         ' its own window size and position.
-        Dim reg As RegistryKey = Registry.CurrentUser.CreateSubKey(Application.StartupPath)
+        Dim reg As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
 
         Dim keyData As Integer
 
@@ -317,7 +317,7 @@ L0:
 
         TukigotoMemoYear(Tukigotomemolabelsu) = Year(TargetYMDserial)
         TukigotoMemoMonth(Tukigotomemolabelsu) = Month(TargetYMDserial)
-        TukigotoMemoDay(Tukigotomemolabelsu) = Day(TargetYMDserial)
+        TukigotoMemoDay(Tukigotomemolabelsu) = DateAndTime.Day(TargetYMDserial)
         TukigotoMemoText(Tukigotomemolabelsu) = TextBox1.Text
 
         TukigotoMemoTextFontName(Tukigotomemolabelsu) = TukigotoMemoFontName

@@ -2,6 +2,10 @@
 ''' Module members are shared by the whole program, so every screen reads and writes the same copy.
 ''' </summary>
 Module WP3DataFileEditbas
+    ''' <summary>The settings key under HKCU for this program's folder (Mono refuses a name that begins with "/").</summary>
+    Public Function RegistryKeyName() As String
+        Return Application.StartupPath.TrimStart("/"c)
+    End Function
 
     Structure ABtukigotomemo0
         Dim ABTukigotoMemoYear0 As Integer

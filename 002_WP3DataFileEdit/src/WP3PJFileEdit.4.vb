@@ -32,12 +32,12 @@ Partial Public Class WP3PJFileEdit
             Exit Sub
         End If
 
-        ' A wins when both sources were loaded. When neither was, 設定引継fromAB keeps whatever value
-        ' it already held.
-        If 読込fromA = True Then
+        ' When both sources were loaded, the choice made on Panel3 stands. When neither was,
+        ' 設定引継fromAB keeps whatever value it already held.
+        If 読込fromA = True And 読込fromB = False Then
             設定引継fromAB = "A"
         Else
-            If 読込fromB = True Then
+            If 読込fromB = True And 読込fromA = False Then
                 設定引継fromAB = "B"
             End If
         End If
@@ -291,22 +291,22 @@ Partial Public Class WP3PJFileEdit
             FilePut(1, "ＭＳ Ｐ明朝")
             FilePut(1, 9)
             If 設定引継fromAB = "A" Then '/////ＰＪ名フォント色
-                A = APJFontArry3(ABPjsu).A
+                A = PJFontIro(APJFontArry3, InI).A
                 FilePut(1, A)
-                R = APJFontArry3(ABPjsu).R
+                R = PJFontIro(APJFontArry3, InI).R
                 FilePut(1, R)
-                G = APJFontArry3(ABPjsu).G
+                G = PJFontIro(APJFontArry3, InI).G
                 FilePut(1, G)
-                B = APJFontArry3(ABPjsu).B
+                B = PJFontIro(APJFontArry3, InI).B
                 FilePut(1, B)
             Else
-                A = BPJFontArry3(ABPjsu).A
+                A = PJFontIro(BPJFontArry3, InI).A
                 FilePut(1, A)
-                R = BPJFontArry3(ABPjsu).R
+                R = PJFontIro(BPJFontArry3, InI).R
                 FilePut(1, R)
-                G = BPJFontArry3(ABPjsu).G
+                G = PJFontIro(BPJFontArry3, InI).G
                 FilePut(1, G)
-                B = BPJFontArry3(ABPjsu).B
+                B = PJFontIro(BPJFontArry3, InI).B
                 FilePut(1, B)
 
             End If
@@ -474,8 +474,8 @@ Partial Public Class WP3PJFileEdit
         FilePut(1, AB表示形式)
 
         ' When monthly memos are carried over, TukigotoMemoKiroku writes this block. Otherwise a
-        ' default block takes its place: a zero, the fixed font at size 9, five zeros and then
-        ' TmptukigotomemoArry.
+        ' default block takes its place: a count of 0, the fixed font at size 9, then five zeros
+        ' (style and colour A,R,G,B).
         If TukigotoMemoHikitugi = True Then
             TukigotoMemoKiroku()
 
@@ -491,7 +491,6 @@ Partial Public Class WP3PJFileEdit
             FilePut(1, 0)
             FilePut(1, 0)
             FilePut(1, 0)
-            FilePut(1, TmptukigotomemoArry)
         End If
 
 
@@ -655,15 +654,8 @@ Partial Public Class WP3PJFileEdit
             FilePut(1, 1)
         Next
 
-        If 設定引継fromAB = "A" Then
-            Bl = A定型データ表示
-        Else
-            Bl = B定型データ表示
-        End If
-        FilePut(1, Bl)
-
-        ' Template fonts are written in a second pass, after all template records and the display
-        ' flag, not interleaved with them.
+        ' Template fonts are written in a second pass, after all template records, not interleaved
+        ' with them (the layout WorkPlan3 reads: no display flag here).
         For jj = 1 To k2
             If 設定引継fromAB = "A" Then
                 定型Fnt.定型FntName = A定型FntName(jj)
@@ -694,13 +686,12 @@ Partial Public Class WP3PJFileEdit
             End If
         Next
 
-        ' The year-template count is taken from the same 定型データ数 as k2, so both sections always
-        ' have the same number of entries.
+        ' The year-template count is the source's own 年定型データ数.
         k3 = 0
         If 設定引継fromAB = "A" Then
-            k3 = A定型データ数
+            k3 = A年定型データ数
         Else
-            k3 = B定型データ数
+            k3 = B年定型データ数
         End If
 
         FilePut(1, k3)

@@ -408,8 +408,8 @@ Partial Public Class WP3PJFileEdit
 
         FileGet(1, R)
         A定型データ数 = R
-        ' A count of 0 or above 100 is treated as no entries. In that case the text, top rows,
-        ' display flag and per-entry fonts below are not read either.
+        ' A count of 0 or above 100 is treated as no entries. In that case the text, top rows
+        ' and per-entry fonts below are not read either.
         If A定型データ数 = 0 Or A定型データ数 > 100 Then
             A定型データ数 = 0
         Else
@@ -448,8 +448,6 @@ Partial Public Class WP3PJFileEdit
             FileGet(1, AHyozimodegotoTopgyo(3))
             FileGet(1, AHyozimodegotoTopgyo(4))
             FileGet(1, AHyozimodegotoTopgyo(5))
-
-            FileGet(1, A定型データ表示)
 
             If A定型データ数 <> 0 Then
                 For BRR = 1 To A定型データ数

@@ -58,9 +58,9 @@ Partial Public Class WP3PJFileEdit
             FileGet(1, BGreen%)
             FileGet(1, BBlue%)
             FileGet(1, BTransparent%)
-            ' The order read is red, green, blue, alpha, but FromArgb takes alpha first. FromArgb
-            ' throws if any part is outside 0 to 255.
-            BHyoziModeFontColor(BI) = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+            ' Every colour is stored alpha, red, green, blue, so the first value read (BRed) is the
+            ' alpha, as in DataInputToA. FromArgb throws if any part is outside 0 to 255.
+            BHyoziModeFontColor(BI) = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
 
             FileGet(1, Bint)
             BHyozimodeFontStyle(BI) = Bint
@@ -94,26 +94,26 @@ Partial Public Class WP3PJFileEdit
         FileGet(1, BGreen%)
         FileGet(1, BBlue%)
         FileGet(1, BTransparent%)
-        BPJkogoBackcolor1 = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+        BPJkogoBackcolor1 = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
 
         FileGet(1, BRed%)
         FileGet(1, BGreen%)
         FileGet(1, BBlue%)
         FileGet(1, BTransparent%)
-        BPJkogoBackcolor2 = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+        BPJkogoBackcolor2 = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
         FileGet(1, BKisuGusuTukibetuColor)
         FileGet(1, BRed%)
         FileGet(1, BGreen%)
         FileGet(1, BBlue%)
         FileGet(1, BTransparent%)
-        BKisugetuColor = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+        BKisugetuColor = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
 
 
         FileGet(1, BRed%)
         FileGet(1, BGreen%)
         FileGet(1, BBlue%)
         FileGet(1, BTransparent%)
-        BGusugetuColor = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+        BGusugetuColor = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
 
 
         FileGet(1, BPJgotoColor)
@@ -142,7 +142,7 @@ Partial Public Class WP3PJFileEdit
             FileGet(1, BGreen%)
             FileGet(1, BBlue%)
             FileGet(1, BTransparent%)
-            BPJFontArry3(BI) = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+            BPJFontArry3(BI) = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
             If BRed > 256 Or BGreen > 256 Or BBlue > 256 Or BTransparent > 256 Then
                 APJFontArry3(BI) = Color.Black
             End If
@@ -256,7 +256,7 @@ Partial Public Class WP3PJFileEdit
         FileGet(1, BGreen%)
         FileGet(1, BBlue%)
         FileGet(1, BTransparent%)
-        BWorkCheckGridColor = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+        BWorkCheckGridColor = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
 
         FileGet(1, Bint)
         Bstr = Space(Bint)
@@ -284,8 +284,7 @@ Partial Public Class WP3PJFileEdit
         FileGet(1, Bint)
         BTukigotoMemoFontStyle = Bint
 
-        ' This colour is stored alpha first, while every other colour in the file is stored as
-        ' red, green, blue, then alpha.
+        ' This colour, like every other colour in the file, is stored alpha first.
         FileGet(1, BTransparent)
         FileGet(1, BRed)
         FileGet(1, BGreen)
@@ -362,7 +361,7 @@ Partial Public Class WP3PJFileEdit
 
         FileGet(1, B定型データ数)
         ' A count of 0 or over 100 is treated as none. The whole block is then skipped, including
-        ' the title, top-row and display-flag reads after the records.
+        ' the title and top-row reads after the records.
         If B定型データ数 = 0 Or B定型データ数 > 100 Then
 
             B定型データ数 = 0
@@ -399,8 +398,6 @@ Partial Public Class WP3PJFileEdit
             FileGet(1, BHyozimodegotoTopgyo(3))
             FileGet(1, BHyozimodegotoTopgyo(4))
             FileGet(1, BHyozimodegotoTopgyo(5))
-
-            FileGet(1, B定型データ表示)
             If Not (B定型データ数 = 0) Then
                 For R = 1 To B定型データ数
                     FileGet(1, 定型Fnt)
@@ -421,7 +418,7 @@ Partial Public Class WP3PJFileEdit
                         FileGet(1, BGreen%)
                         FileGet(1, BBlue%)
                         FileGet(1, BTransparent%)
-                        B定型FntColor(R) = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+                        B定型FntColor(R) = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
                     End If
                 Next R
             End If
@@ -467,7 +464,7 @@ Partial Public Class WP3PJFileEdit
                 FileGet(1, BGreen%)
                 FileGet(1, BBlue%)
                 FileGet(1, BTransparent%)
-                B年定型FntColor(R) = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+                B年定型FntColor(R) = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
             Else
                 B年定型FntName(R) = 年定型Fnt.年定型FntName
                 B年定型FntSize(R) = 年定型Fnt.年定型FntSize
@@ -476,7 +473,7 @@ Partial Public Class WP3PJFileEdit
                 FileGet(1, BGreen%)
                 FileGet(1, BBlue%)
                 FileGet(1, BTransparent%)
-                B年定型FntColor(R) = Color.FromArgb(BTransparent, BRed, BGreen, BBlue)
+                B年定型FntColor(R) = Color.FromArgb(BRed, BGreen, BBlue, BTransparent)
             End If
 
 

@@ -332,6 +332,7 @@ Partial Class WP3PJFileEdit
         DataGridViewCellStyle7.WrapMode = DataGridViewTriState.[True]
         Me.DataGridView1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle7
         Me.DataGridView1.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridView1.ContextMenuStrip = Me.ContextMenuStrip1
         Me.DataGridView1.Columns.AddRange(New DataGridViewColumn() {Me.実施日, Me.プロジェクト名, Me.作業予定日, Me.作業内容, Me.グループ名, Me.WP3DataFile, Me.備考欄, Me.処理日, Me.MarkOnOff, Me.DelKill})
         Me.DataGridView1.Location = New Point(6, 405)
         Me.DataGridView1.Name = "DataGridView1"

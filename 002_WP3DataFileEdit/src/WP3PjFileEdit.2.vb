@@ -14,7 +14,7 @@ Partial Public Class WP3PJFileEdit
 
         Dim regkey As RegistryKey = Registry.CurrentUser
         Dim tmpkey As RegistryKey
-        tmpkey = regkey.OpenSubKey(System.Windows.Forms.Application.StartupPath)
+        tmpkey = regkey.OpenSubKey(RegistryKeyName())
         WP3DataPF = tmpkey.GetValue("WP3ProjectData")
         WP3MemotyoFile = tmpkey.GetValue("WP3MemotyoFile")
         WP3dataBackUpFolder = tmpkey.GetValue("WP3BackupFolder")
@@ -103,7 +103,7 @@ err_Load:
                 For j = 0 To DataGridView1.ColumnCount - 1
 
                     ' Fields are joined with tabs and get no tab after the last column. Rows are
-                    ' joined with vbCr.
+                    ' joined with vbCrLf.
                     If j < DataGridView1.ColumnCount - 1 Then
                         tmpWritebuf2 = tmpWritebuf2 & DataGridView1.Item(j, CRow).Value & vbTab
                     Else
@@ -112,7 +112,7 @@ err_Load:
                 Next
 
                 If CRow < EndRow Then
-                    tmpWritebuf = tmpWritebuf2 & vbCr
+                    tmpWritebuf2 = tmpWritebuf2 & vbCrLf
                 Else
                     tmpWritebuf = tmpWritebuf2
                 End If
@@ -165,7 +165,7 @@ err_Load:
             Loop
 
             '行ごとに取り出す
-            Dim arrStr() = dataStr.Split(CChar(vbTab))
+            Dim arrStr() = Split(dataStr, vbCrLf)
 
             ' Adds just enough rows for the paste to fit. Pasting 3 lines at row 8 of a 10-row
             ' grid adds 1 row.
@@ -382,16 +382,16 @@ err_Load:
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        ' StartRow and EndRow come from the last and first entries of SelectedCells. They are kept
-        ' in fields that the row insert, delete and move commands also use. If StartRow is greater
-        ' than EndRow, the loops below change nothing.
-        StartRow = DataGridView1.SelectedCells.Item(DataGridView1.SelectedCells.Count - 1).RowIndex
-        EndRow = DataGridView1.SelectedCells.Item(0).RowIndex
+        ' StartRow and EndRow come from the last and first entries of SelectedCells (the corners of
+        ' the selection, in either order: Mono lists the cells in the order they were selected).
+        ' They are kept in fields that the row insert, delete and move commands also use.
+        StartRow = Math.Min(DataGridView1.SelectedCells.Item(DataGridView1.SelectedCells.Count - 1).RowIndex, DataGridView1.SelectedCells.Item(0).RowIndex)
+        EndRow = Math.Max(DataGridView1.SelectedCells.Item(DataGridView1.SelectedCells.Count - 1).RowIndex, DataGridView1.SelectedCells.Item(0).RowIndex)
         Dim StartCol As Integer
         Dim EndCol As Integer
         '範囲内文字検索置換
-        StartCol = DataGridView1.SelectedCells.Item(DataGridView1.SelectedCells.Count - 1).ColumnIndex
-        EndCol = DataGridView1.SelectedCells.Item(0).ColumnIndex
+        StartCol = Math.Min(DataGridView1.SelectedCells.Item(DataGridView1.SelectedCells.Count - 1).ColumnIndex, DataGridView1.SelectedCells.Item(0).ColumnIndex)
+        EndCol = Math.Max(DataGridView1.SelectedCells.Item(DataGridView1.SelectedCells.Count - 1).ColumnIndex, DataGridView1.SelectedCells.Item(0).ColumnIndex)
 
         ' In full-row mode columns 0 to 6 are always searched, so the grid must have at least
         ' seven columns.

@@ -1,0 +1,103 @@
+Imports Microsoft.Win32
+
+''' <summary>
+''' 過去年参照: the projects of this year and the nine years before it side by side, one column
+''' per year and one row per month, for the groups chosen in WorkCheck's group filter. The 11
+''' column widths (月 + 10 years) are kept in KakonenColwidth (data file), the window geometry in
+''' the registry.
+''' </summary>
+Public Class 過去年参照
+
+    Dim firstload As Boolean = True
+
+    Private Sub 過去年参照_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        firstload = True
+        Dim regkey As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
+        On Error Resume Next
+        Me.Width = regkey.GetValue("過去年参照Width")
+        Me.Height = regkey.GetValue("過去年参照Height")
+        Me.Top = regkey.GetValue("過去年参照画面Top")
+        Me.Left = regkey.GetValue("過去年参照画面Left")
+        regkey.Close()
+        On Error GoTo 0
+        If Me.Width <= 100 Or Me.Height <= 100 Then
+            Me.Width = 1000 : Me.Height = 700 : Me.Top = 0 : Me.Left = 0
+        End If
+        Label2.Text = "表示グループ： " & WorkCheck.Label18.Text
+        過去年表示()
+        firstload = False
+    End Sub
+
+    Public Sub 過去年表示()
+        DataGridView1.Rows.Clear()
+        DataGridView1.Columns.Clear()
+        DataGridView1.Columns.Add("月", "月")
+        For y As Integer = 0 To 9
+            DataGridView1.Columns.Add("Y" & y, (Today.Year - y) & "年")
+        Next
+        For i As Integer = 0 To 10
+            If KakonenColwidth(i + 1) > 0 Then
+                DataGridView1.Columns(i).Width = KakonenColwidth(i + 1)
+            ElseIf i = 0 Then
+                DataGridView1.Columns(i).Width = 50
+            Else
+                DataGridView1.Columns(i).Width = 150
+            End If
+            DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+        DataGridView1.Columns(0).Frozen = True
+        For m As Integer = 1 To 12
+            DataGridView1.Rows.Add(m & "月")
+        Next
+        If 過去年複数行表示 Then
+            DataGridView1.DefaultCellStyle.WrapMode = DataGridViewTriState.True
+            DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
+        Else
+            DataGridView1.DefaultCellStyle.WrapMode = DataGridViewTriState.False
+            DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
+        End If
+
+        For k As Integer = 1 To PJsu
+            Dim col As Integer = Today.Year - Val(Strings.Left(PjZissibi(k), 4)) + 1
+            If col < 1 Or col > 10 Then Continue For
+            ' 削除時保存（Del）や日付未修正（*）の行だけのプロジェクトは表示しない
+            Dim rec As Integer = 0
+            For n As Integer = 1 To PjSiwakeDatasu(k)
+                If WP3DelKill(PjSiwakeData(k, n)) = "" And InStr(wp3Sagyoyoteibi(PjSiwakeData(k, n)), "*") = 0 Then
+                    rec = PjSiwakeData(k, n) : Exit For
+                End If
+            Next
+            If rec = 0 Then Continue For
+            If Not (GListIndexSelected(0) OrElse (Array.IndexOf(groupSyurui, wp3group(rec)) > 0 AndAlso GListIndexSelected(Array.IndexOf(groupSyurui, wp3group(rec))))) Then Continue For
+            Dim cell As DataGridViewCell = DataGridView1(col, CInt(Mid(PjZissibi(k), 6, 2)) - 1)
+            Dim pj As String = Mid(PjZissibi(k), 9, 2) & "日 " & PjSyurui(k)
+            If cell.Value = "" Then
+                cell.Value = pj
+            ElseIf 過去年複数行表示 Then
+                cell.Value = cell.Value & vbCrLf & pj
+            Else
+                cell.Value = cell.Value & "　" & pj
+            End If
+        Next
+    End Sub
+
+    Private Sub DataGridView1_ColumnWidthChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles DataGridView1.ColumnWidthChanged
+        If firstload Then Exit Sub
+        KakonenColwidth(e.Column.Index + 1) = e.Column.Width
+        wp3datachange = True
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Close()
+    End Sub
+
+    Private Sub 過去年参照_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Me.WindowState <> FormWindowState.Normal Then Exit Sub
+        Dim regkey As RegistryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName())
+        regkey.SetValue("過去年参照Width", Me.Width)
+        regkey.SetValue("過去年参照Height", Me.Height)
+        regkey.SetValue("過去年参照画面Top", Me.Top)
+        regkey.SetValue("過去年参照画面Left", Me.Left)
+        regkey.Close()
+    End Sub
+End Class

@@ -1,0 +1,350 @@
+Imports System.IO
+Imports System.Reflection
+Imports Microsoft.Win32
+Imports Xunit
+Imports WP3DataFileEdit
+
+''' <summary>
+''' The editor's jobs, driven through its own menu items, buttons and handlers. Dialogs and message
+''' boxes are answered from a timer as a user would answer them.
+''' </summary>
+<Collection("WP3PJFileEdit")>
+Public Class WP3PJFileEditTests
+    Implements IDisposable
+
+    Private ReadOnly f As New WP3PJFileEdit
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "wp3edit-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly A As String = Path.Combine(Application.StartupPath, "SampleWP3Data.wp3p")
+    Private ReadOnly B As String = Path.Combine(Application.StartupPath, "SampleB.wp3p")
+
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+        f.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FileClose()
+        f.Dispose()
+        Directory.Delete(dir, True)
+    End Sub
+
+    ' ---- private members of the form, its own handlers and state ----
+    Private Function Field(name As String) As Object
+        Return GetType(WP3PJFileEdit).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Private Sub SetField(name As String, value As Object)
+        GetType(WP3PJFileEdit).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, value)
+    End Sub
+
+    Private Sub Run(name As String, ParamArray args() As Object)
+        GetType(WP3PJFileEdit).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Sub
+
+    ' ---- answers to the dialogs, one after the other, from a timer ----
+    Private Sub Answers(ParamArray steps() As Func(Of Boolean))
+        Dim q As New Queue(Of Func(Of Boolean))(steps)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If q.Count > 0 AndAlso q.Peek()() Then q.Dequeue()
+                               If q.Count = 0 Then t.Stop()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>Clicks the button of the message box now open.</summary>
+    Private Function Press(text As String) As Func(Of Boolean)
+        Return Function()
+                   Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible)
+                   If box Is Nothing Then Return False
+                   box.Controls.OfType(Of Button).First(Function(x) x.Text = text).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Types a file name into the open or save dialog now shown and confirms it.</summary>
+    Private Function Choose(dlg As FileDialog, file As String) As Func(Of Boolean)
+        Return Function()
+                   Dim dialogField = Function(n As String) CType(GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Control)
+                   If Not dialogField("fileNameComboBox").Visible Then Return False
+                   dialogField("fileNameComboBox").Text = file
+                   CType(dialogField("openSaveButton"), Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    Private Sub LoadInto(listButton As Button, file As String)
+        f.既存データファイルの読込ToolStripMenuItem.PerformClick()
+        Assert.True(f.Panel1.Visible)
+        Answers(Choose(f.OpenFileDialog1, file))
+        listButton.PerformClick()
+    End Sub
+
+    Private Sub SelectCells(firstRow As Integer, lastRow As Integer, col As Integer)
+        f.DataGridView1.ClearSelection()
+        f.DataGridView1.CurrentCell = f.DataGridView1(col, firstRow)
+        For r = firstRow To lastRow
+            f.DataGridView1(col, r).Selected = True
+        Next
+        ' what the grid reports when the user selects with the mouse
+        Run("DataGridView1_SelectionChanged", f.DataGridView1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    Private Function Row(r As Integer) As String()
+        Return f.DataGridView1.Rows(r).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray()
+    End Function
+
+    ''' <summary>Moves all projects of list A and of list B into the new list.</summary>
+    Private Sub MoveAll()
+        For Each list In {f.ListBox1, f.ListBox2}
+            For i = 0 To list.Items.Count - 1
+                list.SetSelected(i, True)
+            Next
+            SetField("sourcelist", If(list Is f.ListBox1, "List1", "List2"))
+            Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Next
+    End Sub
+
+    ''' <summary>Menu 作成データファイルを記録 with both lists loaded: memo answer, Panel3 choice, file name.</summary>
+    Private Sub Save(file As String, memos As String, fromB As Boolean)
+        Answers(Press(memos),
+                Function()
+                    If Not f.Panel3.Visible Then Return False
+                    If fromB Then f.RadioButton2.Checked = True Else f.RadioButton1.Checked = True
+                    f.OK_Button.PerformClick()
+                    Return True
+                End Function,
+                Choose(f.SaveFileDialog1, file), Press("OK"))
+        f.新規作成データファイル登録ToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub 既存データファイルをAとBに読み込む()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        Assert.False(f.Panel1.Visible)
+        Assert.Equal(A, f.Label5.Text)
+        Assert.Equal({"2026/12/28  年末棚卸し", "2027/01/31  A社ホームページ改修", "2027/03/20  引越し準備", "2027/04/01  新人研修"},
+                     f.ListBox1.Items.Cast(Of String).Select(Function(s) Left(s, InStr(s, "   ") - 1)).ToArray())
+        Assert.Equal(2, f.ListBox2.Items.Count)
+        ' B's colours are stored alpha first like A's (LightYellow row colour of the sample)
+        Assert.Equal(Color.FromArgb(255, 255, 255, 224), Field("BPJkogoBackcolor1"))
+        Assert.Equal(Field("APJkogoBackcolor1"), Field("BPJkogoBackcolor1"))
+    End Sub
+
+    <Fact>
+    Public Sub プロジェクトの作業を見る()
+        LoadInto(f.Button1, A)
+        f.ListBox1.SetSelected(1, True)
+        Run("ListBox1_MouseUp", f.ListBox1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal({"2026/12/15  要件ヒアリング", "2027/01/10  デザイン案提出", "2027/01/25  公開作業"},
+                     f.ListBox3.Items.Cast(Of String).Select(Function(s) Trim(Left(s, Len(s) - 4))).ToArray())
+        Assert.True(f.Button4.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub プロジェクトと作業を新規一覧に移す()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        ' one project from list A
+        f.ListBox1.SetSelected(1, True)
+        Run("ListBox1_MouseUp", f.ListBox1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        SetField("sourcelist", "List1")
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(3, f.DataGridView1.Rows.Count)
+        Assert.Equal({"2027/01/31", "A社ホームページ改修", "2026/12/15", "要件ヒアリング", "顧客", "C:\Work\A社\要件メモ.txt,https://www.example.com/",
+                      "担当：佐藤　連絡先 03-0000-0000", "2026/12/14済", "False", Nothing}, Row(0))
+        Assert.Equal(3, f.ListBox1.Items.Count)
+        ' one task from list B
+        f.ListBox2.SetSelected(1, True)
+        Run("ListBox2_MouseUp", f.ListBox2, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        f.ListBox4.SetSelected(1, True)
+        Run("ListBox4_MouseUp", f.ListBox4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal({"2027/05/10", "展示会出展", "2027/05/01", "パンフレット印刷", "営業", Nothing, "500部", Nothing, "False", Nothing}, Row(3))
+        Assert.Equal(1, f.ListBox4.Items.Count)
+        Assert.Equal("データ数 = 4", f.Label11.Text)
+        Assert.True(f.新規作成データファイル登録ToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub 行の追加挿入削除()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        Assert.Equal(11, f.DataGridView1.Rows.Count)
+        ' row commands work in row mode only (Label8 switches the mode)
+        SelectCells(1, 2, 0)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Insert))
+        Assert.Equal(11, f.DataGridView1.Rows.Count)
+        Run("Label8_Click", f.Label8, EventArgs.Empty)
+        Assert.Equal("行選択モード", f.Label8.Text)
+        Assert.True(f.ContextMenuStrip1.Items(0).Enabled)
+        Assert.False(f.ContextMenuStrip1.Items(4).Enabled)
+        f.DataGridView1.CurrentCell = f.DataGridView1(0, 2)
+        f.DataGridView1.Rows(1).Selected = True
+        ' Insert adds as many rows as are selected, above the current row
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Insert))
+        Assert.Equal(13, f.DataGridView1.Rows.Count)
+        Assert.Equal("在庫リスト作成", f.DataGridView1("作業内容", 1).Value)
+        Assert.Null(f.DataGridView1("作業内容", 2).Value)
+        ' Shift+Insert inserts one row
+        f.DataGridView1.CurrentCell = f.DataGridView1(0, 4)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Insert Or Keys.Shift))
+        Assert.Equal(14, f.DataGridView1.Rows.Count)
+        Assert.Null(f.DataGridView1("作業内容", 4).Value)
+        ' Shift+Delete removes the selected rows
+        f.DataGridView1.ClearSelection()
+        For r = 2 To 4
+            f.DataGridView1.Rows(r).Selected = True
+        Next
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Delete Or Keys.Shift))
+        Assert.Equal(11, f.DataGridView1.Rows.Count)
+        Assert.Equal({"在庫リスト作成", "棚卸し担当の割当"}, {f.DataGridView1("作業内容", 1).Value, f.DataGridView1("作業内容", 2).Value})
+    End Sub
+
+    <Fact>
+    Public Sub 範囲のコピー移動貼付()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        Dim r0 = Row(0), r1 = Row(1)
+        SelectCells(0, 1, 3)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.C Or Keys.Control))
+        Assert.Equal(Join(r0, vbTab) & vbCrLf & Join(r1, vbTab), Clipboard.GetText())
+        ' paste from column 0 of the current row, adding the rows needed
+        SelectCells(10, 10, 2)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.V Or Keys.Control))
+        Assert.Equal(12, f.DataGridView1.Rows.Count)
+        Assert.Equal(Join(r0, vbTab), Join(Row(10), vbTab))
+        Assert.Equal(Join(r1, vbTab), Join(Row(11), vbTab))
+        ' cut removes the rows and keeps them on the clipboard
+        Dim r2 = Row(2), r3 = Row(3)
+        SelectCells(2, 3, 0)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.X Or Keys.Control))
+        Assert.Equal(10, f.DataGridView1.Rows.Count)
+        Assert.Equal(Join(r2, vbTab) & vbCrLf & Join(r3, vbTab), Clipboard.GetText())
+        Assert.Equal("要件ヒアリング", f.DataGridView1("作業内容", 2).Value)
+    End Sub
+
+    <Fact>
+    Public Sub 範囲内の文字列を置換する()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        SelectCells(0, 3, 1)
+        f.Button8.PerformClick()
+        Assert.True(f.Panel2.Visible)
+        Assert.Equal({"年末棚卸し"}, f.ComboBox1.Items.Cast(Of String).ToArray())
+        f.ComboBox1.Text = "棚卸し"
+        f.ComboBox2.Text = "在庫確認"
+        f.Button5.PerformClick()
+        Assert.False(f.Panel2.Visible)
+        Assert.Equal("年末在庫確認", f.DataGridView1("プロジェクト名", 3).Value)
+        Assert.Equal("棚卸し担当の割当", f.DataGridView1("作業内容", 2).Value)
+        Assert.Equal("A社ホームページ改修", f.DataGridView1("プロジェクト名", 4).Value)
+    End Sub
+
+    ''' <summary>What 作成データ記録 writes, DataInputToA reads back field for field.</summary>
+    <Fact>
+    Public Sub 月ごとメモ付きでBの設定を引き継いで記録し読み直す()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        MoveAll()
+        ' per-project font colours of list B are written for each project by its own index
+        SetField("BPJFontArry3", New Object() {Nothing, Color.Red, Color.Blue})
+        Dim rows = Enumerable.Range(0, 15).Select(Function(r) Row(r)).ToArray()
+        Dim file = Path.Combine(dir, "新規.wp3p")
+        Save(file, "Yes", True)
+        Assert.True(IO.File.Exists(file))
+
+        ' read back into list A of a fresh editor
+        Using g As New WP3PJFileEdit
+            g.Show()
+            Dim get_ = Function(n As String) GetType(WP3PJFileEdit).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(g)
+            GetType(WP3PJFileEdit).GetField("AWP3DataPF", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(g, file)
+            GetType(WP3PJFileEdit).GetMethod("DataInputToA", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, Nothing)
+            Assert.Equal(15, get_("Azenwpdatasu"))
+            For r = 0 To 14
+                Dim k = r + 1
+                Assert.Equal(rows(r), {get_("Awp3Zissibi")(k), get_("Awp3Project")(k), get_("Awp3Sagyoyoteibi")(k), get_("Awp3Sagyo")(k), get_("Awp3group")(k),
+                                       get_("Awp3FileData")(k), get_("Awp3Bikoran")(k), get_("Awp3Syoribi")(k), CStr(get_("Awp3MarkOnOff")(k)), get_("AWP3DelKill")(k)})
+            Next
+            Assert.Equal({"社内", "顧客", "個人", "開発", "営業"}.OrderBy(Function(s) s), CType(get_("AgroupSyurui"), String()).Skip(1).OrderBy(Function(s) s))
+            ' B's settings, A's memos followed by B's
+            Assert.Equal(file, get_("BWP3DataPF"))
+            Assert.Equal("D:\BBackup", get_("AWP3dataBackUpFolder"))
+            Assert.Equal(3, get_("ATukigotomemolabelsu"))
+            Assert.Equal({"忘年会 18:00", "仕事始め", "節分の準備"}, CType(get_("ATukigotoMemoText"), String()).Skip(1))
+            Assert.Equal({2027, 2, 1}, {get_("ATukigotoMemoYear")(3), get_("ATukigotoMemoMonth")(3), get_("ATukigotoMemoDay")(3)})
+            Assert.Equal(Color.FromArgb(255, 165, 42, 42), get_("ATukigotoMemoFontColor"))
+            Assert.Equal(6, get_("APjsu"))
+            Assert.Equal({Color.Red, Color.Blue, Color.Black, Color.Black, Color.Black, Color.Black}.Select(Function(c) c.ToArgb()),
+                         CType(get_("APJFontArry3"), Object()).Skip(1).Select(Function(c) CType(c, Color).ToArgb()))
+            ' the fields after the memo block stay in place
+            Assert.Equal(3, get_("Aバックアップ頻度"))
+            For Each n In {"hyozisyu", "hyozitext", "hyoziyobi", "hyozibi", "hyoziyobinumber", "hyozituki"}
+                Assert.Equal(Field("B" & n)(1), get_("A" & n)(1))
+            Next
+            Assert.Equal(1, get_("A定型データ数"))
+            Assert.Equal(Field("B年定型データ数"), get_("A年定型データ数"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub 月ごとメモなしで記録し読み直す()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        MoveAll()
+        Dim file = Path.Combine(dir, "nomemo.wp3p")
+        Dim teikei = Field("Ahyozisyu")(1)
+        Save(file, "No", False)
+        ' the new file loads into list A again, memo count 0 and the later fields in place
+        LoadInto(f.Button1, file)
+        Assert.Equal(6, f.ListBox1.Items.Count)
+        Assert.Equal(0, Field("ATukigotomemolabelsu"))
+        Assert.True(String.IsNullOrEmpty(Field("AWP3dataBackUpFolder")))
+        Assert.Equal(3, Field("Aバックアップ頻度"))
+        Assert.Equal(teikei, Field("Ahyozisyu")(1))
+    End Sub
+
+    <Fact>
+    Public Sub 記録をやめるとファイルは作られない()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        MoveAll()
+        Answers(Press("Yes"), Function()
+                                  If Not f.Panel3.Visible Then Return False
+                                  f.Cancel_Button.PerformClick()
+                                  Return True
+                              End Function)
+        f.新規作成データファイル登録ToolStripMenuItem.PerformClick()
+        Assert.False(f.Panel3.Visible)
+        Assert.Null(Field("TmpCurrentDataPF"))
+        Assert.False(Field("NwpKirokuzumi"))
+    End Sub
+
+    ''' <summary>Go WorkCheck closes the editor; the settings key keeps the window and the saved file for the next start.</summary>
+    <Fact>
+    Public Sub GoWorkCheckで記録したファイルと画面位置を残す()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        MoveAll()
+        Dim file = Path.Combine(dir, "saved.wp3p")
+        Save(file, "No", True)
+        f.Width = 900
+        f.Height = 650
+        f.GoWorkCheckToolStripMenuItem.PerformClick()
+        Using key = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
+            Assert.Equal(file, key.GetValue("FEditSavedFile"))
+        End Using
+        Using g As New WP3PJFileEdit
+            g.Show()
+            Assert.Equal(900, g.Width)
+            Assert.Equal(650, g.Height)
+            g.Close()
+        End Using
+        Using key = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
+            Assert.Equal("", key.GetValue("FEditSavedFile"))
+        End Using
+    End Sub
+
+End Class
