@@ -285,7 +285,9 @@ Public Class WP3PJFileEditTests
                 Assert.Equal(Field("B" & n)(1), get_("A" & n)(1))
             Next
             Assert.Equal(1, get_("A定型データ数"))
-            Assert.Equal(Field("B年定型データ数"), get_("A年定型データ数"))
+            ' the template block in the layout WorkPlan3 writes and reads (its sample's yearly entry)
+            Assert.Equal(1, get_("A年定型データ数"))
+            Assert.Equal("創立記念日", get_("A年表示テキスト")(1))
         End Using
     End Sub
 
