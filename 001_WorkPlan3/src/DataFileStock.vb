@@ -771,7 +771,8 @@ L0:
         Else
             'データストック配列の準備
             ' 削除するグループ以降の表示番号移動処理
-            For Groupsuj = ToolStripComboBox1.SelectedIndex + 1 To ToolStripComboBox1.Items.Count
+            For Groupsuj = ToolStripComboBox1.SelectedIndex + 1 To ToolStripComboBox1.Items.Count - 1
+                GroupgotoDatasu(Groupsuj) = GroupgotoDatasu(Groupsuj + 1)
                 For DatasuX = 1 To GroupgotoDatasu(Groupsuj)
                     DFSDataTitle(Groupsuj, DatasuX) = DFSDataTitle(Groupsuj + 1, DatasuX)
                     DFSDataFullPathData(Groupsuj, DatasuX) = DFSDataFullPathData(Groupsuj + 1, DatasuX)
@@ -1039,7 +1040,7 @@ L1:
         End If
         If ListBox2.SelectedIndex = 0 Then  ' 全グループが選択されている場合
             If InStr(ComboBox1.Text, "継続検索") = 0 Then
-                For i = 1 To Groupsu
+                For i = 1 To DataFileStockerGroupsu
                     For j = 1 To GroupgotoDatasu(i)
                         If RadioButton1.Checked Then
                             iti = InStr(DFSDataTitle(i, j), ComboBox1.Text)
@@ -1083,7 +1084,7 @@ L1:
                             End If
                         End If
                     Next
-                    If i >= Groupsu Then Exit Do
+                    If i >= DataFileStockerGroupsu Then Exit Do
                     i += 1
                     JNext = 1
                 Loop

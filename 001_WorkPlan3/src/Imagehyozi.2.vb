@@ -352,9 +352,9 @@ L0:
             Button5.Visible = False
         End If
 
+        ' B1 stays undisposed while PictureBox2 holds it (under Mono a PictureBox checks its image
+        ' whenever its window is made).
         PictureBox2.Image = B1
-
-        B1.Dispose()
 
     End Sub
 

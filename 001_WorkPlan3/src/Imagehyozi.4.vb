@@ -302,8 +302,8 @@ Partial Public Class Imagehyozi
 
     Private Sub DataGridView1_CurrentCellChanged(sender As Object, e As EventArgs) Handles DataGridView1.CurrentCellChanged
         ' Only in registration mode does moving the current cell hide the preview and reload it
-        ' through Dgvclick.
-        If RadioButton2.Checked Then
+        ' through Dgvclick. A grid being cleared by 一覧表示 has no current row.
+        If RadioButton2.Checked AndAlso DataGridView1.CurrentRow IsNot Nothing Then
             PictureBox1.Visible = False
             Dgvclick()                              '20231013追加
         End If
@@ -502,6 +502,9 @@ Partial Public Class Imagehyozi
     Private Sub RadioButton2_Click(sender As Object, e As EventArgs) Handles RadioButton2.Click
         ' The registered pictures of the current project are shown where the folder's thumbnails were.
         Picturethumbnail配列の削除()
+        Label7.Visible = False
+        Button12.Visible = False
+        Button13.Visible = False
         Dgvclick()
     End Sub
 

@@ -94,8 +94,9 @@ Partial Public Class PerProjectCheck
         Else
             Button2.Visible = False
         End If
+        ' The bitmap stays undisposed while PictureBox2 holds it (under Mono a PictureBox checks its
+        ' image whenever its window is made).
         PictureBox2.Image = bmp1
-        bmp1.Dispose()
     End Sub
     Private Sub EntryPicture1配列の作成()
         ' The array has 11 elements, 0 to 10. The loop fills slots from StartImgNumber1 to 10
@@ -574,6 +575,7 @@ L0:
         fromform = "PerProjectCheck"
         Imagehyozi.ShowDialog()
         PJ一覧()
+        作業内容とEntryPicture1の表示()
         Me.Show()
         Me.Cursor = Cursors.Default
     End Sub

@@ -240,7 +240,7 @@ Partial Public Class PerProjectCheck
         Me.DataGridView1.RowHeadersVisible = False
         Me.DataGridView1.RowTemplate.Height = 21
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView1.Size = New System.Drawing.Size(330, 447)
+        Me.DataGridView1.Size = New System.Drawing.Size(330, 430)
         Me.DataGridView1.TabIndex = 11
         Me.PJNo.HeaderText = "No"
         Me.PJNo.Name = "PJNo"
@@ -414,7 +414,7 @@ Partial Public Class PerProjectCheck
         '
         Me.Label9.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(10, 562)
+        Me.Label9.Location = New System.Drawing.Point(10, 543)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(170, 12)
         Me.Label9.TabIndex = 19
@@ -424,7 +424,7 @@ Partial Public Class PerProjectCheck
         '
         Me.Label11.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(262, 562)
+        Me.Label11.Location = New System.Drawing.Point(290, 543)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(11, 12)
         Me.Label11.TabIndex = 20
@@ -433,7 +433,7 @@ Partial Public Class PerProjectCheck
         'Button3 (前の画像)
         '
         Me.Button3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Button3.Location = New System.Drawing.Point(6, 590)
+        Me.Button3.Location = New System.Drawing.Point(6, 570)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(30, 40)
         Me.Button3.TabIndex = 21
@@ -444,7 +444,7 @@ Partial Public Class PerProjectCheck
         'Button2 (次の画像)
         '
         Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.Location = New System.Drawing.Point(950, 590)
+        Me.Button2.Location = New System.Drawing.Point(950, 570)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(30, 40)
         Me.Button2.TabIndex = 22
@@ -455,7 +455,7 @@ Partial Public Class PerProjectCheck
         'PictureBox2 (サムネイル欄)
         '
         Me.PictureBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.PictureBox2.Location = New System.Drawing.Point(40, 578)
+        Me.PictureBox2.Location = New System.Drawing.Point(40, 559)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(900, 64)
         Me.PictureBox2.TabIndex = 23

@@ -22,6 +22,7 @@ Public Class WP3Input
         Dim IHeight As Integer
         Dim IKeyLeft As Integer
         Dim IKeyTop As Integer
+        JoinCloseUp(DateTimePicker1)
         On Error GoTo L0
         regKey = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
         IWidth = CInt(regKey.GetValue("入力画面Width"))

@@ -498,6 +498,8 @@ L0:         PictureBox1.Image = My.Resources._01_08
     End Sub
 
     Private Sub ListView3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView3.MouseDown
+        ' Mono raises MouseDown before the list selects the item under the pointer.
+        If ListView3.GetItemAt(e.X, e.Y) IsNot Nothing Then ListView3.GetItemAt(e.X, e.Y).Selected = True
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' Shift+left-click adds the file straight to the launch list; a plain left press
             ' starts a drag that carries the full path as text.

@@ -113,7 +113,8 @@ Partial Public Class WP3各種設定
             WP3bas.WP3DataPF = WP3bas.PrimaryWp3dataPF
             ' The counter is reset to 0 before the reload.
             WP3bas.各種設定起動回数 = 0
-            WorkCheck.各種設定とデータの読み込み()
+            ' On a first start there is no previous file to read back.
+            If WP3bas.WP3DataPF <> Nothing Then WorkCheck.各種設定とデータの読み込み()
             WP3bas.NewWP3DataPF = False
         End If
         WP3bas.WP3DFChanged = False

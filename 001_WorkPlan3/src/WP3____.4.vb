@@ -275,7 +275,9 @@ Partial Public Class WP3各種設定
         設定データチェーン = 設定データチェーン & CheckBox2.Checked.ToString
         設定データチェーン = 設定データチェーン & Label21.BackColor.ToString
         設定データチェーン = 設定データチェーン & Label29.BackColor.ToString
-        設定データチェーン = 設定データチェーン & UseAppPathandExeFileName
+        ' The applications as the list holds them now; UseAppPathandExeFileName is rebuilt from the
+        ' list only after this comparison (AppとDataFileの設定).
+        設定データチェーン = 設定データチェーン & Join(ListBox1.Items.Cast(Of String).ToArray(), ",")
         設定データチェーン = 設定データチェーン & CheckBox8.Checked.ToString & CheckBox9.Checked.ToString
         設定データチェーン = 設定データチェーン & NumericUpDown5.Value.ToString
         設定データチェーン = 設定データチェーン & RadioButton6.Created.ToString & RadioButton19.Created.ToString
@@ -691,7 +693,7 @@ L0:
             If NewWP3DataPF = True Then System.IO.File.Delete(WP3DataPF)
             WP3DataPF = PrimaryWp3dataPF
             NewWP3DataPF = False
-            WorkCheck.各種設定とデータの読み込み()
+            If WP3DataPF <> Nothing Then WorkCheck.各種設定とデータの読み込み()
             各種設定表示()
             WP3DFChanged = False
         End If

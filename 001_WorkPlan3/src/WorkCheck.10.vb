@@ -132,6 +132,7 @@ errorProcess:
         RegKey = RegKey.CreateSubKey(RegistryKeyName())
         ' SetValue rejects Nothing, so an unset image file is saved as the text 指定なし.
         If WP3StartImageFile = Nothing Then WP3StartImageFile = "指定なし"
+        If WP3dataBackUpFolder = Nothing Then WP3dataBackUpFolder = ""
         RegKey.SetValue("StartImage", WP3StartImageFile)
         RegKey.SetValue("WP3ProjectData", WP3DataPF)
         RegKey.SetValue("WP3MemotyoFile", WP3MemoDataFile)
@@ -406,7 +407,6 @@ err_:
         Dim OutBackupMemoFile As String
         OutBackupMemoFile = WP3dataBackUpFolder & "\" & WP3MemoDataFileName & ".bak"
         My.Computer.FileSystem.CopyFile(WP3MemoDataFile, OutBackupMemoFile, True)
-        On Error GoTo 0
         'Data File登録データのバックアップ
         Dim tmpWP3DataStockFolder As String = Strings.Left(My.Computer.FileSystem.GetName(WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3DataPF), ".") - 1) & "FileDataStock"
         Dim OutBackupDataStockFolder As String = WP3dataBackUpFolder & "\" & tmpWP3DataStockFolder & ".bak"
@@ -415,6 +415,7 @@ err_:
 
     Private Sub セルデータ編集ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles セルデータ編集ToolStripMenuItem.Click
         Dim Curcel As Integer = DataGridView1.CurrentCell.ColumnIndex
+        CurrentColumn = Curcel
         セル直接編集(Curcel)
     End Sub
 

@@ -135,7 +135,7 @@ Partial Public Class WorkCheck
             End If
         Next
 
-        プロジェクト種類()
+        追加削除データを処理し仕分けする()
         表示対象年データ抽出()
         DataGridView1.Rows.Clear()
         プロジェクト順表示()

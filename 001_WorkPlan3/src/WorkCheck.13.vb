@@ -100,8 +100,9 @@ Partial Public Class WorkCheck
                 ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
             ElseIf e.KeyCode = Keys.Up Then '上矢印キーを定義
                 If ListBox1.SelectedIndex < 1 Then Exit Sub
-                ListBox1.Items.Insert(ListBox1.SelectedIndex - 1, ListItemBuffer)
-                ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
+                Dim UpIndex As Integer = ListBox1.SelectedIndex
+                ListBox1.Items.Insert(UpIndex - 1, ListItemBuffer)
+                ListBox1.Items.RemoveAt(UpIndex + 1)
             End If
             作業ファイル更新()
             Button19.Visible = False

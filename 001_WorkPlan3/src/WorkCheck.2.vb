@@ -14,6 +14,7 @@ Partial Public Class WorkCheck
   End Sub
   Private Sub WorkCheck3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     AddHandler Application.ApplicationExit, AddressOf Application_ApplicationExit
+    JoinCloseUp(DateTimePicker1)
     Me.Hide()
     RegistryAppointFileCall()
     If WP3DataPF = Nothing Then
@@ -50,6 +51,13 @@ Partial Public Class WorkCheck
 
     OpenFirstScreen()
     If PerProjectFirstLoad = False And FirstLoadScreen > 0 Then FirstLoadScreenSerect()
+  End Sub
+  ''' <summary>
+  ''' Mono re-enables this window when a modal dialog or message box closes, but does not activate
+  ''' it as Windows does, so the redraw below is run here then.
+  ''' </summary>
+  Private Sub WorkCheck_EnabledChanged(sender As Object, e As EventArgs) Handles Me.EnabledChanged
+    If Enabled AndAlso Visible Then WorkCheck_Activated(sender, e)
   End Sub
   Private Sub WorkCheck_Activated(sender As Object, e As EventArgs) Handles Me.Activated
     DateTimePicker1.Value = Today

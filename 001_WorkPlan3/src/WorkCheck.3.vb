@@ -236,7 +236,7 @@ Partial Class WorkCheck
                 .Columns(1).Width = 0.49 * DataGridView1.Width
                 .Columns(2).Width = 0.13 * DataGridView1.Width
                 .Columns(3).Width = 0.28 * DataGridView1.Width
-                .Columns(4).Width = 0
+                .Columns(4).Width = .Columns(4).MinimumWidth
                 .Columns(4).Visible = False
                 .Columns(5).Visible = False
             End With
@@ -433,7 +433,7 @@ Partial Class WorkCheck
                 DataGridView1(2, rowsu).Value = wp3Sagyoyoteibi(配列)
                 DataGridView1(3, rowsu).Value = wp3Sagyo(配列)
                 DataGridView1(4, rowsu).Value = wp3Syoribi(配列)
-                DataGridView1.Item("dataserialnumber", rowsu).Value = WP3TmpDataSelialNumber(配列)
+                DataGridView1.Item("dataserialnumber", rowsu).Value = 配列
                 DataGridView1.Item("PJIndex", rowsu).Value = PjsyuruiIndex(配列)
                 rowsu += 1
                 前行の予定日 = wp3Zissibi(配列)

@@ -160,7 +160,7 @@ Partial Public Class WorkCheck
 
         Dim BakFileName1 As String
 
-        ' A missing or locked memo file must not stop the backup, so errors in the next three
+        ' A missing or locked memo or stock file must not stop the backup, so errors in the next
         ' lines are skipped. BakFileName1 still holds the path that was tried, and the message
         ' below shows it either way.
         On Error Resume Next
@@ -169,12 +169,12 @@ Partial Public Class WorkCheck
         BakFileName1 = WP3dataBackUpFolder & "\" & BakFileName1 & ".bak"
         My.Computer.FileSystem.CopyFile(WP3MemoDataFile, BakFileName1, True)
 
-        On Error GoTo 0
-
-        Dim bakFileName2 As String = My.Computer.FileSystem.GetName(WP3DataPF)
+        Dim bakFileName2 As String = Strings.Left(My.Computer.FileSystem.GetName(WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3DataPF), ".") - 1) & "FileDataStock"
         Dim BakFileName23 As String = WP3dataBackUpFolder & "\" & bakFileName2 & ".bak"
 
         My.Computer.FileSystem.CopyFile(Application.StartupPath & "\" & bakFileName2, BakFileName23, True)
+
+        On Error GoTo 0
 
         If My.Computer.FileSystem.DirectoryExists(Wp3ImgFolder) Then
 

@@ -277,11 +277,9 @@ Partial Public Class WorkCheck
 
         FilePut(1, WP3bas.Groupsu)
         Dim G1 As String
-        ' With no groups, a fixed entry is written in place of the list. Otherwise list items 1 to
-        ' Groupsu are written, and item 0 is not.
+        ' With no groups nothing is written here, as the reader then reads no name. Otherwise
+        ' list items 1 to Groupsu are written, and item 0 is not.
         If WP3bas.Groupsu = 0 Then
-            FilePut(1, 0)
-            FilePut(1, "All Group")
         Else
             Dim Grp As Integer
             For Grp = 1 To WP3bas.Groupsu
@@ -292,9 +290,8 @@ Partial Public Class WorkCheck
             Next
         End If
 
-        ' One width per group, or a single 0 when there are no groups.
+        ' One width per group, none when there are no groups.
         If WP3bas.Groupsu = 0 Then
-            FilePut(1, 0)
         Else
             Dim Grp As Integer
             For Grp = 1 To WP3bas.Groupsu

@@ -31,7 +31,7 @@ Public Class Wp3QuickInput
     End Sub
 
     Private Sub QuickDataInput_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-
+        JoinCloseUp(DateTimePicker1)
         コンボ１へのグループItemの追加()
         コンボ2へのプロジェクト名の追加()
         ' Cleared on load. Button1 sets it to the mode text for quick input and copy, Button2 sets

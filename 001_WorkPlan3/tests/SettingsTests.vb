@@ -83,7 +83,6 @@ Public Class SettingsTests
     ''' <summary>J38: OK with changes puts them in force and records the paths in the registry.</summary>
     <Fact>
     Public Sub OKで設定を反映する()
-        Dim col As Boolean = ColWidthAutoAdjust
         F.NumericUpDown1.Value = 3
         F.CheckBox8.Checked = True
         F.RadioButton10.Checked = True
@@ -94,14 +93,36 @@ Public Class SettingsTests
         Assert.True(年間複数行表示)
         Assert.Equal("一覧", 表示形式)
         Assert.Equal("２週間表示", 一覧形式)
-        ' opening and closing the dialog leaves the column auto-fit and the grid colour as they were
-        Assert.Equal(col, ColWidthAutoAdjust)
-        Assert.Equal(F.Button10.ForeColor, WorkCheckGridColor)
-        Assert.Equal(Path.Combine(Dir, "planImage.dat"), WP3ImageDataPF)
+        Assert.Equal(Dir & "\planImage.dat", WP3ImageDataPF)
         Using k = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(RegistryKeyName())
             Assert.Equal(DataFile, k.GetValue("WP3ProjectData"))
         End Using
         Assert.True(Main.プロジェクト入力ToolStripMenuItem.Enabled)
+    End Sub
+
+    ''' <summary>Opening the dialog keeps the column auto-fit; OK keeps the grid colour shown on Button10.</summary>
+    <Fact>
+    Public Sub 開いても列幅自動調整と罫線の色は変わらない()
+        ColWidthAutoAdjust = True : WorkCheckGridColor = Color.Red
+        Using g As New WP3各種設定()
+            g.Show()
+            Assert.True(g.CheckBox11.Checked)
+            Assert.True(ColWidthAutoAdjust)
+            g.NumericUpDown2.Value = 4
+            g.Button1.PerformClick()
+        End Using
+        Assert.Equal(Color.Red.ToArgb(), WorkCheckGridColor.ToArgb())
+        Assert.Equal(4, Tomenato)
+    End Sub
+
+    ''' <summary>J38: a favourite application added to the list alone is a change, and OK takes it.</summary>
+    <Fact>
+    Public Sub よく使うアプリを追加する()
+        F.ListBox1.Items.Add("C:\Tools\calc.exe")
+        F.Button1.PerformClick()
+        Assert.True(設定データ変更有り)
+        Assert.Equal("C:\Windows\System32\notepad.exe,C:\Tools\calc.exe", UseAppPathandExeFileName)
+        Assert.EndsWith(",calc.exe", UseAppName)
     End Sub
 
     ''' <summary>J39: Enter on another existing data file reads it at once; OK keeps it.</summary>
@@ -139,6 +160,19 @@ Public Class SettingsTests
         Assert.Equal(11, zenwpdatasu)
         Assert.False(NewWP3DataPF)
         Assert.False(WP3DFChanged)
+    End Sub
+
+    ''' <summary>J39 on a first start (no primary file): Cancel after creating deletes it and reads nothing back.</summary>
+    <Fact>
+    Public Sub 初回起動で作ってキャンセルする()
+        PrimaryWp3dataPF = Nothing
+        F.TextBox1.Text = Path.Combine(Dir, "first.wp3p")
+        Answer(DialogResult.Yes)
+        Key("TextBox1_KeyDown", Keys.Enter)
+        Assert.True(File.Exists(Path.Combine(Dir, "first.wp3p")))
+        F.Button2.PerformClick()
+        Assert.False(File.Exists(Path.Combine(Dir, "first.wp3p")))
+        Assert.Null(WP3DataPF)
     End Sub
 
     ''' <summary>J39: No leaves the name typed and nothing made; Esc and Primaryに戻す put the primary paths back.</summary>
