@@ -575,7 +575,6 @@ L0:
         fromform = "PerProjectCheck"
         Imagehyozi.ShowDialog()
         PJ一覧()
-        作業内容とEntryPicture1の表示()
         Me.Show()
         Me.Cursor = Cursors.Default
     End Sub

@@ -60,11 +60,8 @@ Partial Public Class PerProjectCheck
             Me.Width = 1012
             Me.Height = 685
         End If
-        ' The thumbnails are made for the first page, whose first image is 1.
-        StartImgNumber1 = 1
         ReSizeSosa()
-        ' The tasks of the current project, also when its row was current before the grid was filled.
-        作業内容とEntryPicture1の表示()
+        StartImgNumber1 = 1
         Label11.Text = WP3bas.ImgPJgotoTorokusu(Me.SelectedPJIndex)
         Label8.Text = WP3bas.PjSyurui(WP3bas.CurrentPJindex) & "　　実施日:" & WP3bas.PjZissibi(WP3bas.CurrentPJindex)
         Me.Visible = True
@@ -147,6 +144,9 @@ Partial Public Class PerProjectCheck
         For i = 1 To UBound(WP3bas.HyoziMarkIndex)
             DataGridView1.Rows(WP3bas.HyoziMarkIndex(i) - 1).DefaultCellStyle.BackColor = Color.Yellow
         Next
+        ' The first row added became current before its cells were filled, so the tasks and images
+        ' of the current row are shown now.
+        作業内容とEntryPicture1の表示()
     End Sub
 
     Private Sub WorksInPJ()

@@ -217,6 +217,9 @@ Partial Public Class WorkCheck
             If Hyozimode <> 5 And RR > 0 Then
                 CurrentRowEntry()
             End If
+            ' Mono moves the current cell before this event (Windows after it), so the remarks and
+            ' files that CurrentCellChanged showed for the new row were just cleared.
+            備考欄とデータファイル表示()
 
         ElseIf RR = e.RowIndex + 1 Then
             ' The date column is 4 in every display mode except mode 2, where it is column 2.

@@ -351,7 +351,7 @@ Partial Public Class WorkCheck
 
         With Process1.StartInfo
             .UseShellExecute = True
-            .FileName = Application.StartupPath & "\" & "WP3DataFileEdit.exe"
+            .FileName = IO.Path.Combine(Application.StartupPath, "WP3DataFileEdit.exe")
             .WindowStyle = ProcessWindowStyle.Normal
         End With
 
@@ -612,7 +612,7 @@ Partial Public Class WorkCheck
             DataGridView1.Select()
             Process1.EnableRaisingEvents = False
 
-        ElseIf Process1.StartInfo.FileName = Application.StartupPath & "\" & "WP3DataFileEdit.exe" Then
+        ElseIf Process1.StartInfo.FileName = IO.Path.Combine(Application.StartupPath, "WP3DataFileEdit.exe") Then
 
             Dim WP3Key As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
 

@@ -340,7 +340,7 @@ Partial Public Class WorkCheck
         Dim No As Integer
         No = 0
         ' Compacts the memos. Only entries whose trimmed text is non-empty are kept, moved to the
-        ' front, and counted. Trim of Nothing gives "", so the three tests agree. For example,
+        ' front with their fonts, and counted. Trim of Nothing gives "", so the three tests agree. For example,
         ' texts "a", "", "b" leave 2 entries: "a", "b".
         For sc = 1 To WP3bas.Tukigotomemolabelsu
             If Trim(WP3bas.TukigotoMemoText(sc)) <> "" Or Trim(WP3bas.TukigotoMemoText(sc)) <> Nothing Or Trim(WP3bas.TukigotoMemoText(sc)) <> vbNullString Then
@@ -349,6 +349,10 @@ Partial Public Class WorkCheck
                 WP3bas.TukigotoMemoMonth(No) = WP3bas.TukigotoMemoMonth(sc)
                 WP3bas.TukigotoMemoDay(No) = WP3bas.TukigotoMemoDay(sc)
                 WP3bas.TukigotoMemoText(No) = WP3bas.TukigotoMemoText(sc)
+                WP3bas.TukigotoMemoTextFontName(No) = WP3bas.TukigotoMemoTextFontName(sc)
+                WP3bas.TukigotoMemoTextFontSize(No) = WP3bas.TukigotoMemoTextFontSize(sc)
+                WP3bas.TukigotoMemoTextFontStyle(No) = WP3bas.TukigotoMemoTextFontStyle(sc)
+                WP3bas.TukigotoMemoTextFontColor(No) = WP3bas.TukigotoMemoTextFontColor(sc)
             End If
         Next
         WP3bas.Tukigotomemolabelsu = No

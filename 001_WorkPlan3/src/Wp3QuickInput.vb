@@ -117,6 +117,8 @@ Public Class Wp3QuickInput
     Private Sub ComboBox1_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ComboBox1.KeyDown
 
         If e.KeyCode = Keys.Enter And ComboBox1.Text <> "" Then
+            ' A name not in the list is a new group, which 簡易データ入力 registers.
+            newgroup = ComboBox1.Items.IndexOf(ComboBox1.Text) = -1
             SendKeys.Send("{End}")       'Enterキー= > Endキー
         ElseIf e.KeyCode = Keys.Escape Then
             ComboBox1.Text = Nothing
@@ -348,18 +350,18 @@ L0:
         Dim rep As MsgBoxResult = MsgBoxResult.Ok         'MsgBox
         Dim Pjcomb2Idx As Integer = ComboBox2.Items.IndexOf(ComboBox2.Text)
 
-        ' Fields are checked in this order, and only the first empty one gets focus.
+        ' Fields are checked in this order; the first empty one gets focus and the form stays open.
         If TextBox1.Text = Nothing Then
             MsgBox("実施日を記入してください。")
-            TextBox1.Select()
+            TextBox1.Select() : Exit Sub
         ElseIf ComboBox1.Text = "" Then
-            ComboBox1.Select()
+            ComboBox1.Select() : Exit Sub
         ElseIf ComboBox2.Text = "" Then
-            ComboBox2.Select()
+            ComboBox2.Select() : Exit Sub
         ElseIf TextBox3.Text = "" Then
-            TextBox3.Select()
+            TextBox3.Select() : Exit Sub
         ElseIf TextBox2.Text = "" Then
-            TextBox2.Select()
+            TextBox2.Select() : Exit Sub
         ElseIf Not FromWorkCheck Then         '新規登録（簡易データ入力）の場合は、
             If Me.Text = "Quick Data Input" Then
                 簡易データ入力()
@@ -444,6 +446,7 @@ L0:
             Groupsu += 1
             ReDim Preserve groupSyurui(Groupsu)
             ReDim Preserve GroupsiteiTitlemei(Groupsu)
+            ReDim Preserve NenkanColwidth(Groupsu)      '保存時にグループ数分書き出す
             groupSyurui(Groupsu) = ComboBox1.Text
             GroupsiteiTitlemei(Groupsu) = "実施日"
             ComboBox1.Items.Add(ComboBox1.Text)
@@ -485,6 +488,8 @@ L0:
         If ComboBox1.Items.IndexOf(ComboBox1.Text) = -1 Then
             Groupsu += 1
             ReDim Preserve groupSyurui(Groupsu)
+            ReDim Preserve GroupsiteiTitlemei(Groupsu)
+            ReDim Preserve NenkanColwidth(Groupsu)      '保存時にグループ数分書き出す
             groupSyurui(Groupsu) = ComboBox1.Text
             WorkCheck.GroupSelectList.Items.Add(ComboBox1.Text)
         End If

@@ -26,6 +26,7 @@ Public Class MissingFormsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each t In Timers : t.Stop() : t.Dispose() : Next
         ' the dialogs' default instances are disposed here (setting one to Nothing disposes it)
         With Global.WorkPlan3.My.MyProject.Forms
             .Information = Nothing : .CopyToFolder = Nothing : .FileCopyMove = Nothing : .WpFileKensaku = Nothing
@@ -44,14 +45,18 @@ Public Class MissingFormsTests
         GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main, If(e, EventArgs.Empty)})
     End Sub
 
+    Private ReadOnly Timers As New List(Of Timer)
+    Private Unexpected As Integer   'modal windows that came after the expected ones (closed with Cancel)
+
     ''' <summary>
     ''' Answers the modal windows the code opens next, one step per window, newest first (a
     ''' message box is answered with a DialogResult, a dialog is driven by the step itself).
     ''' </summary>
-    Private Shared Sub Drive(ParamArray steps() As Action(Of Form))
+    Private Sub Drive(ParamArray steps() As Action(Of Form))
         Dim q As New Queue(Of Action(Of Form))(steps)
         Dim done As New List(Of Form)
         Dim t As New Timer With {.Interval = 150}
+        Timers.Add(t)
         AddHandler t.Tick, Sub()
                                Dim top As Form = Nothing
                                For Each fm As Form In Application.OpenForms
@@ -59,8 +64,8 @@ Public Class MissingFormsTests
                                Next
                                If top Is Nothing Then Exit Sub
                                done.Add(top)
+                               If q.Count = 0 Then Unexpected += 1 : top.DialogResult = DialogResult.Cancel : Exit Sub
                                Dim s As Action(Of Form) = q.Dequeue()
-                               If q.Count = 0 Then t.Stop()
                                top.BeginInvoke(Sub() s(top))
                            End Sub
         t.Start()
@@ -143,6 +148,7 @@ Public Class MissingFormsTests
               End Sub)
         Handler("InformationToolStripMenuItem_Click")
         Assert.Equal("WorkPlan3+Img ver." & Application.ProductVersion & " 制作：zenmenia", ver)
+        Assert.Equal(0, Unexpected)
     End Sub
 
     ''' <summary>J44 データファイルをフォルダに出力 → 全出力: the linked files of the rows are copied; URLs and missing files are left out.</summary>
@@ -171,6 +177,7 @@ Public Class MissingFormsTests
         Assert.Equal("a.txt", File.ReadAllText(Path.Combine(dest, "a.txt")))
         Assert.True(File.Exists(Path.Combine(dest, "b.txt")))
         Assert.Equal(2, Directory.GetFiles(dest).Length)
+        Assert.Equal(0, Unexpected)
     End Sub
 
     ''' <summary>J20 Alt on the link list: the selected files are moved and the links follow them.</summary>
@@ -195,6 +202,7 @@ Public Class MissingFormsTests
         Assert.Equal({na, "https://www.example.com/", nb}, Main.ListBox1.Items.Cast(Of String).ToArray())
         Assert.Equal(na & ",https://www.example.com/," & nb, wp3FileData(5))
         Assert.True(wp3datachange)
+        Assert.Equal(0, Unexpected)
     End Sub
 
     ''' <summary>J20 a link whose file is gone: ファイル検索 finds it by name and the link is replaced; Cancel leaves it.</summary>
@@ -226,6 +234,7 @@ Public Class MissingFormsTests
         Main.ListBox1.Items(0) = gone
         Main.関連プログラム起動(gone, "PJFile")
         Assert.Equal(gone, Main.ListBox1.Items(0))
+        Assert.Equal(0, Unexpected)
     End Sub
 
 End Class

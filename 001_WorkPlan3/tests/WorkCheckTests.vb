@@ -522,7 +522,7 @@ Public Class WorkCheckTests
         Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
     End Function
 
-    ''' <summary>J13: WP3Input registers a task to the chosen project; an empty field saves nothing; an unknown name is flagged.</summary>
+    ''' <summary>J13: WP3Input registers a task to the chosen project (date from the offset list); an empty field saves nothing; an unknown name is flagged.</summary>
     <Fact>
     Public Sub プロジェクト入力で作業を登録する()
         StartOnCopy()
@@ -535,7 +535,8 @@ Public Class WorkCheckTests
         f.TextBox2.Text = "住所変更届"
         RunOn(f, "Button1_Click", Nothing, EventArgs.Empty)
         Assert.Equal(11, zenwpdatasu)
-        f.TextBox3.Text = "2027/03/18"
+        f.ListBox2.SelectedIndex = 5 ' the offset list: 3 days before the target day
+        Assert.Equal("2027/03/17", f.TextBox3.Text)
         Using m As New MsgBoxes("No")
             RunOn(f, "Button1_Click", Nothing, EventArgs.Empty)
             Assert.StartsWith("登録完了しました", m.Texts.Single())
@@ -544,7 +545,7 @@ Public Class WorkCheckTests
         SaveAndReload()
         Assert.Equal(12, zenwpdatasu)
         Dim i = Array.IndexOf(wp3Sagyo, "住所変更届")
-        Assert.Equal({"個人", "2027/03/20", "引越し準備", "2027/03/18"}, {wp3group(i), wp3Zissibi(i), wp3Project(i), wp3Sagyoyoteibi(i)})
+        Assert.Equal({"個人", "2027/03/20", "引越し準備", "2027/03/17"}, {wp3group(i), wp3Zissibi(i), wp3Project(i), wp3Sagyoyoteibi(i)})
         f = Form(Of WP3Input)("WP3Input")
         f.Show()
         f.TextBox1.Text = "存在しないプロジェクト"
@@ -619,7 +620,7 @@ Public Class WorkCheckTests
     <Fact>
     Public Sub セルを直接編集する()
         StartOnCopy()
-        Run("DataGridView1_CellMouseDown", Nothing, New DataGridViewCellMouseEventArgs(3, 2, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+        Run("DataGridView1_CellMouseDown", Nothing, New DataGridViewCellMouseEventArgs(1, 2, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
         W.DataGridView1.CurrentCell = W.DataGridView1(3, 2)
         Click("セルデータ編集ToolStripMenuItem_Click")
         Assert.Equal("棚卸し実施", W.TextBox4.Text)
@@ -633,6 +634,29 @@ Public Class WorkCheckTests
         SaveAndReload()
         Assert.Equal("棚卸し本番", wp3Sagyo(4))
         Assert.Equal("年末棚卸し", wp3Project(1))
+    End Sub
+
+
+    ''' <summary>J20: a file dropped on TextBox2 is linked to the task; a dropped shortcut (.lnk) links its target.</summary>
+    <Fact>
+    Public Sub ファイルとショートカットをドロップする()
+        StartOnCopy()
+        W.DataGridView1.CurrentCell = W.DataGridView1(0, 2)
+        Dim target = Path.Combine(Dir, "手順書.txt")
+        File.WriteAllText(target, "x")
+        ' a shell link with only LinkInfo: LocalBasePath (system code page) and an empty suffix
+        Dim p = Text.Encoding.GetEncoding(932).GetBytes(target)
+        Dim link(&H4C + &H1C + p.Length + 1) As Byte
+        BitConverter.GetBytes(&H4C).CopyTo(link, 0) : BitConverter.GetBytes(2).CopyTo(link, &H14)
+        BitConverter.GetBytes(&H1C + p.Length + 2).CopyTo(link, &H4C) : BitConverter.GetBytes(&H1C).CopyTo(link, &H4C + 4)
+        BitConverter.GetBytes(1).CopyTo(link, &H4C + 8) : BitConverter.GetBytes(&H1C).CopyTo(link, &H4C + &H10)
+        BitConverter.GetBytes(&H1C + p.Length).CopyTo(link, &H4C + &H18) : p.CopyTo(link, &H4C + &H1C)
+        Dim lnk = Path.Combine(Dir, "手順書へのショートカット.lnk")
+        File.WriteAllBytes(lnk, link)
+        For Each f In {target, lnk}
+            Run("TextBox2_DragDrop", Nothing, New DragEventArgs(New DataObject(DataFormats.FileDrop, {f}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Next
+        Assert.Equal(target & "," & target, wp3FileData(4))
     End Sub
 
 End Class

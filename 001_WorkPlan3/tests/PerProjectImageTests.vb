@@ -1,0 +1,277 @@
+Imports System.Drawing.Imaging
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports WorkPlan3
+Imports WorkPlan3.WP3bas
+
+''' <summary>PerProjectCheck (J35) and Imagehyozi (J36) through their own handlers, on a copy of the shipped sample.</summary>
+<Collection("WorkCheck")>
+Public Class PerProjectImageTests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "wp3pp" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly OldDir As String = Environment.CurrentDirectory
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        ' Get縮小サイズ writes its trial copy into the current folder.
+        Environment.CurrentDirectory = Dir
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
+        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
+        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        PerProjectFirstLoad = False : 登録Imgデータの変更 = False : ImgPJgotoTorokusu = Nothing
+        Using New MsgBoxes("Yes")
+            W.Show()
+            Application.DoEvents()
+            Run(W, "WorkCheck_Activated", W, EventArgs.Empty)
+        End Using
+        ' From here on the data file is a copy in the test folder, with its image folder beside it.
+        WP3DataPF = Path.Combine(Dir, "plan.wp3p")
+        File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)
+        Wp3ImgFolder = Dir & "\planImgFolder"
+        WP3ImageDataPF = Dir & "\planImage.dat"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Global.WorkPlan3.My.MyProject.Forms.Imagehyozi = Nothing
+        Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck = Nothing
+        Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
+        登録Imgデータの変更 = False : ImgPJgotoTorokusu = Nothing : サムネイル表示段数 = 3
+        Environment.CurrentDirectory = OldDir
+        Directory.Delete(Dir, True)
+    End Sub
+
+    Private Shared ReadOnly Property W As WorkCheck
+        Get
+            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        End Get
+    End Property
+
+    Private Shared ReadOnly Property I As Imagehyozi
+        Get
+            Return Global.WorkPlan3.My.MyProject.Forms.Imagehyozi
+        End Get
+    End Property
+
+    ''' <summary>Calls a handler or routine of a form by name.</summary>
+    Private Shared Function Run(f As Form, name As String, ParamArray args() As Object) As Object
+        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    Private Shared Function Field(f As Form, name As String) As Object
+        Return f.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Private Shared Sub Picture(file As String, w As Integer, h As Integer)
+        Using b As New Bitmap(w, h)
+            Graphics.FromImage(b).Clear(Color.SteelBlue)
+            b.Save(file, ImageFormat.Png)
+        End Using
+    End Sub
+
+    ''' <summary>The image data of the sample's projects: pictures as {project, file name in the image folder, memo}.</summary>
+    Private Sub Registered(ParamArray pictures()() As Object)
+        ReDim ImgPJgotoTorokusu(PJsu) : ReDim ImgMarkCheck(PJsu) : ReDim ImgFolder(0)
+        Maxtorokusu = 2
+        ReDim Img登録DataName(PJsu, Maxtorokusu) : ReDim Img撮影日時(PJsu, Maxtorokusu) : ReDim ImgEntryMemo(PJsu, Maxtorokusu)
+        Directory.CreateDirectory(Path.Combine(Dir, "planImgFolder"))
+        For Each p In pictures
+            ImgPJgotoTorokusu(p(0)) += 1
+            Img登録DataName(p(0), ImgPJgotoTorokusu(p(0))) = p(1)
+            Img撮影日時(p(0), ImgPJgotoTorokusu(p(0))) = "2026/12/01 10:00:00"
+            ImgEntryMemo(p(0), ImgPJgotoTorokusu(p(0))) = p(2)
+            Picture(Path.Combine(Dir, "planImgFolder", p(1)), 64, 48)
+        Next
+    End Sub
+
+    ''' <summary>Opens the image screen from WorkCheck's menu (WorkCheck hides; Load lists the projects and the data folder).</summary>
+    Private Shared Function OpenImages(ParamArray answers() As String) As MsgBoxes
+        Dim m As New MsgBoxes(answers)
+        Run(W, "プロジェクト関連画像表示ToolStripMenuItem_Click", W, EventArgs.Empty)
+        Application.DoEvents()
+        Return m
+    End Function
+
+    Private Shared Function Thumbnails() As PictureBox()
+        Return Field(I, "Picturethumbnail")
+    End Function
+
+    ''' <summary>J35: the per-project screen from the menu PJごとWorkCheck: projects, tasks, remarks, links, image, mark key.</summary>
+    <Fact>
+    Public Sub PJごとの画面で作業と登録画像を見る()
+        Registered({EntryPJIndex(2), "Wp3S-a.png", "ホームページ"})
+        W.Wp3ImageDataPF書込()
+        ImgPJgotoTorokusu = Nothing
+        Run(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
+        Dim P As PerProjectCheck = Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck
+        Assert.Equal(4, P.DataGridView1.Rows.Count)
+        Assert.Equal(Dir & "\planImage.dat", WP3ImageDataPF)
+        P.DataGridView1.CurrentCell = P.DataGridView1(0, 1)
+        Assert.Equal("A社ホームページ改修", P.DataGridView1("Projects", 1).Value)
+        Assert.Equal({"要件ヒアリング", "デザイン案提出", "公開作業"}, P.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("作業内容").Value).ToArray())
+        Assert.Equal("担当：佐藤　連絡先 03-0000-0000", P.TextBox1.Text)
+        Assert.Equal({"C:\Work\A社\要件メモ.txt", "https://www.example.com/"}, P.ListBox1.Items.Cast(Of String).ToArray())
+        Assert.Equal("1", P.Label11.Text)
+        ' the registered picture read back from Image.dat, with its memo and real size
+        Run(P, "EntryPicture1_click", CType(Field(P, "EntryPicture1"), PictureBox())(0), EventArgs.Empty)
+        Assert.Equal("ホームページ", P.TextBox3.Text)
+        Assert.Equal("縮小モード： S", P.Label6.Text)
+        Assert.Equal("FileSize : " & Format(New FileInfo(Path.Combine(Dir, "planImgFolder", "Wp3S-a.png")).Length, "#,0") & " Byte", P.Label7.Text)
+        ' Shift+M marks the task as in WorkCheck
+        P.DataGridView2.CurrentCell = P.DataGridView2(0, 1)
+        Dim serial As Integer = P.DataGridView2("SerialNumber", 1).Value
+        Run(P, "DataGridView2_KeyDown", P.DataGridView2, New KeyEventArgs(Keys.M Or Keys.Shift))
+        Assert.True(wp3MarkOnOff(serial))
+        Assert.True(wp3datachange)
+    End Sub
+
+    ''' <summary>J36: a picture of the data folder registered to a project as a reduced (S) JPEG copy with a memo.</summary>
+    <Fact>
+    Public Sub 画像を縮小してプロジェクトに登録する()
+        For Each n In {"b.png", "a.png", "c.png"}
+            Picture(Path.Combine(Dir, n), 320, 240)
+        Next
+        Using m = OpenImages("OK")
+            ' no image data yet: the image folder is made with a message
+            Assert.StartsWith("プロジェクトデータファイルと同じ場所に", m.Texts.Single())
+        End Using
+        Assert.Equal(Replace(Dir, "/", "\"), I.TreeView1.SelectedNode.FullPath)
+        Assert.Equal("1 ～ 3     　総数:3", I.Label7.Text)
+        I.DataGridView1.CurrentCell = I.DataGridView1(0, 1)
+        Run(I, "Picturethumbnail_Click", Thumbnails()(0), EventArgs.Empty)
+        Assert.Equal("Wp3M-a.png", I.Label2.Text)
+        Assert.StartsWith("撮影日時：", I.Label1.Text)
+        I.RadioButton3.Checked = True
+        Run(I, "RadioButton3_Click", I.RadioButton3, EventArgs.Empty)
+        Assert.Equal("Wp3S-a.png", I.Label2.Text)
+        Dim shown As String = I.Label9.Text
+        I.TextBox1.Text = "外観"
+        Run(I, "Button1_Click", I.Button1, EventArgs.Empty)
+        Dim pj As Integer = EntryPJIndex(2)
+        Assert.Equal(1, ImgPJgotoTorokusu(pj))
+        Assert.Equal({"Wp3S-a.png", "外観"}, {Img登録DataName(pj, 1), ImgEntryMemo(pj, 1)})
+        Assert.True(登録Imgデータの変更)
+        Dim copy As New FileInfo(Path.Combine(Dir, "planImgFolder", "Wp3S-a.png"))
+        Assert.Equal("FileSize : " & Format(copy.Length, "#,0") & "Byte", shown)
+        Using img = Image.FromStream(copy.OpenRead())
+            Assert.Equal(ImageFormat.Jpeg.Guid, img.RawFormat.Guid)
+            Assert.Equal(I.PictureBox1.Size, img.Size)
+        End Using
+        Assert.Equal(1, I.DataGridView1("登録画数", 1).Value)
+        Assert.Equal(Color.Orange, Thumbnails()(0).BackColor)
+        Assert.Equal({"a.png"}, I.SagyoLst.Items.Cast(Of String).ToArray())
+    End Sub
+
+    ''' <summary>J36: the registered pictures of a project shown with memo and size, and one registration deleted.</summary>
+    <Fact>
+    Public Sub 登録画像を表示して削除する()
+        Registered({EntryPJIndex(1), "Wp3M-x.png", "一枚目"}, {EntryPJIndex(1), "Wp3L-y.png", "二枚目"})
+        OpenImages().Dispose()
+        I.RadioButton2.Checked = True
+        Run(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+        Dim entries = CType(Field(I, "EntryPicture1"), PictureBox())
+        Assert.True(entries(1).Visible)
+        Run(I, "EntryPicture1_click", entries(1), EventArgs.Empty)
+        Assert.Equal("画像削除", I.Button1.Text)
+        Assert.Equal("二枚目", I.TextBox1.Text)
+        Assert.Equal("FileSize : " & Format(New FileInfo(Path.Combine(Dir, "planImgFolder", "Wp3L-y.png")).Length, "#,0") & " Byte", I.Label9.Text)
+        Run(I, "Button1_Click", I.Button1, EventArgs.Empty)
+        Assert.Equal(1, ImgPJgotoTorokusu(EntryPJIndex(1)))
+        Assert.Equal("Wp3M-x.png", Img登録DataName(EntryPJIndex(1), 1))
+        Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
+    End Sub
+
+    ''' <summary>J36: 20 thumbnails a row; Button13 and Button12 page through a folder of 25.</summary>
+    <Fact>
+    Public Sub サムネイルをページ送りする()
+        Registered()
+        Directory.CreateDirectory(Path.Combine(Dir, "many"))
+        For n = 1 To 25
+            Picture(Path.Combine(Dir, "many", "p" & n.ToString("00") & ".png"), 8, 6)
+        Next
+        サムネイル表示段数 = 1
+        OpenImages().Dispose()
+        Run(I, "指定フォルダへの移行", Replace(Path.Combine(Dir, "many"), "/", "\"))
+        Assert.Equal("1 ～ 20     　総数:25", I.Label7.Text)
+        Assert.True(I.Button13.Visible)
+        Run(I, "Button13_Click", I.Button13, EventArgs.Empty)
+        Assert.Equal("21 ～ 25     　総数:25", I.Label7.Text)
+        Assert.Equal("p21.png", Thumbnails()(0).Name)
+        Assert.False(I.Button13.Visible)
+        Run(I, "Button12_Click", I.Button12, EventArgs.Empty)
+        Assert.Equal("1 ～ 20     　総数:25", I.Label7.Text)
+        Assert.False(I.Button12.Visible)
+    End Sub
+
+    ''' <summary>J36: recorded folders: none recorded; a recorded folder opened from the list; a vanished one dropped.</summary>
+    <Fact>
+    Public Sub 記録フォルダを開く()
+        Registered()
+        OpenImages().Dispose()
+        Using m As New MsgBoxes()
+            Run(I, "Button2_Click_1", I.Button2, EventArgs.Empty)
+            Application.DoEvents()
+            Assert.Equal("登録されたフォルダがありません！", m.Texts.Single())
+        End Using
+        Global.WorkPlan3.My.MyProject.Forms.Imagehyozi = Nothing
+        Directory.CreateDirectory(Path.Combine(Dir, "pics"))
+        Picture(Path.Combine(Dir, "pics", "z.png"), 8, 6)
+        ImgFolder = {Nothing, Replace(Path.Combine(Dir, "gone"), "/", "\"), Replace(Path.Combine(Dir, "pics"), "/", "\")}
+        OpenImages().Dispose()
+        Assert.Equal(2, I.ListBox2.Items.Count)
+        Dim gone As String = ImgFolder(1)
+        I.ListBox2.SelectedIndex = 0
+        Using m As New MsgBoxes()
+            Run(I, "ListBox2_DoubleClick", I.ListBox2, EventArgs.Empty)
+            Assert.StartsWith("検索フォルダ:「" & gone & "」が見つかりません", m.Texts.Single())
+        End Using
+        Assert.Equal(New String() {Nothing, Replace(Path.Combine(Dir, "pics"), "/", "\")}, ImgFolder)
+        I.ListBox2.SelectedIndex = 0
+        Run(I, "ListBox2_DoubleClick", I.ListBox2, EventArgs.Empty)
+        Assert.Equal({"z.png"}, I.ListBox1.Items.Cast(Of String).ToArray())
+    End Sub
+
+    ''' <summary>Image.dat: WorkCheck's writer, then PerProjectCheck's reader gives the same image data back.</summary>
+    <Fact>
+    Public Sub ImageDatを書いて読み戻す()
+        Registered({EntryPJIndex(1), "Wp3M-x.png", "メモ, 一"}, {EntryPJIndex(1), "Wp3N-y.png", ""}, {EntryPJIndex(3), "Wp3S-z.png", "三"})
+        ImgMarkCheck(EntryPJIndex(3)) = True
+        ImgFolder = {Nothing, "C:\写真", "D:\img"}
+        W.Wp3ImageDataPF書込()
+        ImgPJgotoTorokusu = Nothing : ImgFolder = Nothing : ImgEntryMemo = Nothing
+        PerProjectCheck.WP3ImageDataPF読込()
+        Assert.Equal({"C:\写真", "D:\img"}, {ImgFolder(1), ImgFolder(2)})
+        Assert.Equal(2, Maxtorokusu)
+        Assert.Equal({2, 1}, {ImgPJgotoTorokusu(EntryPJIndex(1)), ImgPJgotoTorokusu(EntryPJIndex(3))})
+        Assert.Equal({"Wp3M-x.png", "Wp3N-y.png", "Wp3S-z.png"}, {Img登録DataName(EntryPJIndex(1), 1), Img登録DataName(EntryPJIndex(1), 2), Img登録DataName(EntryPJIndex(3), 1)})
+        Assert.Equal({"メモ, 一", "", "三"}, {ImgEntryMemo(EntryPJIndex(1), 1), ImgEntryMemo(EntryPJIndex(1), 2), ImgEntryMemo(EntryPJIndex(3), 1)})
+        Assert.Equal("2026/12/01 10:00:00", Img撮影日時(EntryPJIndex(3), 1))
+        Assert.True(ImgMarkCheck(EntryPJIndex(3)))
+        Assert.Equal(PJsu, UBound(ImgPJgotoTorokusu))
+    End Sub
+
+    ''' <summary>The reader: no file means no images; image data not yet written is kept; a file for more projects stops at PJsu.</summary>
+    <Fact>
+    Public Sub ImageDatの読込の場合分け()
+        Registered({1, "Wp3M-x.png", "m"})
+        PerProjectCheck.WP3ImageDataPF読込()
+        Assert.Equal(0, ImgPJgotoTorokusu.Sum())
+        Registered({1, "Wp3M-x.png", "m"})
+        W.Wp3ImageDataPF書込()
+        ImgPJgotoTorokusu(1) = 0
+        登録Imgデータの変更 = True
+        PerProjectCheck.WP3ImageDataPF読込()
+        Assert.Equal(0, ImgPJgotoTorokusu(1))
+        登録Imgデータの変更 = False
+        Dim realPJsu As Integer = PJsu
+        PJsu = realPJsu - 1
+        Try
+            PerProjectCheck.WP3ImageDataPF読込()
+        Finally
+            PJsu = realPJsu
+        End Try
+        Assert.Equal(realPJsu - 1, UBound(ImgPJgotoTorokusu))
+        Assert.Equal(1, ImgPJgotoTorokusu(1))
+    End Sub
+End Class
