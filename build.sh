@@ -15,7 +15,7 @@ for t in 00?_*/tests/*.*proj; do
   name=$(basename "${t%.*}")
   dir=$(dirname "$t")/bin/Release
   rm -f "$dir/results.xml"
-  (cd "$dir" && xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe "$name.dll" -noshadow -parallel none -xml results.xml) || true
+  (cd "$dir" && timeout 1500 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe "$name.dll" -noshadow -parallel none -xml results.xml) || true
   if [ -f "$dir/results.xml" ]; then
     p=$(grep -o '<assembly [^>]*' "$dir/results.xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
     f=$(grep -o '<assembly [^>]*' "$dir/results.xml" | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*')

@@ -275,9 +275,9 @@ Partial Public Class Imagehyozi
                     EntryPicture1配列の削除()
                     EntryPicture1配列の作成()
                     EntryPicture1表示()
-                    ' Image.FromFile keeps SelectedImageFile1 open while the image is shown, and
-                    ' it must hold a path.
-                    PictureBox1.Image = Image.FromFile(SelectedImageFile1)
+                    ' The stream keeps SelectedImageFile1 open while the image is shown, and it
+                    ' must hold a path (a stream, since GDI+ under Mono does not take a "\" path).
+                    PictureBox1.Image = System.Drawing.Image.FromStream(New System.IO.FileStream(SelectedImageFile1, System.IO.FileMode.Open, System.IO.FileAccess.Read))
                     TreeView1.Visible = False
                     PictureBox1.Visible = True
                     GroupBox2.Visible = True
@@ -298,6 +298,8 @@ Partial Public Class Imagehyozi
                 Button13.Top = CheckBox3.Top + CheckBox3.Height
             End If
         End If
+        ' Shown again after the layout (hidden above while it changes).
+        Visible = True
     End Sub
 
     Private Sub DataGridView1_CurrentCellChanged(sender As Object, e As EventArgs) Handles DataGridView1.CurrentCellChanged

@@ -275,6 +275,7 @@ L3:         If ListBox1.Items.Count = 0 Then
             ReDim Preserve groupSyurui(Groupsu)                 'グループsyuruiは，複数形　Group"s"
             ReDim Preserve GroupsiteiTitlemei(Groupsu)
             ReDim Preserve NenkanColwidth(Groupsu)          '2017/11/06表示枠の初期幅を表示する
+            ReDim Preserve GListIndexSelected(Groupsu + 1)  'WorkCheckのグループ選択（0～Groupsu+1）
             NenkanColwidth(Groupsu) = 300
             groupSyurui(Groupsu) = ComboBox1.Text
             GroupsiteiTitlemei(Groupsu) = "実施日"     'グループ命名日を非表示にし，日付を自動表示する

@@ -447,6 +447,7 @@ L0:
             ReDim Preserve groupSyurui(Groupsu)
             ReDim Preserve GroupsiteiTitlemei(Groupsu)
             ReDim Preserve NenkanColwidth(Groupsu)      '保存時にグループ数分書き出す
+            ReDim Preserve GListIndexSelected(Groupsu + 1)  'WorkCheckのグループ選択（0～Groupsu+1）
             groupSyurui(Groupsu) = ComboBox1.Text
             GroupsiteiTitlemei(Groupsu) = "実施日"
             ComboBox1.Items.Add(ComboBox1.Text)
@@ -490,6 +491,7 @@ L0:
             ReDim Preserve groupSyurui(Groupsu)
             ReDim Preserve GroupsiteiTitlemei(Groupsu)
             ReDim Preserve NenkanColwidth(Groupsu)      '保存時にグループ数分書き出す
+            ReDim Preserve GListIndexSelected(Groupsu + 1)  'WorkCheckのグループ選択（0～Groupsu+1）
             groupSyurui(Groupsu) = ComboBox1.Text
             WorkCheck.GroupSelectList.Items.Add(ComboBox1.Text)
         End If

@@ -21,8 +21,10 @@ Public Class EditingTests
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
         WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
         wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        ' Shown as at a start (first-run question: Yes), so that the input forms' return to it
+        ' (WorkCheck.Show) finds it loaded.
         Using New MsgBoxes("Yes")
-            Run("WorkCheck3_Load", W, EventArgs.Empty)
+            W.Show()
         End Using
         WP3DataPF = Path.Combine(Dir, "plan.wp3p")
         File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)

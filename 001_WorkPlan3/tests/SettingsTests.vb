@@ -33,6 +33,7 @@ Public Class SettingsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If Answering IsNot Nothing Then Answering.Stop()
         F.Dispose()
         Directory.Delete(Dir, True)
     End Sub
@@ -51,14 +52,17 @@ Public Class SettingsTests
         Run(name, Nothing, New KeyEventArgs(k))
     End Sub
 
-    ''' <summary>Answers the next message box the code shows (Yes / No) from a timer inside its modal loop.</summary>
-    Private Shared Sub Answer(result As DialogResult)
+    Private Answering As Timer
+
+    ''' <summary>Answers the next message box the code shows (Yes / No / OK) from a timer inside its modal loop.</summary>
+    Private Sub Answer(result As DialogResult)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each fm As Form In Application.OpenForms
                                    If fm.Modal Then t.Stop() : fm.DialogResult = result : Exit Sub
                                Next
                            End Sub
+        Answering = t
         t.Start()
     End Sub
 
@@ -119,6 +123,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub よく使うアプリを追加する()
         F.ListBox1.Items.Add("C:\Tools\calc.exe")
+        Answer(DialogResult.OK) ' would close 「設定の変更はありません!」
         F.Button1.PerformClick()
         Assert.True(設定データ変更有り)
         Assert.Equal("C:\Windows\System32\notepad.exe,C:\Tools\calc.exe", UseAppPathandExeFileName)

@@ -488,14 +488,14 @@ Public Class WorkCheckTests
     Public Sub 本年データを次年度にコピーする()
         StartOnCopy()
         Dim thisYear = Enumerable.Range(0, Rows()).Select(Function(r) CInt(W.DataGridView1("dataserialnumber", r).Value)).Where(Function(i) CDate(wp3Zissibi(i)).Year = Today.Year).ToList()
-        Dim n = zenwpdatasu
+        Dim first = String.Join("|", wp3Project(thisYear(0)), wp3Sagyo(thisYear(0)), Today.Year + 1 & Mid(wp3Sagyoyoteibi(thisYear(0)), 5), wp3Bikoran(thisYear(0)))
+        Dim day = Today.Year + 1 & Mid(wp3Zissibi(thisYear(0)), 5), n = zenwpdatasu
         Click("本年データを丸ごとコピーして次年度に追加_Click")
         Assert.Equal(n + thisYear.Count, zenwpdatasu)
         SaveAndReload()
-        Dim copies = Enumerable.Range(1, zenwpdatasu).Where(Function(i) CDate(wp3Zissibi(i)).Year = Today.Year + 1 AndAlso wp3Project(i) = "年末棚卸し").ToList()
-        Assert.Equal(thisYear.Count, copies.Count)
+        Dim copies = Enumerable.Range(1, zenwpdatasu).Where(Function(i) wp3Zissibi(i) = day).ToList()
+        Assert.Contains(first, copies.Select(Function(i) String.Join("|", wp3Project(i), wp3Sagyo(i), wp3Sagyoyoteibi(i), wp3Bikoran(i))))
         Assert.All(copies, Sub(i) Assert.True(wp3Syoribi(i) = ""))
-        Assert.Contains((Today.Year + 1) & "/12/10", copies.Select(Function(i) wp3Sagyoyoteibi(i)))
     End Sub
 
     ''' <summary>J24: a task entered twice in one project is removed once.</summary>
@@ -657,6 +657,26 @@ Public Class WorkCheckTests
             Run("TextBox2_DragDrop", Nothing, New DragEventArgs(New DataObject(DataFormats.FileDrop, {f}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         Next
         Assert.Equal(target & "," & target, wp3FileData(4))
+    End Sub
+
+
+    ''' <summary>J23: the menu's No opens GroupBox4 for the years; Button20 then asks, and Yes makes the done date the new planned date.</summary>
+    <Fact>
+    Public Sub 指定年を選んで次年度にコピーする()
+        StartOnCopy()
+        Using m As New MsgBoxes("No")
+            Click("本年データを次年データにCopyして追加ToolStripMenuItem_Click")
+            Assert.StartsWith("指定年を （ " & Today.Year & "年）", m.Texts.Single())
+        End Using
+        Assert.True(W.GroupBox4.Visible)
+        W.NumericUpDown2.Value = 2026 : W.NumericUpDown3.Value = 2028
+        Using New MsgBoxes("Yes")
+            Click("Button20_Click")
+        End Using
+        SaveAndReload()
+        Dim copies = Enumerable.Range(1, zenwpdatasu).Where(Function(i) wp3Zissibi(i) = "2028/12/28").ToList()
+        Assert.Equal(3, copies.Count)
+        Assert.Equal({"2028/12/11", "2028/12/20", "2028/12/28"}, copies.Select(Function(i) wp3Sagyoyoteibi(i)).OrderBy(Function(s) s).ToArray())
     End Sub
 
 End Class
