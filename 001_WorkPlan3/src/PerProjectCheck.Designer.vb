@@ -70,6 +70,7 @@ Partial Public Class PerProjectCheck
         Me.実施日 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Projects = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.PJIndex = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Dim PJSerialNumber As New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridView2 = New System.Windows.Forms.DataGridView()
         Me.作業予定日 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.作業内容 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -232,7 +233,7 @@ Partial Public Class PerProjectCheck
         Me.DataGridView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.PJNo, Me.実施日, Me.Projects, Me.PJIndex})
+        Me.DataGridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.PJNo, Me.実施日, Me.Projects, Me.PJIndex, PJSerialNumber})
         Me.DataGridView1.EnableHeadersVisualStyles = False
         Me.DataGridView1.Location = New System.Drawing.Point(10, 108)
         Me.DataGridView1.Name = "DataGridView1"
@@ -258,6 +259,10 @@ Partial Public Class PerProjectCheck
         Me.PJIndex.Name = "PJIndex"
         Me.PJIndex.ReadOnly = True
         Me.PJIndex.Visible = False
+        PJSerialNumber.HeaderText = "SerialNumber"
+        PJSerialNumber.Name = "SerialNumber"
+        PJSerialNumber.ReadOnly = True
+        PJSerialNumber.Visible = False
         '
         'DataGridView2 (プロジェクトの作業)
         '

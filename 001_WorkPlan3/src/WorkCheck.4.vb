@@ -86,8 +86,9 @@ Partial Public Class WorkCheck
         For i As Integer = 1 To zenwpdatasu
             ' Only "Del" entries whose planned-work or executed date is at most BeforeNowYear*365
             ' days back are listed (2 gives 730); future dates always pass. Or evaluates both
-            ' DateValue calls, so each date text must parse.
-            If WP3DelKill(i) = "Del" And (DateDiff("d", DateValue(wp3Sagyoyoteibi(i)), Today) <= BeforeNowYear * 365 Or
+            ' DateValue calls, so each date text of a "Del" entry must parse; other entries, such
+            ' as copies whose date still carries the unfixed mark *, are not parsed.
+            If WP3DelKill(i) = "Del" AndAlso (DateDiff("d", DateValue(wp3Sagyoyoteibi(i)), Today) <= BeforeNowYear * 365 Or
                   DateDiff("d", DateValue(wp3Zissibi(i)), Today) <= BeforeNowYear * 365) Then
 
                 DataGridView1.Rows.Add(1)

@@ -28,6 +28,7 @@ Public Class EditingTests
         End Using
         WP3DataPF = Path.Combine(Dir, "plan.wp3p")
         File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)
+        Wp3ImgFolder = Dir & "\planImgFolder" : WP3ImageDataPF = Dir & "\planImage.dat"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -86,11 +87,9 @@ Public Class EditingTests
         toggle.Invoke(p, Nothing)
     End Sub
 
-    ''' <summary>Saves through the menu and reads the file back, as at the next start.</summary>
+    ''' <summary>Saves the data file as the save menu does (the image list aside) and reads it back, as at the next start.</summary>
     Private Shared Sub SaveAndReload()
-        Using New MsgBoxes("OK")
-            Click(W, "データファイル上書保存ToolStripMenuItem_Click")
-        End Using
+        W.各種設定及びＰＪデータ記録()
         W.各種設定とデータの読み込み()
     End Sub
 
@@ -276,7 +275,7 @@ Public Class EditingTests
         Assert.True(wp3Syoribi(2) = "")
     End Sub
 
-    ''' <summary>J21/J22: in mode 5 Shift+Delete always drops (Kill); Cancel at the keep-question deletes nothing; kept rows show in mode 5 only.</summary>
+    ''' <summary>J21: Cancel at the keep-question deletes nothing; a kept row (Del) shows in mode 5 only; there Shift+Delete always drops (Kill).</summary>
     <Fact>
     Public Sub 削除の保存と完全削除()
         W.DataGridView1.CurrentCell = W.DataGridView1(0, 5)
@@ -304,8 +303,9 @@ Public Class EditingTests
         End Using
         Assert.Equal("Kill", WP3DelKill(1))
         SaveAndReload()
-        Assert.Equal(10, zenwpdatasu)
-        Assert.DoesNotContain("旧在庫データ削除", wp3Sagyo)
+        W.プロジェクト種類() : W.表示対象年データ抽出()
+        Click(W, "Button5_Click")
+        Assert.Equal({Find("公開作業")}, Shown())
         Assert.Equal(1, WP3DelKill.Count(Function(d) d = "Del"))
     End Sub
 

@@ -182,6 +182,22 @@ Public Class PerProjectImageTests
         Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
     End Sub
 
+    ''' <summary>A registered picture whose file is gone: a message, and the project's count goes down.</summary>
+    <Fact>
+    Public Sub 登録画像のファイルが無い()
+        Registered({EntryPJIndex(1), "Wp3M-x.png", "m"})
+        File.Delete(Path.Combine(Dir, "planImgFolder", "Wp3M-x.png"))
+        OpenImages().Dispose()
+        I.RadioButton2.Checked = True
+        Using m As New MsgBoxes()
+            Run(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+            Assert.Equal("フォルダ" & Dir & "\planImgFolderに該当するファイルがありません", m.Texts.Single())
+        End Using
+        Assert.Equal(0, ImgPJgotoTorokusu(EntryPJIndex(1)))
+        Assert.Equal(0, I.DataGridView1("登録画数", 0).Value)
+        Assert.True(登録Imgデータの変更)
+    End Sub
+
     ''' <summary>J36: 20 thumbnails a row; Button13 and Button12 page through a folder of 25.</summary>
     <Fact>
     Public Sub サムネイルをページ送りする()
