@@ -27,6 +27,7 @@ Partial Public Class PerProjectCheck
         ' Kept hidden until the grid is filled and sized at the end of Load.
         Me.Visible = False
         Me.firstload = True
+        JoinCloseUp(DateTimePicker1)
         DateTimePicker1.MinDate = CDate(WP3bas.DataStartYear & "/01/01")
         ReadRegistry()
         GListIndexSelectedをGroupSelectListに表示()
@@ -71,6 +72,10 @@ Partial Public Class PerProjectCheck
         Me.BringToFront()
 
         WorkCheck.Hide()
+    End Sub
+    Private Sub PerProjectCheck_EnabledChanged(sender As Object, e As EventArgs) Handles Me.EnabledChanged
+        ' Mono activates no owner window when a dialog closes: the redraw runs when it is enabled again.
+        If Enabled AndAlso Visible Then PerProjectCheck_Activated(sender, e)
     End Sub
     Private Sub PerProjectCheck_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         ' Activated also fires right after Load, so its first run is skipped to avoid repeating

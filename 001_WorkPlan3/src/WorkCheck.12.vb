@@ -301,6 +301,7 @@ errrtn:
     End Sub
 
     Private Sub 画像整理(ByRef sakuzyofilesu)
+        If ImgPJgotoTorokusu Is Nothing Then PerProjectCheck.WP3ImageDataPF読込()
         Workinglist.Items.Clear()
 
         Workinglist.Sorted = True
@@ -365,6 +366,8 @@ err0:
             Write(3, ImgFolder(i))
         Next
 
+        ' Projects added since the image data was read have no registrations yet.
+        ReDim Preserve ImgMarkCheck(PJsu) : ReDim Preserve ImgPJgotoTorokusu(PJsu)
         For ii = 1 To PJsu
             Write(3, ImgMarkCheck(ii))
             Write(3, ImgPJgotoTorokusu(ii))
@@ -378,6 +381,7 @@ err0:
         FileClose(3)
         Exit Sub
 errtn:
+        FileClose(3)
     End Sub
 
     Private Sub StockDataFile書込()

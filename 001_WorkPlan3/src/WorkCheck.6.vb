@@ -444,7 +444,7 @@ Partial Public Class WorkCheck
         ' The image data is written only when ImgFolder is set, and errors from that write are
         ' skipped.
         On Error Resume Next
-        If ImgFolder.Length > 0 Then
+        If ImgFolder IsNot Nothing AndAlso ImgFolder.Length > 0 Then
             Wp3ImageDataPF書込()
         End If
         On Error GoTo 0

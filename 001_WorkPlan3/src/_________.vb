@@ -18,6 +18,7 @@ Public Class 定型データ設定編集
     ''' Fills both grids from the shared arrays.
     ''' </summary>
     Private Sub 定型データ設定編集_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        JoinCloseUp(DateTimePicker1)
         定型データ表示()
 
     End Sub
