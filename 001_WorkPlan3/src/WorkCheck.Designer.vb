@@ -1034,6 +1034,7 @@ Partial Class WorkCheck
         'ListBox1
         '
         Me.ListBox1.AllowDrop = True
+        Me.ListBox1.BackColor = System.Drawing.SystemColors.Window
         Me.ListBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.ListBox1.IntegralHeight = False
         Me.ListBox1.ItemHeight = 12

@@ -51,10 +51,12 @@ Public Class MissingFormsTests
     ''' <summary>
     ''' Answers the modal windows the code opens next, one step per window, newest first (a
     ''' message box is answered with a DialogResult, a dialog is driven by the step itself).
+    ''' A later Drive takes over from an earlier one.
     ''' </summary>
     Private Sub Drive(ParamArray steps() As Action(Of Form))
         Dim q As New Queue(Of Action(Of Form))(steps)
         Dim done As New List(Of Form)
+        For Each old In Timers : old.Stop() : Next
         Dim t As New Timer With {.Interval = 150}
         Timers.Add(t)
         AddHandler t.Tick, Sub()
