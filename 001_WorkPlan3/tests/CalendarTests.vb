@@ -346,4 +346,21 @@ Public Class CalendarTests
         Assert.False(HasMemoInk(page(False), r))
     End Sub
 
+    ''' <summary>A deleted (blank) memo is dropped at the save; the memos after it keep their own fonts.</summary>
+    <Fact>
+    Public Sub 削除したメモの後のメモは書体を保つ()
+        Dim n As Integer = Tukigotomemolabelsu
+        Assert.True(n >= 2)
+        TukigotoMemoTextFontName(n - 1) = "IPAGothic" : TukigotoMemoTextFontSize(n - 1) = 9
+        TukigotoMemoTextFontName(n) = "IPAPMincho" : TukigotoMemoTextFontSize(n) = 14
+        Dim last As String = TukigotoMemoText(n)
+        TukigotoMemoText(n - 1) = ""
+        Dim main As WorkCheck = Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        main.各種設定及びＰＪデータ記録()
+        main.各種設定とデータの読み込み()
+        Assert.Equal(n - 1, Tukigotomemolabelsu)
+        Assert.Equal(last, TukigotoMemoText(n - 1))
+        Assert.Equal("IPAPMincho", TukigotoMemoTextFontName(n - 1))
+        Assert.Equal(14, TukigotoMemoTextFontSize(n - 1))
+    End Sub
 End Class
