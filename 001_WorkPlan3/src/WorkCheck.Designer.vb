@@ -215,6 +215,7 @@ Partial Class WorkCheck
         'MenuStrip1
         '
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.画面選択ToolStripMenuItem, Me.Project検索JumpToolStripMenuItem, Me.データ編集マーク行ToolStripMenuItem, Me.よく使うAPPFileToolStripMenuItem, Me.ファイル検索ToolStripMenuItem, Me.PJごとWorkCheckToolStripMenuItem2, Me.メモ帳ToolStripMenuItem, Me.ResetToolStripMenuItem, Me.ヘルプToolStripMenuItem, Me.終了ToolStripMenuItem})
+        Me.MenuStrip1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1019, 24)
