@@ -227,17 +227,29 @@ L0:
             Clipboard.Clear()
 
             Dim tmpWritebuf As String = vbNullString
+            Dim tmpWritebuf2 As String = vbNullString
+
             For CRow = StartRow To EndRow
+
+                'フィールド数
                 Dim j As Integer
                 For j = 0 To DataGridView1.ColumnCount - 1
-                    tmpWritebuf = tmpWritebuf & DataGridView1.Item(j, CRow).Value
+
+                    ' Fields are joined with tabs and get no tab after the last column. Rows are
+                    ' joined with vbCrLf.
                     If j < DataGridView1.ColumnCount - 1 Then
-                        tmpWritebuf = tmpWritebuf & vbTab
+                        tmpWritebuf2 = tmpWritebuf2 & DataGridView1.Item(j, CRow).Value & vbTab
+                    Else
+                        tmpWritebuf2 = tmpWritebuf2 & DataGridView1.Item(j, CRow).Value
                     End If
                 Next
+
                 If CRow < EndRow Then
-                    tmpWritebuf = tmpWritebuf & vbCrLf
+                    tmpWritebuf2 = tmpWritebuf2 & vbCrLf
+                Else
+                    tmpWritebuf = tmpWritebuf2
                 End If
+
             Next
 
             'クリップボードにコピーする

@@ -90,37 +90,8 @@ err_Load:
 
     Private Sub 範囲移動_Click(sender As Object, e As EventArgs) Handles 範囲移動.Click
         If DataGridView1.SelectionMode = DataGridViewSelectionMode.CellSelect Then
-            'クリップボードをクリアする
-            Clipboard.Clear()
-
-            Dim tmpWritebuf As String = vbNullString
-            Dim tmpWritebuf2 As String = vbNullString
-
-            For CRow = StartRow To EndRow
-
-                'フィールド数
-                Dim j As Integer
-                For j = 0 To DataGridView1.ColumnCount - 1
-
-                    ' Fields are joined with tabs and get no tab after the last column. Rows are
-                    ' joined with vbCrLf.
-                    If j < DataGridView1.ColumnCount - 1 Then
-                        tmpWritebuf2 = tmpWritebuf2 & DataGridView1.Item(j, CRow).Value & vbTab
-                    Else
-                        tmpWritebuf2 = tmpWritebuf2 & DataGridView1.Item(j, CRow).Value
-                    End If
-                Next
-
-                If CRow < EndRow Then
-                    tmpWritebuf2 = tmpWritebuf2 & vbCrLf
-                Else
-                    tmpWritebuf = tmpWritebuf2
-                End If
-
-            Next
-
-            'クリップボードにコピーする
-            Clipboard.SetText(tmpWritebuf)
+            ' The selected rows go to the clipboard as 範囲コピー puts them there, then are removed.
+            範囲コピー_Click(sender, e)
 
             Dim i As Integer
             ' The rows are removed only after the text is built, and bottom up, so each index
