@@ -54,38 +54,15 @@ Public Class Nenkankeikaku
         For i As Integer = 0 To DataGridView1.Columns.Count - 1
             DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        For m As Integer = 1 To 12
-            DataGridView1.Rows.Add(m & "月")
-        Next
-        If 年間複数行表示 Then
-            DataGridView1.DefaultCellStyle.WrapMode = DataGridViewTriState.True
-            DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
-        Else
-            DataGridView1.DefaultCellStyle.WrapMode = DataGridViewTriState.False
-            DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
-        End If
+        月の行を作る(DataGridView1, 年間複数行表示)
 
         For k As Integer = 1 To PJsu
             If Strings.Left(PjZissibi(k), 4) <> CStr(年) Then Continue For
-            ' 削除時保存（Del）や日付未修正（*）の行だけのプロジェクトは表示しない
-            Dim rec As Integer = 0
-            For n As Integer = 1 To PjSiwakeDatasu(k)
-                If WP3DelKill(PjSiwakeData(k, n)) = "" And InStr(wp3Sagyoyoteibi(PjSiwakeData(k, n)), "*") = 0 Then
-                    rec = PjSiwakeData(k, n) : Exit For
-                End If
-            Next
+            Dim rec As Integer = 表示レコード(k)
             If rec = 0 Then Continue For
             Dim col As Integer = Array.IndexOf(列のグループ, Array.IndexOf(groupSyurui, wp3group(rec)))
             If col < 1 Then Continue For
-            Dim cell As DataGridViewCell = DataGridView1(col, CInt(Mid(PjZissibi(k), 6, 2)) - 1)
-            Dim pj As String = Mid(PjZissibi(k), 9, 2) & "日 " & PjSyurui(k)
-            If cell.Value = "" Then
-                cell.Value = pj
-            ElseIf 年間複数行表示 Then
-                cell.Value = cell.Value & vbCrLf & pj
-            Else
-                cell.Value = cell.Value & "　" & pj
-            End If
+            プロジェクトを置く(DataGridView1, col, k, 年間複数行表示)
         Next
         firstload = hyozi
     End Sub
@@ -117,3 +94,47 @@ Public Class Nenkankeikaku
         regkey.Close()
     End Sub
 End Class
+
+''' <summary>The month-by-column tables shared by 年間計画 and 過去年参照.</summary>
+Friend Module 月別プロジェクト表
+
+    ''' <summary>
+    ''' The first record of project k that is shown: a project whose rows are all kept on delete
+    ''' (Del) or have an unfixed date (*) is not shown, and gives 0.
+    ''' </summary>
+    Friend Function 表示レコード(k As Integer) As Integer
+        For n As Integer = 1 To PjSiwakeDatasu(k)
+            If WP3DelKill(PjSiwakeData(k, n)) = "" And InStr(wp3Sagyoyoteibi(PjSiwakeData(k, n)), "*") = 0 Then
+                Return PjSiwakeData(k, n)
+            End If
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>The 12 month rows; several projects of a month go on lines of their own when 複数行.</summary>
+    Friend Sub 月の行を作る(grid As DataGridView, 複数行 As Boolean)
+        For m As Integer = 1 To 12
+            grid.Rows.Add(m & "月")
+        Next
+        If 複数行 Then
+            grid.DefaultCellStyle.WrapMode = DataGridViewTriState.True
+            grid.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
+        Else
+            grid.DefaultCellStyle.WrapMode = DataGridViewTriState.False
+            grid.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
+        End If
+    End Sub
+
+    ''' <summary>Adds "dd日 name" of project k to the cell of its month in column col.</summary>
+    Friend Sub プロジェクトを置く(grid As DataGridView, col As Integer, k As Integer, 複数行 As Boolean)
+        Dim cell As DataGridViewCell = grid(col, CInt(Mid(PjZissibi(k), 6, 2)) - 1)
+        Dim pj As String = Mid(PjZissibi(k), 9, 2) & "日 " & PjSyurui(k)
+        If cell.Value = "" Then
+            cell.Value = pj
+        ElseIf 複数行 Then
+            cell.Value = cell.Value & vbCrLf & pj
+        Else
+            cell.Value = cell.Value & "　" & pj
+        End If
+    End Sub
+End Module

@@ -46,38 +46,15 @@ Public Class 過去年参照
             DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
         DataGridView1.Columns(0).Frozen = True
-        For m As Integer = 1 To 12
-            DataGridView1.Rows.Add(m & "月")
-        Next
-        If 過去年複数行表示 Then
-            DataGridView1.DefaultCellStyle.WrapMode = DataGridViewTriState.True
-            DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
-        Else
-            DataGridView1.DefaultCellStyle.WrapMode = DataGridViewTriState.False
-            DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
-        End If
+        月の行を作る(DataGridView1, 過去年複数行表示)
 
         For k As Integer = 1 To PJsu
             Dim col As Integer = Today.Year - Val(Strings.Left(PjZissibi(k), 4)) + 1
             If col < 1 Or col > 10 Then Continue For
-            ' 削除時保存（Del）や日付未修正（*）の行だけのプロジェクトは表示しない
-            Dim rec As Integer = 0
-            For n As Integer = 1 To PjSiwakeDatasu(k)
-                If WP3DelKill(PjSiwakeData(k, n)) = "" And InStr(wp3Sagyoyoteibi(PjSiwakeData(k, n)), "*") = 0 Then
-                    rec = PjSiwakeData(k, n) : Exit For
-                End If
-            Next
+            Dim rec As Integer = 表示レコード(k)
             If rec = 0 Then Continue For
             If Not (GListIndexSelected(0) OrElse (Array.IndexOf(groupSyurui, wp3group(rec)) > 0 AndAlso GListIndexSelected(Array.IndexOf(groupSyurui, wp3group(rec))))) Then Continue For
-            Dim cell As DataGridViewCell = DataGridView1(col, CInt(Mid(PjZissibi(k), 6, 2)) - 1)
-            Dim pj As String = Mid(PjZissibi(k), 9, 2) & "日 " & PjSyurui(k)
-            If cell.Value = "" Then
-                cell.Value = pj
-            ElseIf 過去年複数行表示 Then
-                cell.Value = cell.Value & vbCrLf & pj
-            Else
-                cell.Value = cell.Value & "　" & pj
-            End If
+            プロジェクトを置く(DataGridView1, col, k, 過去年複数行表示)
         Next
     End Sub
 
