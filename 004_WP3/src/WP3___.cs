@@ -301,6 +301,9 @@ public partial class WP3メモ帳 : Form
 				while (num2 <= 9);
 			}
 		}
+		// Mono does not repaint a cell whose style colour is changed: the marks show at once only
+		// through a redraw.
+		DataGridView1.Invalidate();
 	}
 
 	private void DataGridView1_CellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
@@ -561,11 +564,20 @@ public partial class WP3メモ帳 : Form
 				}
 				if (msgBoxResult == MsgBoxResult.No)
 				{
-					// Declining to save restores the registry entry to the primary data file and
-					// ends the application immediately, so the cleanup below does not run.
+					// Declining to save restores the registry entry to the primary data file (none
+					// when the memo pad started without one) and ends the application immediately,
+					// so the cleanup below does not run.
 					RegistryKey registryKey = Registry.CurrentUser.CreateSubKey(RegistryKeyName());
-					registryKey.SetValue("WP3MemotyoFile", PrimaryWP3MemoDataFile);
+					if (PrimaryWP3MemoDataFile != null)
+					{
+						registryKey.SetValue("WP3MemotyoFile", PrimaryWP3MemoDataFile);
+					}
+					else
+					{
+						registryKey.DeleteValue("WP3MemotyoFile", throwOnMissingValue: false);
+					}
 					registryKey.Close();
+					Dispose();
 					ProjectData.EndApp();
 				}
 			}

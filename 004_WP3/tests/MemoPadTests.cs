@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.Drawing;
 using System.IO;
 using System.Reflection;
@@ -370,5 +371,35 @@ public class MemoPadTests : IDisposable
 		Call(form, "MemoDataHyozi");
 		Assert.Equal("買い物", MemotyoBas.MemogroupTitle[2]);
 		Assert.Equal("パン", MemotyoBas.MemoCellData[2, 0, 1]);
+	}
+
+	// Closing without saving ends the program through EndApp (Environment.Exit), so the form is closed in a
+	// process of its own: a small program beside a copy of the memo pad, answering the question with No. The
+	// memo pad started with no memo file in the settings key; a file was chosen during the session.
+	[Fact]
+	public void CloseWithoutSaving_WithNoMemoFileAtStart_EndsTheProgramAndForgetsTheChosenFile()
+	{
+		string exe = typeof(WP3メモ帳.WP3メモ帳).Assembly.Location;
+		File.Copy(exe, Path.Combine(dir, Path.GetFileName(exe)));
+		File.WriteAllText(Path.Combine(dir, "close.cs"), @"
+using System; using System.Reflection; using System.Windows.Forms; using Microsoft.Win32;
+static class Close { [STAThread] static void Main() {
+	WP3メモ帳.WP3メモ帳 f = new WP3メモ帳.WP3メモ帳();
+	Registry.CurrentUser.CreateSubKey(Application.StartupPath.TrimStart('/')).SetValue(""WP3MemotyoFile"", ""chosen.wp3m"");
+	WP3メモ帳.MemotyoBas.Memodatachange = true;
+	Timer t = new Timer { Interval = 50, Enabled = true };
+	t.Tick += (s, e) => { foreach (Form m in Application.OpenForms) foreach (Control b in m.Controls) if (b is Button && b.Text == ""No"") { ((Button)b).PerformClick(); return; } };
+	try { typeof(WP3メモ帳.WP3メモ帳).GetMethod(""WP3メモ帳_FormClosing"", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(f, new object[] { f, new FormClosingEventArgs(CloseReason.UserClosing, false) }); }
+	catch (Exception ex) { Console.Error.WriteLine(ex); Environment.Exit(2); }
+	Environment.Exit(3);
+} }");
+		Process mcs = Process.Start(new ProcessStartInfo("mcs", "-r:System.Windows.Forms.dll -r:\"" + Path.GetFileName(exe) + "\" close.cs") { WorkingDirectory = dir, UseShellExecute = false });
+		mcs.WaitForExit();
+		Assert.Equal(0, mcs.ExitCode);
+		Process run = Process.Start(new ProcessStartInfo("mono", "close.exe") { WorkingDirectory = dir, UseShellExecute = false });
+		Assert.True(run.WaitForExit(60000));
+		Assert.Equal(0, run.ExitCode);
+		using RegistryKey key = Registry.CurrentUser.OpenSubKey(dir.TrimStart('/'));
+		Assert.Null(key.GetValue("WP3MemotyoFile"));
 	}
 }
