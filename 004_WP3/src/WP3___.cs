@@ -577,6 +577,7 @@ public partial class WP3メモ帳 : Form
 						registryKey.DeleteValue("WP3MemotyoFile", throwOnMissingValue: false);
 					}
 					registryKey.Close();
+					// Mono finalizes the live forms at the exit and a message box's owner then throws: dispose first.
 					Dispose();
 					ProjectData.EndApp();
 				}
