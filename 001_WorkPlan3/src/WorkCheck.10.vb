@@ -243,7 +243,6 @@ errorProcess:
     Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         ' The old value is kept in the cell Tag before the cell is cleared.
         DataGridView1.CurrentCell.Tag = DataGridView1.CurrentCell.Value
-        DataGridView1.CurrentCell.Value = Nothing
         GroupBox1.Visible = False
         ' The target column depends on the display mode: 2 in mode 2, 4 otherwise.
         If Hyozimode <> 2 Then
@@ -252,6 +251,7 @@ errorProcess:
             CurrentColumn = 2
         End If
         CurrentRowEntry()
+        DataGridView1.Item(CurrentColumn, RR - 1).Value = Nothing
         ' Clears the stored processing date for the current serial number along with the cell.
         wp3Syoribi(CDSN) = Nothing
         wp3datachange = True

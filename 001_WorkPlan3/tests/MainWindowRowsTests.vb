@@ -1,0 +1,51 @@
+Imports System.Reflection
+Imports Xunit
+Imports WorkPlan3
+Imports WorkPlan3.WP3bas
+
+''' <summary>
+''' WorkCheck's rows after 処理日削除 and 「マーク行を上に表示」, and the focus after a date is picked in
+''' the input forms' calendar; on the shipped sample, started as at a first start (Yes).
+''' </summary>
+<Collection("WorkCheck")>
+Public Class MainWindowRowsTests
+    Implements IDisposable
+
+    Public Sub New()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
+        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
+        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        Using New MsgBoxes("Yes")
+            W.Show()
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Global.WorkPlan3.My.MyProject.Forms.Wp3QuickInput = Nothing : Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
+    End Sub
+
+    Private Shared ReadOnly Property W As WorkCheck
+        Get
+            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        End Get
+    End Property
+
+    Private Shared Function Run(f As Form, name As String, ParamArray args() As Object) As Object
+        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    Private Shared Function Column(name As String) As String()
+        Return Enumerable.Range(0, W.DataGridView1.Rows.Count).Select(Function(r) CStr(W.DataGridView1(name, r).Value) & "").ToArray()
+    End Function
+
+    ''' <summary>J18: two clicks on a 処理日 cell, then 処理日削除, clear that cell and leave 実施日 shown.</summary>
+    <Fact>
+    Public Sub 処理日削除はその処理日を消す()
+        Dim click As New DataGridViewCellMouseEventArgs(4, 3, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Run(W, "DataGridView1_CellMouseDown", Nothing, click)
+        Run(W, "DataGridView1_CellMouseDown", Nothing, click)
+        Assert.True(W.GroupBox1.Visible)
+        Run(W, "Button18_Click", Nothing, EventArgs.Empty)
+        Assert.Equal({"2027/01/31", "A社ホームページ改修", "", ""}, {W.DataGridView1(0, 3).Value, W.DataGridView1(1, 3).Value, "" & W.DataGridView1(4, 3).Value, "" & wp3Syoribi(5)})
+    End Sub
+End Class
