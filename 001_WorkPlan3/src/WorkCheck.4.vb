@@ -184,8 +184,9 @@ L0:
             ' Button12 stays hidden while the marked rows are pinned.
             Button12.Visible = False
 
-            ' Upper bound equals Count, so there is one spare slot.
-            ReDim MarkRetu(DataGridView1.Rows.Count)
+            ' MarkRetu holds each shown row's project index by serial number; MarkDataSNo has one
+            ' spare slot.
+            ReDim MarkRetu(zenwpdatasu)
             ReDim MarkDataSNo(DataGridView1.Rows.Count)
 
             Workinglist.Items.Clear()
@@ -197,9 +198,9 @@ L0:
 
             For i = 0 To DataGridView1.Rows.Count - 1
                 CDSN = DataGridView1.Item("dataserialnumber", i).Value
+                MarkRetu(CDSN) = DataGridView1.Item("PJIndex", i).Value
 
                 If wp3MarkOnOff(CDSN) = True Then
-                    MarkRetu(i) = DataGridView1.Item("PJIndex", i).Value
                     MarkDataSNo(i) = CDSN
 
                     Workinglist.Items.Add(wp3Sagyoyoteibi(CDSN) & CDSN)
@@ -237,7 +238,7 @@ L0:
                 DataGridView1.Item(2, i).Value = wp3Sagyoyoteibi(CDSN)                '作業予定日
                 DataGridView1.Item(3, i).Value = wp3Sagyo(CDSN)                  '作業内容
                 DataGridView1.Item(4, i).Value = wp3Syoribi(CDSN)               '処理日
-                DataGridView1.Item("PJIndex", i).Value = MarkRetu(i)
+                DataGridView1.Item("PJIndex", i).Value = MarkRetu(CDSN)
                 DataGridView1.Item("dataserialnumber", i).Value = CDSN
             Next
 
@@ -256,8 +257,8 @@ L0:
                 Retu = Workinglist.Items.Count - 1 + i
 
                 '同じ実施予定日、同じPJ名が続く場合の表示
-                If Sagyoyoteibi_Bak = wp3Zissibi(EntryDataSerial(i)) AndAlso
-                project_Bak = wp3Project(EntryDataSerial(i)) Then
+                If Sagyoyoteibi_Bak = wp3Zissibi(CDSN) AndAlso
+                project_Bak = wp3Project(CDSN) Then
                     DataGridView1.Item(0, Retu).Value = Nothing
                     DataGridView1.Item(1, Retu).Value = Nothing
                 Else
@@ -268,7 +269,7 @@ L0:
                 DataGridView1.Item(2, Retu).Value = wp3Sagyoyoteibi(CDSN)                '作業予定日
                 DataGridView1.Item(3, Retu).Value = wp3Sagyo(CDSN)                  '作業内容
                 DataGridView1.Item(4, Retu).Value = wp3Syoribi(CDSN)               '処理日
-                DataGridView1.Item("PJIndex", Retu).Value = MarkRetu(Retu)             'PJindex
+                DataGridView1.Item("PJIndex", Retu).Value = MarkRetu(CDSN)             'PJindex
                 DataGridView1.Item("dataserialnumber", Retu).Value = CDSN
 
                 Sagyoyoteibi_Bak = wp3Zissibi(CDSN)

@@ -48,4 +48,13 @@ Public Class MainWindowRowsTests
         Run(W, "Button18_Click", Nothing, EventArgs.Empty)
         Assert.Equal({"2027/01/31", "A社ホームページ改修", "", ""}, {W.DataGridView1(0, 3).Value, W.DataGridView1(1, 3).Value, "" & W.DataGridView1(4, 3).Value, "" & wp3Syoribi(5)})
     End Sub
+
+    ''' <summary>J11: below the pinned marked row each project shows its date and name once and keeps its project index.</summary>
+    <Fact>
+    Public Sub マーク行を上にしても下の行はプロジェクトごと()
+        Run(W, "マーク行を上に表示ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        Assert.Equal({"3", "2", "4", "5", "6", "7", "8", "9", "10", "11"}, Column("dataserialnumber"))
+        Assert.Equal({"年末棚卸し", "年末棚卸し", "", "A社ホームページ改修", "", "", "引越し準備", "", "新人研修", ""}, Column("Column2"))
+        Assert.Equal({"1", "1", "1", "2", "2", "2", "3", "3", "4", "4"}, Column("PJIndex"))
+    End Sub
 End Class
