@@ -85,6 +85,7 @@ Public Class EditingTests
         toggle.Invoke(p, Nothing)
         CType(t.GetField("month_calendar", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), MonthCalendar).SetDate(d)
         toggle.Invoke(p, Nothing)
+        Application.DoEvents() ' CloseUp is posted until the calendar has closed
     End Sub
 
     ''' <summary>Saves the data file as the save menu does (the image list aside) and reads it back, as at the next start.</summary>

@@ -57,4 +57,24 @@ Public Class MainWindowRowsTests
         Assert.Equal({"年末棚卸し", "年末棚卸し", "", "A社ホームページ改修", "", "", "引越し準備", "", "新人研修", ""}, Column("Column2"))
         Assert.Equal({"1", "1", "1", "2", "2", "2", "3", "3", "4", "4"}, Column("PJIndex"))
     End Sub
+
+    ''' <summary>J14: a date picked for an empty 作業予定日 lands there and the box keeps the keyboard focus.</summary>
+    <Fact>
+    Public Sub 日付を選ぶと入力欄にフォーカスが戻る()
+        Dim f = Global.WorkPlan3.My.MyProject.Forms.Wp3QuickInput
+        f.Text = "Quick Data Input"
+        f.Show()
+        Run(f, "TextBox3_MouseClick", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Application.DoEvents()
+        ' the calendar dropped down by its arrow, a day clicked, the calendar closed
+        Dim t = GetType(DateTimePicker), toggle = t.GetMethod("DropDownButtonClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
+        toggle.Invoke(f.DateTimePicker1, Nothing)
+        CType(t.GetField("month_calendar", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f.DateTimePicker1), MonthCalendar).SetDate(#3/25/2027#)
+        toggle.Invoke(f.DateTimePicker1, Nothing)
+        Application.DoEvents()
+        Assert.Equal("2027/03/25", f.TextBox3.Text)
+        Assert.True(f.TextBox3.Focused)
+        Assert.False(f.DateTimePicker1.Visible)
+        f.Close()
+    End Sub
 End Class
