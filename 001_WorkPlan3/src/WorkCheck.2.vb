@@ -54,10 +54,12 @@ Partial Public Class WorkCheck
   End Sub
   ''' <summary>
   ''' Mono re-enables this window when a modal dialog or message box closes, but does not activate
-  ''' it as Windows does, so the redraw below is run here then.
+  ''' it as Windows does, so the redraw below is run then. It is posted, to run after the code that
+  ''' showed the box, which may still read the grid or link selection that the redraw moves. With no
+  ''' data file (the first start's settings cancelled) there is nothing to redraw.
   ''' </summary>
   Private Sub WorkCheck_EnabledChanged(sender As Object, e As EventArgs) Handles Me.EnabledChanged
-    If Enabled AndAlso Visible Then WorkCheck_Activated(sender, e)
+    If Enabled AndAlso Visible AndAlso WP3DataPF <> Nothing Then BeginInvoke(New EventHandler(AddressOf WorkCheck_Activated), sender, e)
   End Sub
   Private Sub WorkCheck_Activated(sender As Object, e As EventArgs) Handles Me.Activated
     DateTimePicker1.Value = Today

@@ -1,0 +1,81 @@
+Imports System.Reflection
+Imports Xunit
+Imports WorkPlan3
+Imports WorkPlan3.WP3bas
+
+''' <summary>WorkCheck (main window) under Mono: rows, keys and starts that went wrong, through its own handlers on the shipped sample (nothing is saved).</summary>
+<Collection("WorkCheck")>
+Public Class MainWindowFaultsTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
+    End Sub
+
+    Private Shared ReadOnly Property W As WorkCheck
+        Get
+            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        End Get
+    End Property
+
+    Private Shared Function Run(name As String, ParamArray args() As Object) As Object
+        Return GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(W, args)
+    End Function
+
+    Private Shared Function Protect(c As Control, name As String, arg As Object) As Object
+        Return c.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {arg.GetType()}, Nothing).Invoke(c, {arg})
+    End Function
+
+    ''' <summary>A key pressed on the control as Mono passes it on: KeyDown (and the control's own handling) unless
+    ''' neither PreviewKeyDown nor the control takes it as an input key and Mono uses it as a dialog key (focus).</summary>
+    Private Shared Sub Press(c As Control, k As Keys)
+        Dim p As New PreviewKeyDownEventArgs(k)
+        Protect(c, "OnPreviewKeyDown", p)
+        If p.IsInputKey OrElse Protect(c, "IsInputKey", k) OrElse Not Protect(c, "ProcessDialogKey", k) Then Protect(c, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    ''' <summary>A first start with no settings key, its questions answered as given, then shown.</summary>
+    Private Shared Sub Start(ParamArray answers() As String)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
+        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
+        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        Using New MsgBoxes(answers)
+            W.Show()
+            Application.DoEvents()
+            Run("WorkCheck_Activated", W, EventArgs.Empty)
+        End Using
+    End Sub
+
+    ''' <summary>J22: with unsaved changes, the redraw run as the question's box closes (the window enabled again) leaves
+    ''' the row chosen for Data復活 selected for 削除データ復活, which reads it after the box. (A box answered by MsgBoxes
+    ''' closes from a timer inside Mono's own message fetch, which also runs what is posted before the box returns.)</summary>
+    <Fact>
+    Public Sub 未保存の変更があっても選んだ行を復活する()
+        Start("Yes")
+        W.DataGridView1.CurrentCell = W.DataGridView1(0, 9)
+        Using New MsgBoxes("OK", "Yes")
+            Press(W.DataGridView1, Keys.Delete Or Keys.Shift)
+        End Using
+        Application.DoEvents()
+        Run("Button5_Click", Nothing, EventArgs.Empty)
+        W.DataGridView1.CurrentCell = W.DataGridView1(0, 1)
+        Run("DataGridView1_Click", Nothing, EventArgs.Empty)
+        W.Enabled = False : W.Enabled = True
+        Assert.Equal(1, W.DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected))
+    End Sub
+
+    ''' <summary>J02: first start, No, then Cancel in the settings: the empty window is enabled again after a message box
+    ''' (as after the exit question, which closing it asks since its remarks check finds no data) without an error.</summary>
+    <Fact>
+    Public Sub データなしの画面でメッセージを閉じる()
+        Dim t As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler t.Tick, Sub() If Global.WorkPlan3.My.MyProject.Forms.WP3各種設定.Visible Then Global.WorkPlan3.My.MyProject.Forms.WP3各種設定.Button2.PerformClick()
+        GListIndexSelected = Nothing ' no data read yet, as in a new process
+        Start("No")
+        t.Dispose()
+        Assert.Null(WP3DataPF)
+        wp3datachange = True
+        W.Enabled = False : W.Enabled = True
+        Application.DoEvents()
+    End Sub
+End Class
