@@ -73,6 +73,13 @@ Partial Public Class WorkCheck
             TextBox2.Text = ""
         End If
     End Sub
+    ''' <summary>
+    ''' Mono keeps Ctrl+Up/Down in ListBox1, Shift+Up/Down in ListBox5 and Tab in the grid for moving
+    ''' the focus and raises no KeyDown for them; taken as input keys, they reach the KeyDown handlers.
+    ''' </summary>
+    Private Sub InputKeys_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles ListBox1.PreviewKeyDown, ListBox5.PreviewKeyDown, DataGridView1.PreviewKeyDown
+        If If(sender Is DataGridView1, e.KeyCode = Keys.Tab, e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down) Then e.IsInputKey = True
+    End Sub
     Private Sub ListBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles ListBox1.KeyDown
         If ListBox1.Items.Count = 0 Then Exit Sub
         If e.KeyCode = Keys.Delete And Control.ModifierKeys = Keys.Shift Then

@@ -64,6 +64,24 @@ Public Class MainWindowFaultsTests
         Assert.Equal(1, W.DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected))
     End Sub
 
+    ''' <summary>J20, J08, J09: Ctrl+Up in the link box, Shift+Down in the group order list and Tab in the grid reach their handlers.</summary>
+    <Fact>
+    Public Sub Monoが取るキーも届く()
+        Start("Yes")
+        W.DataGridView1.CurrentCell = W.DataGridView1(0, 3)
+        W.ListBox1.SelectedIndex = 1
+        Press(W.ListBox1, Keys.Up Or Keys.Control)
+        Assert.Equal("https://www.example.com/,C:\Work\A社\要件メモ.txt", wp3FileData(5))
+        Run("グループ名表示順編集ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        W.ListBox5.SelectedIndex = 0
+        Press(W.ListBox5, Keys.Down Or Keys.Shift)
+        Press(W.ListBox5, Keys.Return)
+        Assert.Equal({"顧客", "社内", "個人"}, {groupSyurui(1), groupSyurui(2), groupSyurui(3)})
+        W.DataGridView1.CurrentCell = W.DataGridView1(0, 0)
+        Press(W.DataGridView1, Keys.Tab)
+        Assert.Equal(3, W.DataGridView1.CurrentRow.Index)
+    End Sub
+
     ''' <summary>J02: first start, No, then Cancel in the settings: the empty window is enabled again after a message box
     ''' (as after the exit question, which closing it asks since its remarks check finds no data) without an error.</summary>
     <Fact>
