@@ -524,7 +524,8 @@ L100:
 
                 Label2.Text = Nothing '備考欄
 
-                Label3.Text = "Row= " & CStr(DataGridView1.CurrentCell.RowIndex + 1)
+                ' CurrentCellAddress is (-1, -1) once no row is left, which shows "Row= 0".
+                Label3.Text = "Row= " & CStr(DataGridView1.CurrentCellAddress.Y + 1)
                 Label4.Text = "Total= " & CStr(DataGridView1.Rows.Count)
 
                 Label5.Text = Nothing '備考欄
@@ -548,6 +549,9 @@ L100:
             DataGridView1.CurrentCell = DataGridView1(0, DataGridView1.Rows.Count - 1)
             CDSN = DataGridView1.Item("dataserialnumber", DataGridView1.Rows.Count - 1).Value
             CurrentPJindex = DataGridView1.Item("PJIndex", DataGridView1.Rows.Count - 1).Value
+            ' Mono's grid then takes End itself to the last column, which is hidden, and so leaves no
+            ' current cell; the last row is made current again once it is done.
+            BeginInvoke(New MethodInvoker(Sub() DataGridView1.CurrentCell = DataGridView1(0, DataGridView1.Rows.Count - 1)))
 
         ElseIf e.KeyCode = Keys.S And e.Control Then                        '各種設定保存
             各種設定及びＰＪデータ記録()

@@ -82,6 +82,34 @@ Public Class MainWindowFaultsTests
         Assert.Equal(3, W.DataGridView1.CurrentRow.Index)
     End Sub
 
+    ''' <summary>J09: End goes to the last row and Up on from there; Home to the first and Down on from there.</summary>
+    <Fact>
+    Public Sub 最終行から矢印で移動する()
+        Start("Yes")
+        Press(W.DataGridView1, Keys.End)
+        Application.DoEvents()
+        Assert.Equal(9, W.DataGridView1.CurrentRow.Index)
+        Press(W.DataGridView1, Keys.Up)
+        Assert.Equal(8, W.DataGridView1.CurrentRow.Index)
+        Press(W.DataGridView1, Keys.Home)
+        Application.DoEvents()
+        Press(W.DataGridView1, Keys.Down)
+        Assert.Equal(1, W.DataGridView1.CurrentRow.Index)
+    End Sub
+
+    ''' <summary>J21: in mode 5, deleting the last row listed leaves an empty list.</summary>
+    <Fact>
+    Public Sub 削除時保存データの最後の行を削除する()
+        Start("Yes")
+        Run("Button5_Click", Nothing, EventArgs.Empty)
+        W.DataGridView1.CurrentCell = W.DataGridView1(0, 0)
+        Using New MsgBoxes("OK")
+            Press(W.DataGridView1, Keys.Delete Or Keys.Shift)
+        End Using
+        Assert.Equal("Kill", WP3DelKill(1))
+        Assert.Equal({"Row= 0", "Total= 0"}, {W.Label3.Text, W.Label4.Text})
+    End Sub
+
     ''' <summary>J02: first start, No, then Cancel in the settings: the empty window is enabled again after a message box
     ''' (as after the exit question, which closing it asks since its remarks check finds no data) without an error.</summary>
     <Fact>
