@@ -163,7 +163,8 @@ Partial Public Class WorkCheck
     regkey = regkey.OpenSubKey(RegistryKeyName())
     With regkey
       ' Errors are skipped here. A missing value reads as Nothing, which becomes 0 for the
-      ' integers, so the size and position check below falls back to 1035 x 700 at 0,0.
+      ' integers, so the size and position check below falls back to 1035 x 700 at 0,0. The check
+      ' reads the stored size: a form keeps a Width or Height set to 0 at its smallest size.
       On Error Resume Next
       Me.Width = .GetValue("Check画面Width")
       Me.Height = .GetValue("Check画面Height")
@@ -172,7 +173,7 @@ Partial Public Class WorkCheck
       RegistryPassWord = .GetValue("RegularUser")
       メモ帳PassWord = .GetValue("メモ帳PassWord")
       PerProjectFirstLoad = .GetValue("起動時Check画面", PerProjectFirstLoad)
-      If Me.Width <= 0 Or Me.Height <= 0 Or WindowTop < 0 Or WindowLeft < 0 Or WindowTop > Screen.PrimaryScreen.WorkingArea.Height Or WindowLeft > Screen.PrimaryScreen.WorkingArea.Width Then
+      If .GetValue("Check画面Width") <= 0 Or .GetValue("Check画面Height") <= 0 Or WindowTop < 0 Or WindowLeft < 0 Or WindowTop > Screen.PrimaryScreen.WorkingArea.Height Or WindowLeft > Screen.PrimaryScreen.WorkingArea.Width Then
         WindowLeft = 0 : WindowTop = 0 : Me.Width = 1035 : Me.Height = 700
       End If
       Me.Top = WindowTop : Me.Left = WindowLeft

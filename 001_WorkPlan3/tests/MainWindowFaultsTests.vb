@@ -124,4 +124,15 @@ Public Class MainWindowFaultsTests
         W.Enabled = False : W.Enabled = True
         Application.DoEvents()
     End Sub
+
+    ''' <summary>A start whose settings key holds no window geometry opens the window at 1035 x 700.</summary>
+    <Fact>
+    Public Sub 位置の記録がなければ既定の大きさで開く()
+        Start("Yes")
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
+            For Each v In {"Check画面Width", "Check画面Height", "Check画面Top", "Check画面Left"} : k.DeleteValue(v) : Next
+        End Using
+        Run("OpenFirstScreen")
+        Assert.Equal(New Size(1035, 700), W.Size)
+    End Sub
 End Class
