@@ -54,10 +54,12 @@ Partial Public Class WorkCheck
   End Sub
   ''' <summary>
   ''' Mono re-enables this window when a modal dialog or message box closes, but does not activate
-  ''' it as Windows does, so the redraw below is run here then.
+  ''' it as Windows does, so the redraw below is run then. It is posted, to run after the code that
+  ''' showed the box, which may still read the grid or link selection that the redraw moves. With no
+  ''' data file (the first start's settings cancelled) there is nothing to redraw.
   ''' </summary>
   Private Sub WorkCheck_EnabledChanged(sender As Object, e As EventArgs) Handles Me.EnabledChanged
-    If Enabled AndAlso Visible Then WorkCheck_Activated(sender, e)
+    If Enabled AndAlso Visible AndAlso WP3DataPF <> Nothing Then BeginInvoke(New EventHandler(AddressOf WorkCheck_Activated), sender, e)
   End Sub
   Private Sub WorkCheck_Activated(sender As Object, e As EventArgs) Handles Me.Activated
     DateTimePicker1.Value = Today
@@ -161,7 +163,8 @@ Partial Public Class WorkCheck
     regkey = regkey.OpenSubKey(RegistryKeyName())
     With regkey
       ' Errors are skipped here. A missing value reads as Nothing, which becomes 0 for the
-      ' integers, so the size and position check below falls back to 1035 x 700 at 0,0.
+      ' integers, so the size and position check below falls back to 1035 x 700 at 0,0. The check
+      ' reads the stored size: a form keeps a Width or Height set to 0 at its smallest size.
       On Error Resume Next
       Me.Width = .GetValue("Check画面Width")
       Me.Height = .GetValue("Check画面Height")
@@ -170,7 +173,7 @@ Partial Public Class WorkCheck
       RegistryPassWord = .GetValue("RegularUser")
       メモ帳PassWord = .GetValue("メモ帳PassWord")
       PerProjectFirstLoad = .GetValue("起動時Check画面", PerProjectFirstLoad)
-      If Me.Width <= 0 Or Me.Height <= 0 Or WindowTop < 0 Or WindowLeft < 0 Or WindowTop > Screen.PrimaryScreen.WorkingArea.Height Or WindowLeft > Screen.PrimaryScreen.WorkingArea.Width Then
+      If .GetValue("Check画面Width") <= 0 Or .GetValue("Check画面Height") <= 0 Or WindowTop < 0 Or WindowLeft < 0 Or WindowTop > Screen.PrimaryScreen.WorkingArea.Height Or WindowLeft > Screen.PrimaryScreen.WorkingArea.Width Then
         WindowLeft = 0 : WindowTop = 0 : Me.Width = 1035 : Me.Height = 700
       End If
       Me.Top = WindowTop : Me.Left = WindowLeft
