@@ -166,9 +166,9 @@ errorProcess:
             ColWidthChangeByResio()
             DataGridView1.ScrollBars = ScrollBars.Vertical
         Else
-            ' Stored per display mode and column index, which is what RegistrySet later writes
-            ' out.
-            HyozimodeColwidth(Hyozimode, e.Column.Index) = DataGridView1.Columns(e.Column.Index).Width
+            ' Stored per display mode for all five columns, which is what RegistrySet later writes
+            ' out: the display code takes the saved widths as a whole once column 0 is set.
+            For i = 0 To 4 : HyozimodeColwidth(Hyozimode, i) = DataGridView1.Columns(i).Width : Next
             DataGridView1.ScrollBars = ScrollBars.Both
         End If
         wp3datachange = True

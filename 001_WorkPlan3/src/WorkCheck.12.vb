@@ -277,7 +277,7 @@ errrtn:
             totalwidth -= 14 'Trackerの幅
         End If
         colresiotrk = totalwidth / Tatesu
-        For i = 0 To DataGridView1.DisplayedColumnCount(False) - 1
+        For i = 0 To tmp
             HyozimodeColwidth(Hyozimode, i) = DataGridView1.Columns(i).Width * colresiotrk
         Next
         各HyoziMode毎に表示()
