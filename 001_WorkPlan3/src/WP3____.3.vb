@@ -286,6 +286,7 @@ Partial Public Class WP3各種設定
         For I = IX To WP3bas.PJsu
             Dim TmpNewFont As New Font(WP3bas.PJFontArry1(I), WP3bas.PJFontArry2(I), WP3bas.PJFontArry4(I))
             DataGridView1(0, I - 1).Style.Font = TmpNewFont
+            DataGridView1.Rows(I - 1).Height = TmpNewFont.Height + 6 ' Mono draws no text that does not fit its row
             DataGridView1(0, I - 1).Style.ForeColor = WP3bas.PJFontArry3(I)
             DataGridView1(0, I - 1).Style.SelectionForeColor = WP3bas.PJFontArry3(I)
             DataGridView1(0, I - 1).Value = WP3bas.PjSyurui(I)

@@ -39,6 +39,7 @@ Partial Public Class WP3各種設定
                 If DataGridView1.Rows(i).Selected = True Then
                     DataGridView1.Item(0, i).Style.Font = New System.Drawing.Font(FontDialog1.Font.Name,
                                                                                   FontDialog1.Font.Size, FontDialog1.Font.Style)
+                    DataGridView1.Rows(i).Height = FontDialog1.Font.Height + 6 ' Mono draws no text that does not fit its row
                     DataGridView1.Item(0, i).Style.ForeColor = FontDialog1.Color
                     DataGridView1.Item(1, i).Value = FontDialog1.Font.Name
                     DataGridView1.Item(2, i).Value = FontDialog1.Font.Size
@@ -461,6 +462,7 @@ Partial Public Class WP3各種設定
 
         On Error GoTo L0
         DataGridView1.Item(0, Index).Style.Font = FontDialog1.Font
+        DataGridView1.Rows(Index).Height = FontDialog1.Font.Height + 6 ' Mono draws no text that does not fit its row
         DataGridView1.Item(0, Index).Style.ForeColor = ColorDialog1.Color
         DataGridView1.Item(0, Index).Style.SelectionForeColor = ColorDialog1.Color
         DataGridView1.Item(3, Index).Style.BackColor = ColorDialog1.Color

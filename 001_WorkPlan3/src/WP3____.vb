@@ -388,6 +388,8 @@ L0:
         DataGridView2.Item(0, 4).Style.ForeColor = TmpHyoziModeFontColor(5)
         DataGridView2.Item(0, 4).Style.SelectionForeColor = TmpHyoziModeFontColor(5)
         DataGridView2.Item(0, 4).Value = "削除時保存ﾃﾞｰﾀ表示"
+        ' Mono draws no cell text whose line does not fit its row, so each row takes its font's height.
+        For I As Integer = 0 To 4 : DataGridView2.Rows(I).Height = DataGridView2.Item(0, I).Style.Font.Height + 6 : Next
 
 L0:
     End Sub

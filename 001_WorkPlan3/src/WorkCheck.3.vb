@@ -200,6 +200,14 @@ Partial Class WorkCheck
         On Error GoTo 0
     End Sub
     ''' <summary>
+    ''' Mono keeps the rows 20 px high whatever the font and draws no cell text whose line does not
+    ''' fit its row (Windows clips it), so a display mode's larger font showed empty rows. The rows
+    ''' a mode adds after setting its font take a height that fits it (20 px for the 10 pt default).
+    ''' </summary>
+    Private Sub DataGridView1_FontChanged(sender As Object, e As EventArgs) Handles DataGridView1.FontChanged
+        DataGridView1.RowTemplate.Height = DataGridView1.Font.Height + 6
+    End Sub
+    ''' <summary>
     ''' Work-date view: filtered entries re-ordered through the sorted Workinglist.
     ''' </summary>
     Private Sub 作業予定順表示()

@@ -105,4 +105,37 @@ Public Class ColumnWidthFontTests
         Assert.True(ColWidthAutoAdjust)
         Assert.Equal(10, W.DataGridView1.Rows.Count)
     End Sub
+
+    ''' <summary>The least row height in which Mono draws a line of the font: five pixels over its height.</summary>
+    Private Shared Sub Fits(row As DataGridViewRow, font As Font)
+        Assert.True(row.Height >= font.Height + 5, $"row {row.Height} px, font {font.Height} px")
+    End Sub
+
+    ''' <summary>J38: mode 1 set to IPAゴシック 14 pt Bold shows its rows tall enough for that font.</summary>
+    <Fact>
+    Public Sub 大きいフォントの行に文字が入る()
+        StartOnCopy()
+        HyoziModeFontName(1) = "IPAゴシック" : HyoziModeFontSize(1) = 14 : HyozimodeFontStyle(1) = FontStyle.Bold
+        Click("Button2_Click")
+        Click("Button1_Click")
+        Assert.Equal(14.0F, W.DataGridView1.RowsDefaultCellStyle.Font.Size)
+        Fits(W.DataGridView1.Rows(0), W.DataGridView1.RowsDefaultCellStyle.Font)
+    End Sub
+
+    ''' <summary>J38: the settings' font grids show a 14 pt mode font and a 14 pt project font in rows tall enough for them.</summary>
+    <Fact>
+    Public Sub 設定のフォント表に文字が入る()
+        StartOnCopy()
+        HyoziModeFontName(1) = "IPAゴシック" : HyoziModeFontSize(1) = 14 : HyozimodeFontStyle(1) = FontStyle.Bold
+        Dim pj As Integer = W.DataGridView1.Item("PJIndex", 0).Value
+        PJFontArry1(pj) = "IPAゴシック" : PJFontArry2(pj) = 14
+        Using f As New WP3各種設定()
+            f.Show()
+            Fits(f.DataGridView2.Rows(0), f.DataGridView2.Item(0, 0).Style.Font)
+            Fits(f.DataGridView1.Rows(pj - 1), f.DataGridView1.Item(0, pj - 1).Style.Font)
+            f.FontDialog1.Font = New Font("IPAゴシック", 14) ' as the font dialog of a double-clicked row leaves it
+            GetType(WP3各種設定).GetMethod("Dgv1fonthanei", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {pj})
+            Fits(f.DataGridView1.Rows(pj), f.FontDialog1.Font)
+        End Using
+    End Sub
 End Class
