@@ -89,9 +89,9 @@ Public Class 進捗状況表示
         EX = 日付からX座標(CStr(Today.Year + 10), "12", "31")                     ' ＴＶ時代10上のは当日入力がスルーされた時困る    
 
 
-        ' Puts the current row near the top. With 100 projects and row 40: 105 / 100 × 40 × 0.92 ≈
-        ' 39. Assumes at least one project row.
-        VScrollBar1.Value = (VScrollBar1.Maximum / HyoziPJsu * CurrentHyoziPJIndex) * 0.92
+        ' Puts the current row near the top. With 100 projects and row 40: 105 / 100 × 39 × 0.92 ≈
+        ' 38, so row 40 is the second row shown. Assumes at least one project row.
+        VScrollBar1.Value = (VScrollBar1.Maximum / HyoziPJsu * (CurrentHyoziPJIndex - 1)) * 0.92
         HScrollBar1.Value = GetHS0Value()             'カレント表示位置
         Button3.Visible = True
 
@@ -533,13 +533,12 @@ Public Class 進捗状況表示
         ' wide.
         itinitihaba = TrackBar1.Value * 4
         表示年月の日数()
+        進捗状況表作成表示()
 
-        ' Pixel widths scale with itinitihaba, so EX must be recomputed before GetHS0Value uses
-        ' it.
+        ' Pixel widths scale with itinitihaba, so the month grid is rebuilt above before EX is
+        ' recomputed for GetHS0Value.
         EX = 日付からX座標(CStr(Today.Year + 10), "12", "31")
         HScrollBar1.Value = GetHS0Value()
-
-        進捗状況表作成表示()
 
     End Sub
 

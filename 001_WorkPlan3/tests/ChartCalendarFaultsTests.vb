@@ -1,0 +1,89 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports WorkPlan3
+Imports WorkPlan3.WP3bas
+
+''' <summary>
+''' Issue 19: the progress chart's scroll positions, the list calendar's two weeks across two months, the
+''' recurring-entry editor's edit box and a start calendar left by 表示変更; through the forms' own code on a
+''' copy of the shipped sample (fourth and last project 新人研修, 実施日 2027/04/01; 月次報告 on the 25th).
+''' </summary>
+<Collection("WorkCheck")>
+Public Class ChartCalendarFaultsTests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "wp3i19" & Guid.NewGuid().ToString("N"))
+    Private Const F As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        WP3DataPF = Path.Combine(Dir, "plan.wp3p")
+        File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)
+        WP3MemoDataFile = Path.Combine(Dir, "memo.wp3m")
+        Dim main As WorkCheck = Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        main.各種設定とデータの読み込み()
+        main.プロジェクト種類()
+        BeforeNowYear = Math.Max(BeforeNowYear, Today.Year - 2025)   ' keeps the 2026-27 sample in view in later years
+        main.表示対象年データ抽出()
+        wp3datachange = False : Clickday = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Global.WorkPlan3.My.MyProject.Forms.月別表示カレンダー = Nothing
+        Global.WorkPlan3.My.MyProject.Forms.一覧表形式Calendar = Nothing
+        Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
+        Directory.Delete(Dir, True)
+    End Sub
+
+    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, F).Invoke(o, args)
+    End Function
+
+    Private Shared Function Fld(o As Object, name As String) As Object
+        Return o.GetType().GetField(name, F).GetValue(o)
+    End Function
+
+    ''' <summary>Any pixel of the given colours inside a rectangle of a picture box's drawing.</summary>
+    Private Shared Function Has(p As PictureBox, r As Rectangle, ParamArray colours() As Color) As Boolean
+        Dim b As Bitmap = CType(p.BackgroundImage, Bitmap)
+        Dim argb = colours.Select(Function(c) c.ToArgb()).ToList()
+        For x As Integer = Math.Max(0, r.Left) To Math.Min(b.Width, r.Right) - 1
+            For y As Integer = Math.Max(0, r.Top) To Math.Min(b.Height, r.Bottom) - 1
+                If argb.Contains(b.GetPixel(x, y).ToArgb()) Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    ''' <summary>The chart opened (its own Load) on the fourth project, as WorkCheck's 進捗状況 does from its row.</summary>
+    Private Shared Function Chart() As 進捗状況表示
+        CurrentHyoziPJIndex = 4 : CurrentPJindex = EntryPJIndex(4)
+        Dim c As New 進捗状況表示
+        c.Show()
+        Return c
+    End Function
+
+    ' ---------------------------------------------------------------- J29 progress chart
+
+    ''' <summary>Opening the chart scrolls the current project's row into view: its title is drawn in the title pane.</summary>
+    <Fact>
+    Public Sub 進捗状況_開くとカレントPJの行が見える()
+        Using c As 進捗状況表示 = Chart()
+            Dim y As Integer = 20 * (CurrentHyoziPJIndex - 1 - c.VScrollBar1.Value)   ' rows are 20 px, drawn from the scroll row
+            Assert.True(Has(c.PictureBox2, New Rectangle(0, y + 4, c.PictureBox2.Width, 14), Color.Black))
+        End Using
+    End Sub
+
+    ''' <summary>After a zoom change, CurrentPJ表示 scrolls to the project's 実施日: the task cell on that day is drawn in the project's row.</summary>
+    <Fact>
+    Public Sub 進捗状況_拡大変更後のCurrentPJ表示で実施日が見える()
+        Using c As 進捗状況表示 = Chart()
+            c.TrackBar1.Value = 3 : c.TrackBar1.Value = 5
+            c.VScrollBar1.Value = 0
+            Run(c, "Button5_Click", c, EventArgs.Empty)
+            ' the fourth row: the cell of its task 研修実施, planned on the 実施日
+            Assert.True(Has(c.PictureBox3, New Rectangle(0, 65, c.PictureBox3.Width, 10), Color.Chartreuse))
+        End Using
+    End Sub
+End Class
