@@ -230,12 +230,13 @@ Partial Public Class 一覧表形式Calendar
                                 Dim cday As Date
                                 Dim p As Integer
                                 For p = 0 To UBound(syu)
-                                    ' Day numbers are taken in the month of HyoziStartDay.
+                                    ' Day numbers are taken in the month of HyoziStartDay, or in
+                                    ' the next month when that day falls before the two weeks.
                                     cday = DateSerial(HyoziStartDay.Year, HyoziStartDay.Month, syu(p))
+                                    If cday < HyoziStartDay Then cday = DateSerial(HyoziStartDay.Year, HyoziStartDay.Month + 1, syu(p))
                                     weekNo = DateDiff(DateInterval.Day, HyoziStartDay, cday, vbSunday) + 1
-                                    ' The first listed day outside the 14 days ends the scan of
-                                    ' the rest of the list.
-                                    If weekNo > 14 Or weekNo <= 0 Then Exit For
+                                    ' A listed day outside the 14 days is skipped.
+                                    If weekNo > 14 Or weekNo <= 0 Then Continue For
                                     If weekNo < 8 Then
                                         XStart1 = 72
                                     Else
@@ -402,16 +403,17 @@ Partial Public Class 一覧表形式Calendar
                                             ' Counts occurrences of the weekday through
                                             ' HyoziStartDay's month, and the date whose count
                                             ' equals the listed ordinal is used; e.g. ordinal 2
-                                            ' with 火 gives the second Tuesday. Only that month is
-                                            ' scanned, so a window reaching into the next month
-                                            ' gets no dates there.
-                                            For syo = 1 To DateTime.DaysInMonth(HyoziStartDay.Year, HyoziStartDay.Month)
+                                            ' with 火 gives the second Tuesday. The scan runs on
+                                            ' into the next month, which the two weeks may reach,
+                                            ' counting again from its 1st.
+                                            For syo = 1 To DateTime.DaysInMonth(HyoziStartDay.Year, HyoziStartDay.Month) + 14
+                                                If syo = DateTime.DaysInMonth(HyoziStartDay.Year, HyoziStartDay.Month) + 1 Then tester = 0
                                                 If TeisiDayOfWeek = Weekday(DateSerial(HyoziStartDay.Year, HyoziStartDay.Month, syo), vbSunday) Then
                                                     tester = tester + 1
                                                     If tester = spday(tn) Then
                                                         Calendarday = DateSerial(HyoziStartDay.Year, HyoziStartDay.Month, syo)
                                                         weekNo = DateDiff(DateInterval.Day, HyoziStartDay, Calendarday, vbSunday) + 1
-                                                        If weekNo <= 0 Or weekNo > 14 Then Exit For
+                                                        If weekNo <= 0 Or weekNo > 14 Then Continue For
                                                         If Calendarday < HyoziStartDay.AddDays(7) Then
                                                             XStart1 = 72
                                                         Else

@@ -86,4 +86,25 @@ Public Class ChartCalendarFaultsTests
             Assert.True(Has(c.PictureBox3, New Rectangle(0, 65, c.PictureBox3.Width, 10), Color.Chartreuse))
         End Using
     End Sub
+
+    ' ---------------------------------------------------------------- J32 list calendar
+
+    ''' <summary>Two weeks from 2026/11/29 show the monthly entries that fall in December: days 25,10 on 12/10, 第2 火曜日 on 12/8.</summary>
+    <Fact>
+    Public Sub 一覧_２週間表示で翌月の日の定型データ()
+        Using c As New 一覧表形式Calendar
+            Run(c, "GListIndexSelectedをGroupSelectListに表示")
+            c.NumericUpDown1.Value = 2026 : c.NumericUpDown2.Value = 12
+            Run(c, "一覧表示")
+            Dim lines = Function() CType(Fld(c, "PJkankeigyosu"), Integer())   ' by day of the two weeks, 1 = first Sunday
+            TargetYMDserial = #12/1/2026#
+            hyozibi(1) = "25,10"
+            Run(c, "Button4_Click", c, EventArgs.Empty)             ' ２週間表示へ
+            Assert.Equal(#11/29/2026#, CDate(Fld(c, "HyoziStartDay")))
+            Assert.Equal(1, lines()(12))
+            hyozibi(1) = "" : hyoziyobinumber(1) = "2" : hyoziyobi(1) = "火"
+            Run(c, "DualWeek一覧表示")
+            Assert.Equal(1, lines()(10))
+        End Using
+    End Sub
 End Class
