@@ -984,6 +984,8 @@ L0:
         TextBox2.Width = DataGridView1.GetCellDisplayRectangle(DataGridView1.CurrentCell.ColumnIndex, DataGridView1.CurrentRow.Index, True).Width 'セルと同じサイズ
         TextBox2.Height = DataGridView1.GetCellDisplayRectangle(DataGridView1.CurrentCell.ColumnIndex, DataGridView1.CurrentRow.Index, True).Height
         TextBox2.Visible = True
+        ' Mono keeps the box behind the grid, though it comes first in the layout.
+        TextBox2.BringToFront()
         Label7.Visible = True
         ' Resume Next keeps the editor opening for new-row cells that still hold Nothing.
         On Error Resume Next
@@ -1034,6 +1036,9 @@ L0:
                 Label1.Text = "全角コンマ無し曜日入力　ex.   火金    Escキー =>編集をキャンセル"
         End Select
         Label1.Visible = True
+        ' Mono's grid opens its own editor on the click despite EditProgrammatically, and that
+        ' editor would keep the keys.
+        DataGridView1.EndEdit()
         TextBox2.Select()
     End Sub
 
@@ -1054,8 +1059,11 @@ L0:
         TextBox1.Width = DataGridView2.GetCellDisplayRectangle(DataGridView2.CurrentCell.ColumnIndex, DataGridView2.CurrentRow.Index, True).Width
         TextBox1.Height = DataGridView2.GetCellDisplayRectangle(DataGridView2.CurrentCell.ColumnIndex, DataGridView2.CurrentRow.Index, True).Height
         TextBox1.Visible = True
+        ' Mono keeps the box behind the grid, though it comes first in the layout.
+        TextBox1.BringToFront()
         Label3.Visible = True
 
+        DataGridView2.EndEdit()   ' Mono: as in CellEdit
         TextBox1.Select()
         If DataGridView2.CurrentCell.ColumnIndex = 0 Then
             ListBox1.Left = DataGridView2.Left + DataGridView2.Columns(0).Width / 4

@@ -107,4 +107,21 @@ Public Class ChartCalendarFaultsTests
             Assert.Equal(1, lines()(10))
         End Using
     End Sub
+
+    ' ---------------------------------------------------------------- J34 recurring entries
+
+    ''' <summary>The right-click editor of a new row: its box is in front of the grid and takes the keys, though the grid had opened its own editor (as Mono's grid does on the click).</summary>
+    <Fact>
+    Public Sub 定型データ_右クリック編集の枠が前面で入力を受ける()
+        Using d As New 定型データ設定編集
+            d.Show()
+            Run(d, "Button6_Click", d, EventArgs.Empty)            ' 行データの追加
+            Dim g As DataGridView = CType(d.GetType().GetProperty("DataGridView1", F).GetValue(d), DataGridView)
+            Dim box As TextBox = CType(d.GetType().GetProperty("TextBox2", F).GetValue(d), TextBox)
+            g.BeginEdit(False)
+            Run(d, "CellEdit")
+            Assert.Equal(0, box.Parent.Controls.GetChildIndex(box))
+            Assert.True(box.Focused)
+        End Using
+    End Sub
 End Class
