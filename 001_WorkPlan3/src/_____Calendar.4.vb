@@ -209,6 +209,9 @@ Partial Public Class 一覧表形式Calendar
         TargetYMDserial = DateSerial(NumericUpDown1.Value, NumericUpDown2.Value, TargetYMDserial.Day)
         月別表示カレンダー.Show()
         Me.Hide()
+        ' Mono: when a form opened with ShowDialog (a start calendar) hides, its ShowDialog ends but
+        ' leaves the windows it disabled disabled; ending it by DialogResult enables them as Windows does.
+        If Modal Then DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub カレンダー印刷ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles カレンダー印刷ToolStripMenuItem.Click

@@ -343,6 +343,9 @@ L0:
         TargetYMDserial = DateSerial(CInt(NumericUpDown1.Value), CInt(NumericUpDown2.Value), TargetYMDserial.Day)
         一覧表形式Calendar.Show()
         Me.Hide()
+        ' Mono: when a form opened with ShowDialog (a start calendar) hides, its ShowDialog ends but
+        ' leaves the windows it disabled disabled; ending it by DialogResult enables them as Windows does.
+        If Modal Then DialogResult = DialogResult.Cancel
     End Sub
 
 

@@ -124,4 +124,32 @@ Public Class ChartCalendarFaultsTests
             Assert.True(box.Focused)
         End Using
     End Sub
+
+    ' ---------------------------------------------------------------- start calendar
+
+    ''' <summary>表示変更 in a calendar opened with ShowDialog (as the start screen is) shows the other calendar and leaves the main window enabled.</summary>
+    <Fact>
+    Public Sub 開始カレンダー_表示変更後もメイン画面が使える()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
+        Dim main As WorkCheck = Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        Using New MsgBoxes("Yes")                                  ' the first start's question
+            main.Show()
+            Application.DoEvents()
+        End Using
+        Dim switch = Sub(cal As Form, other As Form)
+                         Using t As New Timer With {.Interval = 200}
+                             AddHandler t.Tick, Sub()
+                                                    t.Stop()
+                                                    Run(cal, "表示変更ToolStripMenuItem_Click", cal, EventArgs.Empty)
+                                                End Sub
+                             t.Start()
+                             cal.ShowDialog()
+                         End Using
+                         Assert.True(other.Visible)
+                         Assert.True(main.Enabled)
+                         other.Hide()
+                     End Sub
+        switch(Global.WorkPlan3.My.MyProject.Forms.月別表示カレンダー, Global.WorkPlan3.My.MyProject.Forms.一覧表形式Calendar)
+        switch(Global.WorkPlan3.My.MyProject.Forms.一覧表形式Calendar, Global.WorkPlan3.My.MyProject.Forms.月別表示カレンダー)
+    End Sub
 End Class
