@@ -5,36 +5,41 @@ Partial Public Class WP3PJFileEdit
         Button8.Visible = True
         Dim c As Integer
         If sourcelist = "List1" And ListBox1.SelectedItems.Count > 0 Then
-            ASelectIdxS = ListBox1.SelectedIndices(0)
-            ' The selection is taken as one unbroken run: end = first selected index + selected
-            ' count - 1.
-            ASelectIdxE = ASelectIdxS + ListBox1.SelectedItems.Count - 1
-            For pj As Integer = CInt(Strings.Right(CStr(ListBox1.Items(ASelectIdxS)), 4)) To CInt(Strings.Right(CStr(ListBox1.Items(ASelectIdxE)), 4))
+            ' Each selected project (Ctrl+click may pick them apart), by the number its item ends in.
+            For Each idx As Integer In ListBox1.SelectedIndices
+                Dim pj As Integer = CInt(Strings.Right(CStr(ListBox1.Items(idx)), 4))
                 For k As Integer = 1 To APjSiwakeDatasu(pj)
-                    DataGridView1.Rows.Add(1)
                     c = APjSiwakeData(pj, k)
-                    FromAtoDataGridview(c)
+                    ' Records already moved as tasks carry the "*" and are not moved again; the
+                    ' others get it, as a task move gives it, so no list shows them again.
+                    If InStr(Awp3Zissibi(c), "*") = 0 Then
+                        DataGridView1.Rows.Add(1)
+                        FromAtoDataGridview(c)
+                        Awp3Zissibi(c) = "*" & Awp3Zissibi(c)
+                    End If
                 Next
             Next
             ' Removes from the end backward, so lower indices still point at the selected items.
-            For idx As Integer = ASelectIdxE To ASelectIdxS Step -1
-                ListBox1.Items.RemoveAt(idx)
+            For idx As Integer = ListBox1.Items.Count - 1 To 0 Step -1
+                If ListBox1.GetSelected(idx) Then ListBox1.Items.RemoveAt(idx)
             Next
             ' Emptied whenever projects are taken from ListBox1.
             ListBox3.Items.Clear()
             読込fromA = True
         ElseIf sourcelist = "List2" And ListBox2.SelectedItems.Count > 0 Then
-            BSelectIdxS = ListBox2.SelectedIndices(0)
-            BSelectIdxE = BSelectIdxS + ListBox2.SelectedItems.Count - 1
-            For pj As Integer = CInt(Strings.Right(CStr(ListBox2.Items(BSelectIdxS)), 4)) To CInt(Strings.Right(CStr(ListBox2.Items(BSelectIdxE)), 4))
+            For Each idx As Integer In ListBox2.SelectedIndices
+                Dim pj As Integer = CInt(Strings.Right(CStr(ListBox2.Items(idx)), 4))
                 For k As Integer = 1 To BPjSiwakeDatasu(pj)
-                    DataGridView1.Rows.Add(1)
                     c = BPjSiwakeData(pj, k)
-                    FromBtoDatagridview(c)
+                    If InStr(Bwp3Zissibi(c), "*") = 0 Then
+                        DataGridView1.Rows.Add(1)
+                        FromBtoDatagridview(c)
+                        Bwp3Zissibi(c) = "*" & Bwp3Zissibi(c)
+                    End If
                 Next
             Next
-            For idx As Integer = BSelectIdxE To BSelectIdxS Step -1
-                ListBox2.Items.RemoveAt(idx)
+            For idx As Integer = ListBox2.Items.Count - 1 To 0 Step -1
+                If ListBox2.GetSelected(idx) Then ListBox2.Items.RemoveAt(idx)
             Next
             ' Emptied whenever projects are taken from ListBox2.
             ListBox4.Items.Clear()

@@ -349,4 +349,38 @@ Public Class WP3PJFileEditTests
         End Using
     End Sub
 
+    ''' <summary>Projects picked apart with Ctrl+click in list A: exactly those move.</summary>
+    <Fact>
+    Public Sub 離れたプロジェクトを選んで移す()
+        LoadInto(f.Button1, A)
+        f.ListBox1.SetSelected(0, True)
+        f.ListBox1.SetSelected(2, True)
+        SetField("sourcelist", "List1")
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal({"年末棚卸し", "引越し準備"}, Enumerable.Range(0, f.DataGridView1.Rows.Count).Select(Function(r) CStr(f.DataGridView1("プロジェクト名", r).Value)).Distinct())
+        Assert.Equal({"2027/01/31  A社ホームページ改修", "2027/04/01  新人研修"}, f.ListBox1.Items.Cast(Of String).Select(Function(s) Left(s, InStr(s, "   ") - 1)))
+    End Sub
+
+    ''' <summary>A task moved after a project: the moved project stays out of list A; the task's own project moved later brings the task once.</summary>
+    <Fact>
+    Public Sub プロジェクトの後に作業を移す()
+        LoadInto(f.Button1, A)
+        f.ListBox1.SetSelected(0, True)
+        SetField("sourcelist", "List1")
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Dim moved = f.DataGridView1.Rows.Count
+        f.ListBox1.SetSelected(0, True)
+        Run("ListBox1_MouseUp", f.ListBox1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        f.ListBox3.SetSelected(0, True)
+        Run("ListBox3_MouseUp", f.ListBox3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(moved + 1, f.DataGridView1.Rows.Count)
+        Assert.Equal({"2027/01/31  A社ホームページ改修", "2027/03/20  引越し準備", "2027/04/01  新人研修"}, f.ListBox1.Items.Cast(Of String).Select(Function(s) Left(s, InStr(s, "   ") - 1)))
+        ' then that task's project (3 tasks): the task already moved is not added again
+        f.ListBox1.SetSelected(0, True)
+        SetField("sourcelist", "List1")
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(moved + 3, f.DataGridView1.Rows.Count)
+    End Sub
+
 End Class
