@@ -438,9 +438,17 @@ Partial Public Class WP3PJFileEdit
             FilePut(1, 200)
         Next
 
+        ' WorkPlan3 takes each project's records as one run when it opens a file (its own writer
+        ' keeps them so), so they go out in the order it sorts them: 実施日, project, 作業予定日,
+        ' 作業内容. ListBox5 is sorted; the row number rides in the last four characters.
+        For K = 0 To DataGridView1.Rows.Count - 1
+            ListBox5.Items.Add(DataGridView1.Item("実施日", K).Value & DataGridView1.Item("プロジェクト名", K).Value & DataGridView1.Item("作業予定日", K).Value & DataGridView1.Item("作業内容", K).Value & K.ToString("000#"))
+        Next
+
         ' TmpWP3data0 is reused for every row, so each field must be assigned on each pass. Yobi2
         ' is cleared so that no value from an earlier row carries into the next record.
-        For K = 0 To DataGridView1.Rows.Count - 1
+        For jj = 0 To ListBox5.Items.Count - 1
+            K = CInt(Strings.Right(ListBox5.Items(jj), 4))
             TmpWP3data0.group = DataGridView1.Item("グループ名", K).Value
             TmpWP3data0.Zissibi = DataGridView1.Item("実施日", K).Value
             TmpWP3data0.Project = DataGridView1.Item("プロジェクト名", K).Value
@@ -452,7 +460,9 @@ Partial Public Class WP3PJFileEdit
             TmpWP3data0.FileData = DataGridView1.Item("WP3DataFile", K).Value
             TmpWP3data0.Syoribi = DataGridView1.Item("処理日", K).Value
 
-            TmpWP3data0.MarkOnOff = DataGridView1.Item("MarkOnOff", K).Value
+            ' A row added or pasted in the grid may hold Nothing or "" here (CBool("") throws):
+            ' only "True" marks the record.
+            TmpWP3data0.MarkOnOff = (LCase(DataGridView1.Item("MarkOnOff", K).Value) = "true")
 
             FilePut(1, TmpWP3data0)
 
@@ -743,14 +753,42 @@ Partial Public Class WP3PJFileEdit
             Next
         End If
 
+        ' WorkPlan3 reads on to the fields its own writer puts here: column-width auto adjust, the
+        ' list form, each memo's colour (A = 0: the default) and font (no name: the default), the
+        ' calendar image, two start options, the template display periods and, last, the group
+        ' selection. All Group selected is what shows the rows there.
+        FilePut(1, False)
+        Intb = LenB("月毎表示")
+        FilePut(1, Intb)
+        FilePut(1, "月毎表示")
+        Dim Memosu As Integer = If(TukigotoMemoHikitugi, ABTukigotomemolabelsu, 0)
+        For InI = 1 To 4 * Memosu
+            FilePut(1, 0)
+        Next
+        For InI = 1 To Memosu
+            FilePut(1, CShort(0))
+            FilePut(1, 0)
+            FilePut(1, 0)
+        Next
+        FilePut(1, 0)
+        FilePut(1, False)
+        FilePut(1, False)
+        For InI = 1 To 2 * k2 + k3
+            FilePut(1, 0)
+        Next
+        FilePut(1, True)
+        For InI = 1 To TmpGroupsu
+            FilePut(1, False)
+        Next
+
 ' This point is reached both after normal completion and after any error since On Error, so the
-' close and the flag below always run.
+' file is always closed; Err.Number is 0 only when everything above was written.
 L0:
         FileClose(1)
-        If TmpCurrentDataPF <> Nothing Then
+        If Err.Number = 0 And TmpCurrentDataPF <> Nothing Then
             MsgBox("「" & ABWP3DataPF & "」 が新しく作られました。" & vbCrLf & "作成データには各種設定の一部が引き継がれません。" & vbCrLf & "読み込んだ後は各種設定を行ってください。")
+            NwpKirokuzumi = True
         End If
-        NwpKirokuzumi = True
     End Sub
 
 End Class

@@ -131,12 +131,13 @@ Partial Public Class WP3PJFileEdit
     Public Function GetGroupsu()
         'ListBox5にプロジェクトグループを展開
         ListBox5.Items.Clear()
-        ' Row 0 is read unconditionally, so the grid needs at least one row.
-        ListBox5.Items.Add(DataGridView1.Item("グループ名", 0).Value)
+        ' Row 0 is read unconditionally, so the grid needs at least one row. An added row's empty
+        ' group cell (Nothing, which a list refuses) counts as the group "".
+        ListBox5.Items.Add(DataGridView1.Item("グループ名", 0).Value & "")
         For aa As Integer = 1 To DataGridView1.Rows.Count - 1
             ' ListBox5 is left holding the distinct group names.
-            If ListBox5.Items.IndexOf(DataGridView1.Item("グループ名", aa).Value) = -1 Then
-                ListBox5.Items.Add(DataGridView1.Item("グループ名", aa).Value)
+            If ListBox5.Items.IndexOf(DataGridView1.Item("グループ名", aa).Value & "") = -1 Then
+                ListBox5.Items.Add(DataGridView1.Item("グループ名", aa).Value & "")
             End If
         Next
         TmpGroupsu = ListBox5.Items.Count

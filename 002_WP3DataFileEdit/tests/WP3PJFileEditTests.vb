@@ -43,7 +43,7 @@ Public Class WP3PJFileEditTests
     End Sub
 
     ' ---- answers to the dialogs, one after the other, from a timer ----
-    Private Sub Answers(ParamArray steps() As Func(Of Boolean))
+    Private Function Answers(ParamArray steps() As Func(Of Boolean)) As Timer
         Dim q As New Queue(Of Func(Of Boolean))(steps)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
@@ -51,7 +51,8 @@ Public Class WP3PJFileEditTests
                                If q.Count = 0 Then t.Stop()
                            End Sub
         t.Start()
-    End Sub
+        Return t
+    End Function
 
     ''' <summary>Clicks the button of the message box now open.</summary>
     Private Function Press(text As String) As Func(Of Boolean)
@@ -108,16 +109,19 @@ Public Class WP3PJFileEditTests
 
     ''' <summary>Menu 作成データファイルを記録 with both lists loaded: memo answer, Panel3 choice, file name.</summary>
     Private Sub Save(file As String, memos As String, fromB As Boolean)
-        Answers(Press(memos),
-                Function()
-                    If Not f.Panel3.Visible Then Return False
-                    If fromB Then f.RadioButton2.Checked = True Else f.RadioButton1.Checked = True
-                    f.OK_Button.PerformClick()
-                    Return True
-                End Function,
-                Choose(f.SaveFileDialog1, file), Press("OK"))
+        Answers(Press(memos), Inherit(fromB), Choose(f.SaveFileDialog1, file), Press("OK"))
         f.新規作成データファイル登録ToolStripMenuItem.PerformClick()
     End Sub
+
+    ''' <summary>Panel3: the settings of list A or B, then OK.</summary>
+    Private Function Inherit(fromB As Boolean) As Func(Of Boolean)
+        Return Function()
+                   If Not f.Panel3.Visible Then Return False
+                   If fromB Then f.RadioButton2.Checked = True Else f.RadioButton1.Checked = True
+                   f.OK_Button.PerformClick()
+                   Return True
+               End Function
+    End Function
 
     <Fact>
     Public Sub 既存データファイルをAとBに読み込む()
@@ -263,6 +267,8 @@ Public Class WP3PJFileEditTests
             GetType(WP3PJFileEdit).GetField("AWP3DataPF", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(g, file)
             GetType(WP3PJFileEdit).GetMethod("DataInputToA", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, Nothing)
             Assert.Equal(15, get_("Azenwpdatasu"))
+            ' every row, in WorkPlan3's order: 実施日, project, 作業予定日, 作業内容
+            rows = rows.OrderBy(Function(x) x(0) & x(1) & x(2) & x(3)).ToArray()
             For r = 0 To 14
                 Dim k = r + 1
                 Assert.Equal(rows(r), {get_("Awp3Zissibi")(k), get_("Awp3Project")(k), get_("Awp3Sagyoyoteibi")(k), get_("Awp3Sagyo")(k), get_("Awp3group")(k),
@@ -347,6 +353,77 @@ Public Class WP3PJFileEditTests
         Using key = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
             Assert.Equal("", key.GetValue("FEditSavedFile"))
         End Using
+    End Sub
+
+    ''' <summary>A row added with 行追加 (its cells empty, MarkOnOff "" as in a pasted row) is written like the others: the file reads back whole.</summary>
+    <Fact>
+    Public Sub 追加した行も記録して読み直す()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        MoveAll()
+        Run("Label8_Click", f.Label8, EventArgs.Empty)
+        f.DataGridView1.CurrentCell = f.DataGridView1(0, 14)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Insert))
+        f.DataGridView1("作業内容", 14).Value = "追加した作業"
+        f.DataGridView1("MarkOnOff", 14).Value = ""
+        Dim file = Path.Combine(dir, "added.wp3p")
+        Save(file, "Yes", False)
+        ' the new file loads into list A again, whole: every row, the memos and the templates
+        LoadInto(f.Button1, file)
+        Assert.Equal(16, Field("Azenwpdatasu"))
+        Assert.Contains("追加した作業", CType(Field("Awp3Sagyo"), String()))
+        Assert.Equal(3, Field("ATukigotomemolabelsu"))
+        Assert.Equal(1, Field("A年定型データ数"))
+    End Sub
+
+    ''' <summary>A save that fails half-way (here the folder refuses the file) reports no new file.</summary>
+    <Fact>
+    Public Sub 記録に失敗したら作成を知らせない()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        MoveAll()
+        Dim reported As Boolean
+        Dim t = Answers(Press("No"), Inherit(False), Choose(f.SaveFileDialog1, "/proc/refused.wp3p"),
+                        Function()
+                            reported = Press("OK")()
+                            Return reported
+                        End Function)
+        f.新規作成データファイル登録ToolStripMenuItem.PerformClick()
+        t.Stop()
+        Assert.False(reported)
+        Assert.False(Field("NwpKirokuzumi"))
+    End Sub
+
+    ''' <summary>WorkPlan3's own reader (its main window, from the programs' folder out/) opens a file the editor made with All Group selected and each project's records together, so it shows the rows, each once.</summary>
+    <Fact>
+    Public Sub 作ったファイルをWorkPlan3で開くと行が表示される()
+        LoadInto(f.Button1, A)
+        LoadInto(f.Button2, B)
+        ' a task of A社 first, the rest of its project after the other projects
+        f.ListBox1.SetSelected(1, True)
+        Run("ListBox1_MouseUp", f.ListBox1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        f.ListBox3.SetSelected(0, True)
+        Run("ListBox3_MouseUp", f.ListBox3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        MoveAll()
+        Dim file = Path.Combine(dir, "forWorkPlan3.wp3p")
+        Save(file, "Yes", False)
+        Dim main = Assembly.LoadFrom(Path.Combine(Application.StartupPath, "..", "..", "..", "..", "out", "WorkPlan3+Img.exe"))
+        Dim bas = main.GetType("WorkPlan3.WP3bas")
+        bas.GetField("WP3DataPF").SetValue(Nothing, file)
+        Dim check = main.GetType("WorkPlan3.WorkCheck")
+        Dim w As Form = Activator.CreateInstance(check)
+        Dim label = Function(n As String) CType(check.GetProperty(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w), Label).Text
+        Try
+            check.GetMethod("各種設定とデータの読み込み").Invoke(w, Nothing)
+            Assert.Equal(15, bas.GetField("zenwpdatasu").GetValue(Nothing))
+            Assert.Equal(3, bas.GetField("Tukigotomemolabelsu").GetValue(Nothing))
+            check.GetMethod("OpenFirstScreen", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(w, Nothing)
+            Assert.Equal({"Projects= 6", "Total= 14"}, {label("Label2"), label("Label4")})
+        Finally
+            w.Dispose()
+            Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
+        End Try
     End Sub
 
     ''' <summary>Projects picked apart with Ctrl+click in list A: exactly those move.</summary>
