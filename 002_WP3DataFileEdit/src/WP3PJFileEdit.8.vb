@@ -155,6 +155,9 @@ L0:
     Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged, DataGridView1.MouseUp
         '選択範囲の先頭行と最終行（行追加・行削除・範囲コピー・範囲移動で使用）
         ' (MouseUp too: Mono does not raise SelectionChanged for every cell added to a selection.)
+        ' With nothing selected (after a delete, say) the range holds no row.
+        StartRow = 0
+        EndRow = -1
         If DataGridView1.SelectedCells.Count = 0 Then
             Exit Sub
         End If
@@ -163,6 +166,7 @@ L0:
     End Sub
 
     Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
+        範囲キー = Keys.None
         If e.KeyCode = Keys.Insert And e.Shift Then
             行挿入_Click(sender, e)
         ElseIf e.KeyCode = Keys.Insert Then
@@ -180,15 +184,43 @@ L0:
         Else
             Exit Sub
         End If
+        ' Kept until the key is released (KeyUp): see CellBeginEdit.
+        範囲キー = e.KeyCode
         e.SuppressKeyPress = True
+    End Sub
+
+    Private Sub DataGridView1_KeyUp(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyUp
+        If e.KeyCode = 範囲キー Then
+            範囲キー = Keys.None
+        End If
     End Sub
 
     Private Sub DataGridView1_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DataGridView1.CellBeginEdit
         ' Mono's grid opens the cell editor for Ctrl+C/X/V as for any letter: here they are the
-        ' range commands.
-        If Control.ModifierKeys = Keys.Control Then
+        ' range commands. It does so at the key's release too, when Ctrl may be up already, and
+        ' for a right-click on the current cell, which opens the context menu instead.
+        If Control.ModifierKeys = Keys.Control Or 範囲キー <> Keys.None Or 右クリック前の選択 IsNot Nothing Then
             e.Cancel = True
         End If
+    End Sub
+
+    Private Sub DataGridView1_MouseDown(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseDown
+        ' Mono: a click does not give the keys back to the grid after Esc closed a cell editor, and
+        ' a right-click selects the clicked cell alone; the context menu gets back the cells
+        ' selected before (ContextMenuStrip1_Opening).
+        DataGridView1.Focus()
+        右クリック前の選択 = If(e.Button = MouseButtons.Right, DataGridView1.SelectedCells.Cast(Of DataGridViewCell).ToArray(), Nothing)
+    End Sub
+
+    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+        If 右クリック前の選択 Is Nothing Then
+            Exit Sub
+        End If
+        DataGridView1.ClearSelection()
+        For Each cell As DataGridViewCell In 右クリック前の選択
+            cell.Selected = True
+        Next
+        右クリック前の選択 = Nothing
     End Sub
 
     Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
@@ -222,7 +254,7 @@ L0:
     End Sub
 
     Private Sub 範囲コピー_Click(sender As Object, e As EventArgs) Handles 範囲コピー.Click
-        If DataGridView1.SelectionMode = DataGridViewSelectionMode.CellSelect Then
+        If DataGridView1.SelectionMode = DataGridViewSelectionMode.CellSelect And StartRow <= EndRow Then
             'クリップボードをクリアする
             Clipboard.Clear()
 

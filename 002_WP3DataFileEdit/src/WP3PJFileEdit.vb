@@ -267,6 +267,8 @@ Partial Public Class WP3PJFileEdit
 
     Private StartRow As Integer
     Private EndRow As Integer
+    Private 範囲キー As Keys
+    Private 右クリック前の選択 As DataGridViewCell()
     Private NwpKirokuzumi As Boolean
     Private AFileDatanasi As Boolean
     Private BFileDatanasi As Boolean

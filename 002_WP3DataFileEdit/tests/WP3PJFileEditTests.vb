@@ -460,4 +460,83 @@ Public Class WP3PJFileEditTests
         Assert.Equal(moved + 3, f.DataGridView1.Rows.Count)
     End Sub
 
+    ''' <summary>Shift+Delete twice: the second, with no row selected, deletes nothing.</summary>
+    <Fact>
+    Public Sub 行削除を続けて二度()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        Run("Label8_Click", f.Label8, EventArgs.Empty)
+        f.DataGridView1.CurrentCell = f.DataGridView1(0, 8)
+        For r = 8 To 10
+            f.DataGridView1.Rows(r).Selected = True
+        Next
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Delete Or Keys.Shift))
+        Dim rows = Enumerable.Range(0, 8).Select(Function(r) Join(Row(r), vbTab)).ToArray()
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.Delete Or Keys.Shift))
+        Assert.Equal(rows, Enumerable.Range(0, f.DataGridView1.Rows.Count).Select(Function(r) Join(Row(r), vbTab)))
+        ' 範囲移動 (Ctrl+X, cell mode) on the same empty range
+        Run("Label8_Click", f.Label8, EventArgs.Empty)
+        Assert.Equal(0, f.DataGridView1.SelectedCells.Count)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.X Or Keys.Control))
+        Assert.Equal(rows, Enumerable.Range(0, f.DataGridView1.Rows.Count).Select(Function(r) Join(Row(r), vbTab)))
+    End Sub
+
+    ''' <summary>The context menu on a range of rows, as under Mono: a right-click selects the clicked cell alone and, on the current cell, opens its editor; 範囲コピー and 範囲貼付 still copy and paste the rows.</summary>
+    <Fact>
+    Public Sub 右クリックのメニューで範囲をコピーし貼り付ける()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        Dim r0 = Row(0), r1 = Row(1)
+        SelectCells(0, 1, 3)
+        RightClick(3, 5, f.範囲コピー)
+        Assert.Equal(Join(r0, vbTab) & vbCrLf & Join(r1, vbTab), Clipboard.GetText())
+        RightClick(3, 5, f.範囲貼付)
+        f.DataGridView1.EndEdit()
+        Assert.Equal({Join(r0, vbTab), Join(r1, vbTab)}, {Join(Row(5), vbTab), Join(Row(6), vbTab)})
+    End Sub
+
+    ''' <summary>A right-click on cell (col, row) as Mono's grid takes it, then a context menu item.</summary>
+    Private Sub RightClick(col As Integer, row As Integer, item As ToolStripItem)
+        Dim grid = f.DataGridView1
+        Dim at = grid.GetCellDisplayRectangle(col, row, False)
+        Dim click As New MouseEventArgs(MouseButtons.Right, 1, at.X + 5, at.Y + 5, 0)
+        GetType(DataGridView).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
+        f.ContextMenuStrip1.Show(grid, at.Location)
+        GetType(DataGridView).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
+        item.PerformClick()
+        f.ContextMenuStrip1.Close()
+    End Sub
+
+    ''' <summary>Ctrl+X with Ctrl up before the X: Mono's grid asks to edit at the X's release; the cell editor stays shut.</summary>
+    <Fact>
+    Public Sub 範囲移動のキーを離してもセルは編集にならない()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        SelectCells(0, 1, 3)
+        Run("DataGridView1_KeyDown", f.DataGridView1, New KeyEventArgs(Keys.X Or Keys.Control))
+        Assert.Equal(9, f.DataGridView1.Rows.Count)
+        f.DataGridView1.BeginEdit(True)
+        Assert.False(f.DataGridView1.IsCurrentCellInEditMode)
+        Run("DataGridView1_KeyUp", f.DataGridView1, New KeyEventArgs(Keys.X))
+        f.DataGridView1.BeginEdit(True)
+        Assert.True(f.DataGridView1.IsCurrentCellInEditMode)
+        f.DataGridView1.CancelEdit()
+    End Sub
+
+    ''' <summary>Esc closes a cell editor and Mono's grid keeps no keyboard focus: a click on the grid takes the keys back.</summary>
+    <Fact>
+    Public Sub Escの後クリックでキーが戻る()
+        LoadInto(f.Button1, A)
+        MoveAll()
+        Dim grid = f.DataGridView1
+        grid.CurrentCell = grid(3, 0)
+        grid.BeginEdit(True)
+        ' what Mono's grid does at Esc
+        grid.CancelEdit()
+        Assert.False(grid.Focused)
+        Dim at = grid.GetCellDisplayRectangle(3, 1, False)
+        GetType(DataGridView).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, at.X + 5, at.Y + 5, 0)})
+        Assert.True(grid.Focused)
+    End Sub
+
 End Class
