@@ -13,7 +13,7 @@ Partial Public Class WP3各種設定
         'メモファイルdriveﾉｰﾄﾞ表示とノード選択
         Dim di As String = Mid(targetfile, 1, 3)
         Dim Node1 As System.Windows.Forms.TreeNode
-        Dim dirs() As String = Split(targetfile, "\")
+        Dim dirs() As String = Split(Replace(targetfile, "/", "\"), "\")
 
         ' Only tabs 0, 1 and 4 have a tree and a list; on any other tab the pair set by the
         ' previous caller stays in use.
@@ -40,8 +40,8 @@ Partial Public Class WP3各種設定
         For Each di In System.IO.Directory.GetLogicalDrives()
             ' Selecting a node raises AfterSelect, which loads its subfolders, so each node must
             ' be selected before its Nodes collection is searched on the next step; that is what
-            ' lets the loop below walk down level by level. A Unix root "/" gives an empty node, so
-            ' the paths below it read "\tmp\..." like a drive's "C:\...".
+            ' lets the loop below walk down level by level. A Unix root "/" gives a node without
+            ' text (drawn as "/"), so with "/" as PathSeparator the paths below it read "/tmp/...".
             Node1 = New System.Windows.Forms.TreeNode(di.Replace("\", "").TrimEnd("/"c), 0, 1)
             CtrlTreeViewName.Nodes.Add(Node1)
             If System.IO.File.Exists(targetfile) And di.Replace("\", "").TrimEnd("/"c) = dirs(0) Then
@@ -53,7 +53,7 @@ Partial Public Class WP3各種設定
                 ' matches a folder node, while "C:\Work\plan.wp3p" matches none, so the selection
                 ' stops on the folder that holds the file.
                 For i As Integer = 1 To UBound(dirs)
-                    targetpath = targetpath & "\" & dirs(i)
+                    targetpath = targetpath & CtrlTreeViewName.PathSeparator & dirs(i)
                     On Error Resume Next
                     If i = 1 Then
                         Dim count As Integer = Node1.GetNodeCount(True)
@@ -122,7 +122,7 @@ Partial Public Class WP3各種設定
         'フォルダドライブノード表示とノード選択
         Dim di As String
         Dim Node1 As System.Windows.Forms.TreeNode
-        Dim dirs() As String = Split(targetfolder, "\")
+        Dim dirs() As String = Split(Replace(targetfolder, "/", "\"), "\")
 
         ' Backup folders are always browsed in TreeView1, whatever tab is active.
         TreeView1.Nodes.Clear()
@@ -138,7 +138,7 @@ Partial Public Class WP3各種設定
                 Node1.Expand()  'ドライブノードも展開
                 Dim targetpath As String = dirs(0)
                 For i As Integer = 1 To UBound(dirs)
-                    targetpath = targetpath & "\" & dirs(i)
+                    targetpath = targetpath & CtrlTreeViewName.PathSeparator & dirs(i)
                     If i = 1 Then
                         Dim count As Integer = Node1.GetNodeCount(True)
                         Dim j As Integer
@@ -200,6 +200,14 @@ Partial Public Class WP3各種設定
             'アクセス拒否などの例外が発生したときは，何もしない
         End Try
 
+    End Sub
+
+    ' Mono: the root "/" of a Unix file system is a node without text, so that FullPath gives
+    ' "/tmp/.."; it is drawn as "/". Mono leaves the highlight of the selected node to this handler.
+    Private Sub TreeView_DrawNode(sender As Object, e As DrawTreeNodeEventArgs) Handles TreeView1.DrawNode, TreeView2.DrawNode, TreeView3.DrawNode
+        If (e.State And TreeNodeStates.Selected) <> 0 Then e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
+        e.DrawDefault = e.Node.Text <> ""
+        If e.Node.Text = "" Then TextRenderer.DrawText(e.Graphics, "/", e.Node.TreeView.Font, e.Bounds.Location, e.Node.TreeView.ForeColor)
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
@@ -473,7 +481,8 @@ L0:
         ' is released before the next one is loaded.
         PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
-        Dim motofoldername As String = TreeView2.SelectedNode.FullPath + "\"
+        ' PathSeparator: GDI+ under Mono takes no "\" in a path.
+        Dim motofoldername As String = TreeView2.SelectedNode.FullPath + TreeView2.PathSeparator
         Dim gazoname As String = ListView2.SelectedItems(0).Text
         Label8.Text = motofoldername + gazoname
         PictureBox1.Image = System.Drawing.Image.FromFile(Label8.Text)

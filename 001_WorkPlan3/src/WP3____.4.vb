@@ -769,7 +769,7 @@ L0:
             Else
                 If MsgBox(fname & "　は，指定のフォルダに有りません" & vbCrLf &
                           "新しいデータファイルを作りますか ?", vbQuestion + vbYesNo) <> MsgBoxResult.Yes Then Exit Sub
-                If InStrRev(fname, "\") > 1 Then System.IO.Directory.CreateDirectory(Strings.Left(fname, InStrRev(fname, "\") - 1))
+                If InStrRev(Replace(fname, "/", "\"), "\") > 1 Then System.IO.Directory.CreateDirectory(Strings.Left(fname, InStrRev(Replace(fname, "/", "\"), "\") - 1))
                 System.IO.File.Create(fname).Close()
                 FileFolderSet()
                 NewWP3DataPF = True

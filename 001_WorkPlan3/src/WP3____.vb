@@ -100,6 +100,14 @@ Partial Public Class WP3各種設定
         CtrlTreeViewName = TreeView1
         CtrlListViewName = ListView1
 
+        ' Mono: "/" joins the folders of a Unix path in the trees (see TreeView_DrawNode); the root
+        ' without text is selected by a click anywhere on its row.
+        If IO.Path.DirectorySeparatorChar = "/" Then
+            For Each tv As TreeView In {TreeView1, TreeView2, TreeView3}
+                tv.PathSeparator = "/" : tv.DrawMode = TreeViewDrawMode.OwnerDrawText : tv.FullRowSelect = True
+            Next
+        End If
+
         ' The tree view starts on the path shown in TextBox1, which is also the highlighted box.
         targetfile = TextBox1.Text
 
@@ -256,19 +264,19 @@ L0:
         UseAppPathandExeFileName = Nothing
 
         If ListBox1.Items.Count > 0 Then
-            ' With no names yet, each name is the text after the last backslash, e.g.
-            ' "C:\Tools\edit.exe" gives InStrRev 9 and Mid from 10, "edit.exe". With no backslash
+            ' With no names yet, each name is the text after the last backslash (or "/"), e.g.
+            ' "C:\Tools\edit.exe" gives InStrRev 9 and Mid from 10, "edit.exe". With neither
             ' InStrRev is 0 and the whole string is kept.
             If UseAppName = Nothing Then
                 ' Stops one short so the last item can be appended without a trailing comma.
                 For k As Integer = 0 To ListBox1.Items.Count - 2
                     UseAppPathandExeFileName = UseAppPathandExeFileName & ListBox1.Items(k) & ","
-                    i = InStrRev(ListBox1.Items(k), "\")
+                    i = InStrRev(Replace(ListBox1.Items(k), "/", "\"), "\")
                     UseAppName = UseAppName & Mid(ListBox1.Items(k), i + 1) & ","
                     UseAppDic(CStr(ListBox1.Items(k))) = ListBox1.Items(k)
                 Next
                 UseAppPathandExeFileName = UseAppPathandExeFileName & ListBox1.Items(ListBox1.Items.Count - 1)
-                i = InStrRev(ListBox1.Items(ListBox1.Items.Count - 1), "\")
+                i = InStrRev(Replace(ListBox1.Items(ListBox1.Items.Count - 1), "/", "\"), "\")
                 UseAppName = UseAppName & Mid(ListBox1.Items(ListBox1.Items.Count - 1), i + 1)
                 UseAppDic(CStr(ListBox1.Items(ListBox1.Items.Count - 1))) = ListBox1.Items(ListBox1.Items.Count - 1)
             Else
@@ -277,7 +285,7 @@ L0:
                     UseAppPathandExeFileName = UseAppPathandExeFileName & ListBox1.Items(k) & ","
                     ' An existing entry keeps its stored name and is not reset to the file name.
                     If UseAppDic.ContainsKey(ListBox1.Items(k)) = False Then
-                        i = InStrRev(ListBox1.Items(k), "\")
+                        i = InStrRev(Replace(ListBox1.Items(k), "/", "\"), "\")
                         UseAppDic.Add(CStr(ListBox1.Items(k)), Mid(ListBox1.Items(k), i + 1))
                     End If
                     UseAppName = UseAppName & UseAppDic(CStr(ListBox1.Items(k))) & ","

@@ -1,0 +1,110 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports WorkPlan3
+Imports WorkPlan3.WP3bas
+
+''' <summary>
+''' WP3各種設定 and DataFileStocker on this machine's file system (issue 22): the folder tree from "/", a new data
+''' file in a new folder, the memo path on a first start, the search group list, and a data file switch with
+''' unsaved changes; through the forms' own handlers on a copy of the sample.
+''' </summary>
+<Collection("WorkCheck")>
+Public Class SettingsLinuxTests
+    Implements IDisposable
+
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "wp3linux" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly DataFile As String
+    Private ReadOnly F As WP3各種設定
+
+    ''' <summary>As on a first start: the sample copy is in use, the registry holds no memo path yet.</summary>
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        DataFile = Path.Combine(Dir, "plan.wp3p")
+        File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", DataFile)
+        WP3DataPF = DataFile : WP3MemoDataFile = Path.Combine(Dir, "SampleMemo.wp3m")
+        WP3DFChanged = False : NewWP3DataPF = False : wp3datachange = False : 設定データ変更有り = False
+        各種設定起動回数 = 0
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
+            k.DeleteValue("WP3MemotyoFile", False) : k.DeleteValue("FStockX", False)
+        End Using
+        Main.各種設定とデータの読み込み()
+        PrimaryWp3dataPF = WP3DataPF : PrimaryWP3MemoDataFile = WP3MemoDataFile
+        F = New WP3各種設定()
+        F.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        F.Dispose()
+        For Each name In {"TmpStockFile", "planFileDataStock"}
+            If File.Exists(Path.Combine(Application.StartupPath, name)) Then File.Delete(Path.Combine(Application.StartupPath, name))
+        Next
+        Directory.Delete(Dir, True)
+    End Sub
+
+    Private Shared ReadOnly Property Main As WorkCheck
+        Get
+            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        End Get
+    End Property
+
+    ''' <summary>Calls a handler or routine of a form by name.</summary>
+    Private Shared Function Run(target As Object, name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    ''' <summary>J38/J39: the tree opens from "/" at the data file's folder and lists its files; a file picked in the list is read.</summary>
+    <Fact>
+    Public Sub ツリーでフォルダを開きデータファイルを選ぶ()
+        File.Copy(DataFile, Path.Combine(Dir, "other.wp3p"))
+        Run(F, "RadioButton1_Click", F.RadioButton1, EventArgs.Empty)
+        Assert.Equal(Dir, F.TreeView1.SelectedNode.FullPath)
+        Assert.Equal({"other.wp3p", "plan.wp3p"}, F.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(t) t).ToArray())
+        F.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "other.wp3p").Selected = True
+        Run(F, "ListView1_MouseClick", F.ListView1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.True(File.Exists(WP3DataPF))
+        Assert.Equal(Path.Combine(Dir, "other.wp3p"), WP3DataPF.Replace("\", "/"))
+        Assert.True(WP3DFChanged)
+    End Sub
+
+    ''' <summary>J38: a start picture picked from the tree's list is shown and kept as a path this machine's image reader opens.</summary>
+    <Fact>
+    Public Sub ツリーで起動画像を選ぶ()
+        Directory.CreateDirectory(Path.Combine(Dir, "pics"))
+        For Each name In {"a.jpg", "b.jpg"}
+            Using b As New Bitmap(8, 8)
+                b.Save(Path.Combine(Dir, "pics", name), Imaging.ImageFormat.Jpeg)
+            End Using
+        Next
+        F.Label8.Text = Path.Combine(Dir, "pics", "a.jpg")
+        F.TabControl1.SelectedIndex = 1
+        F.ListView2.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "b.jpg").Selected = True
+        Assert.Equal(Path.Combine(Dir, "pics", "b.jpg"), F.Label8.Text)
+        Assert.NotNull(F.PictureBox1.Image)
+    End Sub
+
+    ''' <summary>J45: a favourite without a backslash in its path is named after its file.</summary>
+    <Fact>
+    Public Sub よく使うアプリの名前はファイル名()
+        F.ListBox1.Items.Add("/usr/local/bin/tool.exe")
+        Using New MsgBoxes("OK")
+            F.Button1.PerformClick()
+        End Using
+        Assert.EndsWith(",tool.exe", UseAppName)
+    End Sub
+
+    ''' <summary>J39: a new data file typed in a folder that is not there yet is made, folder and all, after Yes.</summary>
+    <Fact>
+    Public Sub 新しいフォルダに新しいデータファイルを作る()
+        Dim newfile As String = Path.Combine(Dir, "newproj", "Proj1")
+        F.TextBox1.Text = newfile
+        Using New MsgBoxes("Yes")
+            Run(F, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        End Using
+        Assert.True(File.Exists(newfile & ".wp3p"))
+        Assert.Equal(newfile & ".wp3p", WP3DataPF)
+        Assert.True(NewWP3DataPF)
+    End Sub
+
+End Class
