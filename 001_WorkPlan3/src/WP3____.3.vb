@@ -137,8 +137,9 @@ Partial Public Class WP3各種設定
         tmpMemofile = KeyReg.GetValue("WP3MemotyoFile")
 
         KeyReg.Close()
-        ' The memo file path in the registry takes precedence over the value held in memory.
-        If WP3bas.WP3MemoDataFile <> tmpMemofile Then WP3bas.WP3MemoDataFile = tmpMemofile
+        ' The memo file path in the registry, once there is one, takes precedence over the value
+        ' held in memory.
+        If tmpMemofile <> Nothing And WP3bas.WP3MemoDataFile <> tmpMemofile Then WP3bas.WP3MemoDataFile = tmpMemofile
 
         TextBox2.Text = WP3bas.WP3MemoDataFile
         Label26.Text = "Primary: " & WP3bas.PrimaryWP3MemoDataFile

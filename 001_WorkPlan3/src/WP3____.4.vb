@@ -678,6 +678,7 @@ L0:
     ''' </summary>
     Private Sub FileFolderSet()
         If RadioButton1.Checked AndAlso TextBox1.Text <> WP3DataPF AndAlso System.IO.File.Exists(TextBox1.Text) Then
+            WorkCheck.変更データの保存確認("別のデータファイル")
             WP3DataPF = TextBox1.Text
             NewWP3DataPF = False
             WP3DFChanged = True
@@ -689,6 +690,7 @@ L0:
     'Primaryに戻す
     Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         If WP3DFChanged = True Then
+            WorkCheck.変更データの保存確認("Primaryのデータファイル")
             ' A data file created in this dialog is deleted, as Cancel does.
             If NewWP3DataPF = True Then System.IO.File.Delete(WP3DataPF)
             WP3DataPF = PrimaryWp3dataPF

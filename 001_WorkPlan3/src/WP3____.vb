@@ -71,7 +71,7 @@ Partial Public Class WP3各種設定
 
         openreg.Close()
 
-        If WP3memofile <> WP3MemoDataFile Then
+        If WP3memofile <> Nothing And WP3memofile <> WP3MemoDataFile Then
             WP3MemoDataFile = WP3memofile
         End If
 

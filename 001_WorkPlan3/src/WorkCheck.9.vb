@@ -340,14 +340,7 @@ Partial Public Class WorkCheck
 
 
         ' Saving first lets the editor open the current data rather than the last saved copy.
-        If wp3datachange Or 設定データ変更有り Then
-            If MsgBox("データの変更があります。" & vbCrLf &
-                      "プロジェクトデータファイル編集に移る前に，変更されたデータを保存しますか。", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
-                各種設定及びＰＪデータ記録()
-                ' The settings change flag is not cleared here.
-                wp3datachange = False
-            End If
-        End If
+        変更データの保存確認("プロジェクトデータファイル編集")
 
         With Process1.StartInfo
             .UseShellExecute = True
@@ -358,6 +351,21 @@ Partial Public Class WorkCheck
         Process1.EnableRaisingEvents = True
         Process1.Start()
 
+    End Sub
+
+    ''' <summary>
+    ''' Before the data in memory is left (for the editor, or for another data file in the
+    ''' settings), asks whether to save its changes to the current data file.
+    ''' </summary>
+    Friend Sub 変更データの保存確認(ByVal 移る先 As String)
+        If wp3datachange Or 設定データ変更有り Then
+            If MsgBox("データの変更があります。" & vbCrLf &
+                      移る先 & "に移る前に，変更されたデータを保存しますか。", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+                各種設定及びＰＪデータ記録()
+                ' The settings change flag is not cleared here.
+                wp3datachange = False
+            End If
+        End If
     End Sub
 
     Private Sub 最近使用したファイルToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 最近使用したファイルToolStripMenuItem.Click

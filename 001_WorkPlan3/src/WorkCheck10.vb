@@ -31,7 +31,8 @@ Partial Public Class WorkCheck
         ' The subkey under HKEY_CURRENT_USER is named by the startup path. It stays open until the
         ' window geometry values near the end have been read.
         tmpkey0 = tmpkey0.OpenSubKey(RegistryKeyName())
-        WP3bas.WP3MemoDataFile = tmpkey0.GetValue("WP3MemotyoFile")
+        ' Before the first OK of the settings the registry holds no memo path yet; the one in use is kept.
+        If CStr(tmpkey0.GetValue("WP3MemotyoFile")) <> Nothing Then WP3bas.WP3MemoDataFile = tmpkey0.GetValue("WP3MemotyoFile")
         FileOpen(1, WP3bas.WP3DataPF, OpenMode.Binary)
 
         ' Each string is preceded by the Integer from LenB, so the reader knows how much to take

@@ -107,4 +107,34 @@ Public Class SettingsLinuxTests
         Assert.True(NewWP3DataPF)
     End Sub
 
+    ''' <summary>J38 first start: the memo box shows the memo file in use, and OK records it.</summary>
+    <Fact>
+    Public Sub 初回起動のメモファイルをOKで記録する()
+        Assert.Equal(Path.Combine(Dir, "SampleMemo.wp3m"), F.TextBox2.Text)
+        Using New MsgBoxes("OK")
+            F.Button1.PerformClick()
+        End Using
+        Using k = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(RegistryKeyName())
+            Assert.Equal(Path.Combine(Dir, "SampleMemo.wp3m"), k.GetValue("WP3MemotyoFile"))
+        End Using
+    End Sub
+
+    ''' <summary>J39: switching to another data file with unsaved changes asks first; Yes writes them to the file being left.</summary>
+    <Fact>
+    Public Sub 切替の前に変更を保存する()
+        Dim other As String = Path.Combine(Dir, "other.wp3p")
+        File.Copy(DataFile, other)
+        Kensakudirectry = "/x/search" : wp3datachange = True
+        F.TextBox1.Text = other
+        Using m As New MsgBoxes("Yes")
+            Run(F, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+            Assert.StartsWith("データの変更があります。", m.Texts.Single())
+        End Using
+        Assert.Equal(other, WP3DataPF)
+        Assert.Equal(Path.Combine(Dir, "SampleMemo.wp3m"), F.TextBox2.Text)
+        WP3DataPF = DataFile
+        Main.各種設定とデータの読み込み()
+        Assert.Equal("/x/search", Kensakudirectry)
+    End Sub
+
 End Class

@@ -20,6 +20,7 @@ Public Class SettingsTests
         File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", DataFile)
         WP3DataPF = DataFile : WP3MemoDataFile = Path.Combine(Dir, "memo.wp3m") : WP3dataBackUpFolder = Dir
         WP3DFChanged = False : NewWP3DataPF = False : NewWP3MemoDataFile = False : NewWP3dataBackUpFolder = False
+        wp3datachange = False : 設定データ変更有り = False
         各種設定起動回数 = 0
         Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
             k.SetValue("WP3MemotyoFile", WP3MemoDataFile)
