@@ -92,6 +92,7 @@ Partial Class DataFileStock
         'MenuStrip1
         '
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripComboBox1, Me.グループ名登録ToolStripMenuItem, Me.編修ToolStripMenuItem, Me.フルパスファイルデータ入力ToolStripMenuItem, Me.起動ToolStripMenuItem, Me.ファイル操作ToolStripMenuItem, Me.データ検索ToolStripMenuItem})
+        Me.MenuStrip1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(845, 27)

@@ -1302,6 +1302,7 @@ L0:
     ''' Index 0 stands for all groups and index n for group n. Button1_Click relies on this order.
     ''' </summary>
     Private Sub ListBox2_Gotfocus(sender As Object, e As EventArgs) Handles ListBox2.GotFocus
+        ListBox2.Items.Clear()
         ListBox2.Items.Add(" All Group")
         For i = 0 To ToolStripComboBox1.Items.Count - 1
             ListBox2.Items.Add(ToolStripComboBox1.Items(i))

@@ -137,4 +137,33 @@ Public Class SettingsLinuxTests
         Assert.Equal("/x/search", Kensakudirectry)
     End Sub
 
+    ''' <summary>Opens DataFileStocker for the first time (OK, then the group name Docs).</summary>
+    Private Shared Function Stocker() As DataFileStock
+        Dim s As New DataFileStock
+        Using m As New MsgBoxes("OK"), i As New InputAnswers("Docs")
+            s.Show()
+            Application.DoEvents()
+        End Using
+        Return s
+    End Function
+
+    ''' <summary>J37: the group selector is on the menu bar at the window's default size.</summary>
+    <Fact>
+    Public Sub グループ選択は初期の幅で出る()
+        Using s = Stocker()
+            Assert.Equal(861, s.Width)
+            Assert.Equal(ToolStripItemPlacement.Main, s.ToolStripComboBox1.Placement)
+        End Using
+    End Sub
+
+    ''' <summary>J37: the search panel's group list holds each group once, however often it gets the focus.</summary>
+    <Fact>
+    Public Sub 検索のグループ一覧は一度ずつ()
+        Using s = Stocker()
+            Run(s, "ListBox2_Gotfocus", s.ListBox2, EventArgs.Empty)
+            Run(s, "ListBox2_Gotfocus", s.ListBox2, EventArgs.Empty)
+            Assert.Equal({" All Group", "Docs"}, s.ListBox2.Items.Cast(Of String)())
+        End Using
+    End Sub
+
 End Class
