@@ -680,6 +680,7 @@ L0:
     ''' </summary>
     Private Sub FileFolderSet()
         If RadioButton1.Checked AndAlso TextBox1.Text <> WP3DataPF AndAlso System.IO.File.Exists(TextBox1.Text) Then
+            WorkCheck.変更データの保存確認("別のデータファイル")
             WP3DataPF = TextBox1.Text
             NewWP3DataPF = False
             WP3DFChanged = True
@@ -691,6 +692,7 @@ L0:
     'Primaryに戻す
     Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         If WP3DFChanged = True Then
+            WorkCheck.変更データの保存確認("Primaryのデータファイル")
             ' A data file created in this dialog is deleted, as Cancel does.
             If NewWP3DataPF = True Then System.IO.File.Delete(WP3DataPF)
             WP3DataPF = PrimaryWp3dataPF
@@ -771,7 +773,7 @@ L0:
             Else
                 If MsgBox(fname & "　は，指定のフォルダに有りません" & vbCrLf &
                           "新しいデータファイルを作りますか ?", vbQuestion + vbYesNo) <> MsgBoxResult.Yes Then Exit Sub
-                If InStrRev(fname, "\") > 1 Then System.IO.Directory.CreateDirectory(Strings.Left(fname, InStrRev(fname, "\") - 1))
+                If InStrRev(Replace(fname, "/", "\"), "\") > 1 Then System.IO.Directory.CreateDirectory(Strings.Left(fname, InStrRev(Replace(fname, "/", "\"), "\") - 1))
                 System.IO.File.Create(fname).Close()
                 FileFolderSet()
                 NewWP3DataPF = True
