@@ -113,6 +113,8 @@ Partial Public Class WorkCheck
             End If
             作業ファイル更新()
             Button19.Visible = False
+            ' Handled: Mono's list would take the arrow on as well and select the neighbour too.
+            e.Handled = True
         ElseIf e.Alt And ListBox1.SelectedItems.Count > 0 Then
             FileCopyMove.ShowDialog()
             Button19.Visible = False

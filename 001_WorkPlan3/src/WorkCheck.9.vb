@@ -625,10 +625,10 @@ Partial Public Class WorkCheck
             Dim WP3Key As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryKeyName())
 
             ' The form is reloaded only when the editor saved the same file that is currently
-            ' open.
+            ' open (its dialog joins the path with "/" on Linux, where this program's may hold "").
             Dim savedFile As String = WP3Key.GetValue("FEditSavedFile")
 
-            If WP3DataPF = savedFile Then
+            If Strings.Replace(WP3DataPF, "\", "/") = Strings.Replace(savedFile, "\", "/") Then
                 Me.Enabled = True
                 firstload = False
                 再表示必要 = True

@@ -27,12 +27,16 @@ Public Class MainWindowFaultsTests
     End Function
 
     ''' <summary>A key pressed on the control as Mono passes it on: KeyDown (and the control's own handling) unless
-    ''' neither PreviewKeyDown nor the control takes it as an input key and Mono uses it as a dialog key (focus).</summary>
-    Private Shared Sub Press(c As Control, k As Keys)
+    ''' neither PreviewKeyDown nor the control takes it as an input key and Mono uses it as a dialog key (focus).
+    ''' Gives the KeyDown's arguments: Mono's list handles the key itself unless they are Handled.</summary>
+    Private Shared Function Press(c As Control, k As Keys) As KeyEventArgs
         Dim p As New PreviewKeyDownEventArgs(k)
         Protect(c, "OnPreviewKeyDown", p)
-        If p.IsInputKey OrElse Protect(c, "IsInputKey", k) OrElse Not Protect(c, "ProcessDialogKey", k) Then Protect(c, "OnKeyDown", New KeyEventArgs(k))
-    End Sub
+        If p.IsInputKey OrElse Protect(c, "IsInputKey", k) OrElse Not Protect(c, "ProcessDialogKey", k) Then
+            Press = New KeyEventArgs(k)
+            Protect(c, "OnKeyDown", Press)
+        End If
+    End Function
 
     ''' <summary>A first start with no settings key, its questions answered as given, then shown.</summary>
     Private Shared Sub Start(ParamArray answers() As String)
@@ -64,13 +68,14 @@ Public Class MainWindowFaultsTests
         Assert.Equal(1, W.DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected))
     End Sub
 
-    ''' <summary>J20, J08, J09: Ctrl+Up in the link box, Shift+Down in the group order list and Tab in the grid reach their handlers.</summary>
+    ''' <summary>J20, J08, J09: Ctrl+Up in the link box, Shift+Down in the group order list and Tab in the grid reach their handlers
+    ''' (Ctrl+Up no further: Mono's list would select the neighbour too, and Shift+Delete then remove both).</summary>
     <Fact>
     Public Sub Monoが取るキーも届く()
         Start("Yes")
         W.DataGridView1.CurrentCell = W.DataGridView1(0, 3)
         W.ListBox1.SelectedIndex = 1
-        Press(W.ListBox1, Keys.Up Or Keys.Control)
+        Assert.True(Press(W.ListBox1, Keys.Up Or Keys.Control).Handled)
         Assert.Equal("https://www.example.com/,C:\Work\A社\要件メモ.txt", wp3FileData(5))
         Run("グループ名表示順編集ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
         W.ListBox5.SelectedIndex = 0

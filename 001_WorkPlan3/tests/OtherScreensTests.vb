@@ -409,8 +409,9 @@ Public Class OtherScreensTests
 
         Program(Exe, "WP3DataFileEdit.exe")
         Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
-            k.SetValue("FEditSavedFile", WP3DataPF)
+            k.SetValue("FEditSavedFile", WP3DataPF) ' as the editor's file dialog names it here
         End Using
+        WP3DataPF = Dir & "\plan.wp3p" ' as the program names its file on a first start
         再表示必要 = False : WP3DFChanged = False : wp3datachange = True
         Using m As New MsgBoxes("No")
             Click(W, "仕事データファイル編集ToolStripMenuItem_Click")

@@ -356,7 +356,8 @@ Partial Public Class WP3PJFileEdit
         FilePut(1, ABUseDataFilePathandName)
 
 
-        Intb = 1100
+        ' 起動時表示画面: 0 starts WorkPlan3 on its main window (another value hides it).
+        Intb = 0
         FilePut(1, Intb)
 
         Intb = 600

@@ -420,6 +420,7 @@ Public Class WP3PJFileEditTests
             Assert.Equal(3, bas.GetField("Tukigotomemolabelsu").GetValue(Nothing))
             check.GetMethod("OpenFirstScreen", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(w, Nothing)
             Assert.Equal({"Projects= 6", "Total= 14"}, {label("Label2"), label("Label4")})
+            Assert.Equal(0, bas.GetField("FirstLoadScreen").GetValue(Nothing)) ' the main window, not hidden for a start screen
         Finally
             w.Dispose()
             Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
