@@ -101,16 +101,22 @@ Partial Public Class WorkCheck
             End If
         ElseIf (e.Modifiers = (Keys.Control) And (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up)) Then
             Dim ListItemBuffer As String = ListBox1.Items(ListBox1.SelectedIndex).ToString
+            Dim MovedIndex As Integer
             If e.KeyCode = Keys.Down Then
                 If ListBox1.SelectedIndex + 2 > ListBox1.Items.Count Then Exit Sub
+                MovedIndex = ListBox1.SelectedIndex + 1
                 ListBox1.Items.Insert(ListBox1.SelectedIndex + 2, ListItemBuffer)
                 ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
             ElseIf e.KeyCode = Keys.Up Then '上矢印キーを定義
                 If ListBox1.SelectedIndex < 1 Then Exit Sub
                 Dim UpIndex As Integer = ListBox1.SelectedIndex
+                MovedIndex = UpIndex - 1
                 ListBox1.Items.Insert(UpIndex - 1, ListItemBuffer)
                 ListBox1.Items.RemoveAt(UpIndex + 1)
             End If
+            ' The moved link is the one selected, so that the next key moves it on (its removed
+            ' original took the selection with it).
+            ListBox1.ClearSelected() : ListBox1.SelectedIndex = MovedIndex
             作業ファイル更新()
             Button19.Visible = False
             ' Handled: Mono's list would take the arrow on as well and select the neighbour too.

@@ -634,6 +634,10 @@ Partial Public Class WorkCheck
                 再表示必要 = True
                 WP3DFChanged = True
                 各種設定起動回数 = 0
+                ' The file the editor wrote is read again and shown now (under Mono the window was
+                ' activated already, before this handler ran).
+                各種設定とデータの読み込み()
+                WorkCheck_Activated(Me, EventArgs.Empty)
             End If
         End If
     End Sub

@@ -77,6 +77,9 @@ Public Class MainWindowFaultsTests
         W.ListBox1.SelectedIndex = 1
         Assert.True(Press(W.ListBox1, Keys.Up Or Keys.Control).Handled)
         Assert.Equal("https://www.example.com/,C:\Work\A社\要件メモ.txt", wp3FileData(5))
+        Assert.Equal({0}, W.ListBox1.SelectedIndices.Cast(Of Integer)()) ' the moved link alone, so the next key moves it on
+        Press(W.ListBox1, Keys.Down Or Keys.Control)
+        Assert.Equal("C:\Work\A社\要件メモ.txt,https://www.example.com/", wp3FileData(5))
         Run("グループ名表示順編集ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
         W.ListBox5.SelectedIndex = 0
         Press(W.ListBox5, Keys.Down Or Keys.Shift)

@@ -394,7 +394,8 @@ Public Class OtherScreensTests
         Assert.False(W.ListBox4.Visible)
     End Sub
 
-    ''' <summary>J40/J41: the memo pad and the editor start from the exe folder; the main window hides and comes back; the editor's save reloads.</summary>
+    ''' <summary>J40/J41: the memo pad and the editor start from the exe folder; the main window hides and comes back; the editor's save
+    ''' of the open file is read again and shown.</summary>
     <Fact>
     Public Sub メモ帳と編集プログラムを起動して戻る()
         Program(Exe, "WP3メモ帳.exe")
@@ -412,14 +413,16 @@ Public Class OtherScreensTests
             k.SetValue("FEditSavedFile", WP3DataPF) ' as the editor's file dialog names it here
         End Using
         WP3DataPF = Dir & "\plan.wp3p" ' as the program names its file on a first start
-        再表示必要 = False : WP3DFChanged = False : wp3datachange = True
+        Dim task As String = wp3Sagyo(1)
+        wp3Sagyo(1) = "未保存" : 再表示必要 = False : WP3DFChanged = False : wp3datachange = True
         Using m As New MsgBoxes("No")
             Click(W, "仕事データファイル編集ToolStripMenuItem_Click")
             Assert.StartsWith("データの変更があります。", m.Texts.Single())
         End Using
-        WaitFor(Function() 再表示必要)
+        WaitFor(Function() wp3Sagyo(1) = task)
         Assert.True(Ran("WP3DataFileEdit.exe"))
-        Assert.True(再表示必要 And WP3DFChanged)
+        Assert.Equal(task, wp3Sagyo(1)) ' the file as the editor left it, read again
+        Assert.False(WP3DFChanged Or 再表示必要) ' and shown
     End Sub
 
     ''' <summary>J42: Excel export writes every row into a new sheet (the stand-in keeps it as Book&lt;n&gt;-Sheet1.tsv beside the exe).</summary>
