@@ -31,7 +31,7 @@ Public Class CalendarTests
         wp3datachange = False
         TargetYMDserial = #12/15/2026#
         Cal = New 月別表示カレンダー
-        Run(Cal, "GListIndexSelectedをGroupSelectListに表示")
+        RunOn(Cal, "GListIndexSelectedをGroupSelectListに表示")
         Show月(Cal, 2026, 12)
     End Sub
 
@@ -42,18 +42,10 @@ Public Class CalendarTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(name, F).Invoke(o, args)
-    End Function
-
-    Private Shared Function Fld(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, F).GetValue(o)
-    End Function
-
     ''' <summary>Sets the year and month as the load does (no redraw while firstload) and draws.</summary>
     Private Shared Sub Show月(c As 月別表示カレンダー, y As Integer, m As Integer)
         c.NumericUpDown1.Value = y : c.NumericUpDown2.Value = m
-        Run(c, "カレンダー表示")
+        RunOn(c, "カレンダー表示")
     End Sub
 
     ''' <summary>Grid cell (1..42, 1 = top-left Sunday) of a date in the shown month.</summary>
@@ -143,17 +135,17 @@ Public Class CalendarTests
     Public Sub 月別_マスの最初と最後の日(y As Integer, m As Integer, first As String, last As String)
         Cal.NumericUpDown1.Value = y : Cal.NumericUpDown2.Value = m
         Dim w As Integer = Cal.PictureBox4.Width, h As Integer = Cal.PictureBox4.Height
-        Assert.Equal(CDate(first), CDate(Run(Cal, "GetYMD", w \ 14, h \ 12)))
-        Assert.Equal(CDate(last), CDate(Run(Cal, "GetYMD", w - w \ 14, h - h \ 12)))
+        Assert.Equal(CDate(first), CDate(RunOn(Cal, "GetYMD", w \ 14, h \ 12)))
+        Assert.Equal(CDate(last), CDate(RunOn(Cal, "GetYMD", w - w \ 14, h - h \ 12)))
     End Sub
 
     ''' <summary>J30 group display: only the chosen group's tasks are drawn; the choice shows in Label18.</summary>
     <Fact>
     Public Sub 月別_表示グループの指定()
         Assert.Equal(1, Lines(#12/14/2026#))          ' 要件ヒアリング (顧客), done 12/14
-        Run(Cal, "表示グループの指定ToolStripMenuItem_Click", Cal, EventArgs.Empty)
-        Run(Cal, "GroupListSelect", 1)                 ' 社内
-        Run(Cal, "Button25_Click", Cal, EventArgs.Empty)
+        RunOn(Cal, "表示グループの指定ToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        RunOn(Cal, "GroupListSelect", 1)                 ' 社内
+        RunOn(Cal, "Button25_Click", Cal, EventArgs.Empty)
         Assert.Equal("社内", Cal.Label18.Text)
         Assert.Equal(0, Lines(#12/14/2026#))
         Assert.Equal(1, Lines(#12/20/2026#))          ' 棚卸し担当の割当 (社内)
@@ -165,9 +157,9 @@ Public Class CalendarTests
     <Fact>
     Public Sub 月別_メモ入力Enterで追加()
         Dim n As Integer = Tukigotomemolabelsu
-        Run(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/17/2026#))
+        RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/17/2026#))
         Cal.TextBox1.Text = "打合せ"
-        Run(Cal, "TextBox1_KeyDown", Cal.TextBox1, New KeyEventArgs(Keys.Enter))
+        RunOn(Cal, "TextBox1_KeyDown", Cal.TextBox1, New KeyEventArgs(Keys.Enter))
         Assert.Equal(n + 1, Tukigotomemolabelsu)
         Assert.Equal({"打合せ"}, MemoAt(#12/17/2026#))
         Assert.True(wp3datachange)
@@ -177,14 +169,14 @@ Public Class CalendarTests
     ''' <summary>J31 right-click menu on a memo line: move it to another day, then delete it there; a line with no memo is refused.</summary>
     <Fact>
     Public Sub 月別_メモの移動と削除()
-        Run(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/24/2026#))
-        Run(Cal, "メモを他の日に移動ToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/24/2026#))
+        RunOn(Cal, "メモを他の日に移動ToolStripMenuItem_Click", Cal, EventArgs.Empty)
         Assert.Empty(MemoAt(#12/24/2026#))
-        Run(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/30/2026#))
+        RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/30/2026#))
         Assert.Equal({"忘年会 18:00"}, MemoAt(#12/30/2026#))
 
-        Run(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/30/2026#))
-        Run(Cal, "メモの削除ToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/30/2026#))
+        RunOn(Cal, "メモの削除ToolStripMenuItem_Click", Cal, EventArgs.Empty)
         Assert.Empty(MemoAt(#12/30/2026#))
 
         Dim shown As Boolean = False
@@ -193,7 +185,7 @@ Public Class CalendarTests
                   fm.DialogResult = DialogResult.OK
               End Sub)
         Dim e As MouseEventArgs = Punkt(#12/9/2026#)
-        Run(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, New MouseEventArgs(MouseButtons.Right, 1, e.X, e.Y, 0))
+        RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, New MouseEventArgs(MouseButtons.Right, 1, e.X, e.Y, 0))
         Assert.True(shown)                              ' 「メモ行ではありませんので…」
     End Sub
 
@@ -201,15 +193,15 @@ Public Class CalendarTests
     <Fact>
     Public Sub 月別_メモ検索()
         Cal.ComboBox1.Text = "忘年会"
-        Run(Cal, "ComboBox1_KeyDown", Cal.ComboBox1, New KeyEventArgs(Keys.Enter))
+        RunOn(Cal, "ComboBox1_KeyDown", Cal.ComboBox1, New KeyEventArgs(Keys.Enter))
         Assert.Equal({"2026/12/24    忘年会 18:00"}, Cal.ListBox1.Items.Cast(Of String)().ToArray())
         Cal.ComboBox1.Text = "始め"
-        Run(Cal, "ComboBox1_KeyDown", Cal.ComboBox1, New KeyEventArgs(Keys.Enter))
-        Run(Cal, "ListBox1_DoubleClick", Cal.ListBox1, EventArgs.Empty)
+        RunOn(Cal, "ComboBox1_KeyDown", Cal.ComboBox1, New KeyEventArgs(Keys.Enter))
+        RunOn(Cal, "ListBox1_DoubleClick", Cal.ListBox1, EventArgs.Empty)
         Assert.Equal({2027D, 1D}, {Cal.NumericUpDown1.Value, Cal.NumericUpDown2.Value})
         Assert.Equal(#1/4/2027#, TargetYMDserial)
         Cal.ComboBox1.Text = "該当なし語"
-        Run(Cal, "ComboBox1_KeyDown", Cal.ComboBox1, New KeyEventArgs(Keys.Enter))
+        RunOn(Cal, "ComboBox1_KeyDown", Cal.ComboBox1, New KeyEventArgs(Keys.Enter))
         Assert.Equal("    ******該当データなし******", Cal.ListBox1.Items(0))
     End Sub
 
@@ -228,7 +220,7 @@ Public Class CalendarTests
                   d.ListBox1.SelectedIndex = 1 : d.Button3.PerformClick()
                   d.Button4.PerformClick()
               End Sub)
-        Run(Cal, "PictureBox4_MouseDoubleClick", Cal.PictureBox4, Punkt(#12/24/2026#))
+        RunOn(Cal, "PictureBox4_MouseDoubleClick", Cal.PictureBox4, Punkt(#12/24/2026#))
         Assert.Equal(#12/24/2026#, TargetYMDserial)
         Assert.Equal("忘年会 18:00", listed)
         Assert.Equal("忘年会 18:00", picked)
@@ -248,7 +240,7 @@ Public Class CalendarTests
                   shown = True
                   fm.DialogResult = DialogResult.OK
               End Sub)
-        Run(Cal, "PictureBox2_DoubleClick", Cal.PictureBox2, New MouseEventArgs(MouseButtons.Left, 2, 10, 5, 0))
+        RunOn(Cal, "PictureBox2_DoubleClick", Cal.PictureBox2, New MouseEventArgs(MouseButtons.Left, 2, 10, 5, 0))
         Assert.True(shown)
         Assert.False(wp3datachange)
     End Sub
@@ -261,22 +253,22 @@ Public Class CalendarTests
         Dim refused As Boolean = False
         Drive(Sub(fm)
                   Dim d As 定型データ設定編集 = CType(fm, 定型データ設定編集)
-                  Run(d, "Button6_Click", d, EventArgs.Empty)
-                  Run(d, "Button4_Click", d, EventArgs.Empty)   ' 「月間指定に未入力行あり」
+                  RunOn(d, "Button6_Click", d, EventArgs.Empty)
+                  RunOn(d, "Button4_Click", d, EventArgs.Empty)   ' 「月間指定に未入力行あり」
                   Dim g As DataGridView = CType(d.GetType().GetProperty("DataGridView1", F).GetValue(d), DataGridView), r As Integer = g.Rows.Count - 1
                   g("表示Text", r).Value = "定例会" : g("指定日付", r).Value = ""
                   g("第週指定", r).Value = "" : g("第曜日指定", r).Value = "第2" : g("指定曜日", r).Value = "火曜日"
-                  Run(d, "Button4_Click", d, EventArgs.Empty)
+                  RunOn(d, "Button4_Click", d, EventArgs.Empty)
               End Sub,
               Sub(fm)
                   refused = True
                   fm.DialogResult = DialogResult.OK
               End Sub)
-        Run(Cal, "定型データ表示設定ToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        RunOn(Cal, "定型データ表示設定ToolStripMenuItem_Click", Cal, EventArgs.Empty)
         Assert.True(refused)
         Assert.Equal(2, 定型データ数)
         Assert.Equal({"定例会", "", "2", "火"}, {hyozitext(2), hyozituki(2), hyoziyobinumber(2), hyoziyobi(2)})
-        Run(Cal, "カレンダー表示")
+        RunOn(Cal, "カレンダー表示")
         Assert.Equal(1, Lines(#12/8/2026#))           ' 2nd Tuesday of December 2026
         Assert.Equal(0, Lines(#12/1/2026#))
         Assert.Equal(0, Lines(#12/15/2026#))
@@ -293,7 +285,7 @@ Public Class CalendarTests
         Show月(Cal, 2026, 12)
         Assert.Equal(1, Lines(#1/3/2027#))            ' in the grid's tail row
         年定型表示終了日(1) = "2027/01/03"            ' the end date itself is excluded
-        Run(Cal, "カレンダー表示")
+        RunOn(Cal, "カレンダー表示")
         Assert.Equal(0, Lines(#1/3/2027#))
     End Sub
 
@@ -303,14 +295,14 @@ Public Class CalendarTests
     <Fact>
     Public Sub 一覧_月毎と２週間表示()
         Using c As New 一覧表形式Calendar
-            Run(c, "GListIndexSelectedをGroupSelectListに表示")
+            RunOn(c, "GListIndexSelectedをGroupSelectListに表示")
             c.NumericUpDown1.Value = 2026 : c.NumericUpDown2.Value = 12
-            Run(c, "一覧表示")
+            RunOn(c, "一覧表示")
             Dim w As Integer = c.PictureBox1.Width, hh As Integer = CInt(Fld(c, "OneDayheight"))
-            Assert.Equal(#12/24/2026#, CDate(Run(c, "GetClickDay", w * 5 \ 6, 20 + hh * 3 + hh \ 2)))
+            Assert.Equal(#12/24/2026#, CDate(RunOn(c, "GetClickDay", w * 5 \ 6, 20 + hh * 3 + hh \ 2)))
 
             TargetYMDserial = #12/16/2026#
-            Run(c, "Button4_Click", c, EventArgs.Empty)
+            RunOn(c, "Button4_Click", c, EventArgs.Empty)
             Assert.Equal("月毎表示へ", c.Button4.Text)
             Assert.Equal(#12/13/2026#, CDate(Fld(c, "HyoziStartDay")))
             Dim b As Bitmap = CType(c.PictureBox1.BackgroundImage, Bitmap)
@@ -319,7 +311,7 @@ Public Class CalendarTests
             Assert.True(HasMemoInk(b, New Rectangle(144 + dw, 20 + 4 * h, dw, h)))
             Assert.False(HasMemoInk(b, New Rectangle(144 + dw, 20, dw, h)))
 
-            Run(c, "Button3_Click", c, EventArgs.Empty)       ' 次の週
+            RunOn(c, "Button3_Click", c, EventArgs.Empty)       ' 次の週
             Assert.Equal(#12/20/2026#, CDate(Fld(c, "HyoziStartDay")))
         End Using
     End Sub
@@ -334,7 +326,7 @@ Public Class CalendarTests
                        Using g As Graphics = Graphics.FromImage(b)
                            g.Clear(Color.White)
                            Cal.GetType().GetField("Memoprint", F).SetValue(Cal, memo)
-                           Run(Cal, "PrintDocument1_PrintPage", Cal.PrintDocument1,
+                           RunOn(Cal, "PrintDocument1_PrintPage", Cal.PrintDocument1,
                                New Printing.PrintPageEventArgs(g, New Rectangle(0, 0, 1100, 800), New Rectangle(0, 0, 1200, 850), Nothing))
                        End Using
                        Return b

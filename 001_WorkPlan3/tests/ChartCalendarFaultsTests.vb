@@ -36,14 +36,6 @@ Public Class ChartCalendarFaultsTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(name, F).Invoke(o, args)
-    End Function
-
-    Private Shared Function Fld(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, F).GetValue(o)
-    End Function
-
     ''' <summary>Any pixel of the given colours inside a rectangle of a picture box's drawing.</summary>
     Private Shared Function Has(p As PictureBox, r As Rectangle, ParamArray colours() As Color) As Boolean
         Dim b As Bitmap = CType(p.BackgroundImage, Bitmap)
@@ -81,7 +73,7 @@ Public Class ChartCalendarFaultsTests
         Using c As 進捗状況表示 = Chart()
             c.TrackBar1.Value = 3 : c.TrackBar1.Value = 5
             c.VScrollBar1.Value = 0
-            Run(c, "Button5_Click", c, EventArgs.Empty)
+            RunOn(c, "Button5_Click", c, EventArgs.Empty)
             ' the fourth row: the cell of its task 研修実施, planned on the 実施日
             Assert.True(Has(c.PictureBox3, New Rectangle(0, 65, c.PictureBox3.Width, 10), Color.Chartreuse))
         End Using
@@ -93,17 +85,17 @@ Public Class ChartCalendarFaultsTests
     <Fact>
     Public Sub 一覧_２週間表示で翌月の日の定型データ()
         Using c As New 一覧表形式Calendar
-            Run(c, "GListIndexSelectedをGroupSelectListに表示")
+            RunOn(c, "GListIndexSelectedをGroupSelectListに表示")
             c.NumericUpDown1.Value = 2026 : c.NumericUpDown2.Value = 12
-            Run(c, "一覧表示")
+            RunOn(c, "一覧表示")
             Dim lines = Function() CType(Fld(c, "PJkankeigyosu"), Integer())   ' by day of the two weeks, 1 = first Sunday
             TargetYMDserial = #12/1/2026#
             hyozibi(1) = "25,10"
-            Run(c, "Button4_Click", c, EventArgs.Empty)             ' ２週間表示へ
+            RunOn(c, "Button4_Click", c, EventArgs.Empty)             ' ２週間表示へ
             Assert.Equal(#11/29/2026#, CDate(Fld(c, "HyoziStartDay")))
             Assert.Equal(1, lines()(12))
             hyozibi(1) = "" : hyoziyobinumber(1) = "2" : hyoziyobi(1) = "火"
-            Run(c, "DualWeek一覧表示")
+            RunOn(c, "DualWeek一覧表示")
             Assert.Equal(1, lines()(10))
         End Using
     End Sub
@@ -115,11 +107,11 @@ Public Class ChartCalendarFaultsTests
     Public Sub 定型データ_右クリック編集の枠が前面で入力を受ける()
         Using d As New 定型データ設定編集
             d.Show()
-            Run(d, "Button6_Click", d, EventArgs.Empty)            ' 行データの追加
+            RunOn(d, "Button6_Click", d, EventArgs.Empty)            ' 行データの追加
             Dim g As DataGridView = CType(d.GetType().GetProperty("DataGridView1", F).GetValue(d), DataGridView)
             Dim box As TextBox = CType(d.GetType().GetProperty("TextBox2", F).GetValue(d), TextBox)
             g.BeginEdit(False)
-            Run(d, "CellEdit")
+            RunOn(d, "CellEdit")
             Assert.Equal(0, box.Parent.Controls.GetChildIndex(box))
             Assert.True(box.Focused)
         End Using
@@ -140,7 +132,7 @@ Public Class ChartCalendarFaultsTests
                          Using t As New Timer With {.Interval = 200}
                              AddHandler t.Tick, Sub()
                                                     t.Stop()
-                                                    Run(cal, "表示変更ToolStripMenuItem_Click", cal, EventArgs.Empty)
+                                                    RunOn(cal, "表示変更ToolStripMenuItem_Click", cal, EventArgs.Empty)
                                                 End Sub
                              t.Start()
                              cal.ShowDialog()

@@ -26,12 +26,6 @@ Public Class ColumnWidthFontTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
     Private Shared Sub Click(name As String)
         GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(W, {Nothing, EventArgs.Empty})
     End Sub

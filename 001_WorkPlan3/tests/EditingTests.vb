@@ -38,19 +38,9 @@ Public Class EditingTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
     ''' <summary>Runs a (private) handler or routine of a form by name.</summary>
     Private Shared Function Run(name As String, ParamArray args() As Object) As Object
         Return RunOn(W, name, args)
-    End Function
-
-    Private Shared Function RunOn(f As Form, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
     End Function
 
     Private Shared Sub Key(f As Form, name As String, k As Keys)

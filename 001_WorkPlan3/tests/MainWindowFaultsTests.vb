@@ -12,14 +12,8 @@ Public Class MainWindowFaultsTests
         Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
     Private Shared Function Run(name As String, ParamArray args() As Object) As Object
-        Return GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(W, args)
+        Return RunOn(W, name, args)
     End Function
 
     Private Shared Function Protect(c As Control, name As String, arg As Object) As Object

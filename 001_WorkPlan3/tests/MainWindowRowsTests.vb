@@ -24,16 +24,6 @@ Public Class MainWindowRowsTests
         Global.WorkPlan3.My.MyProject.Forms.Wp3QuickInput = Nothing : Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
-    Private Shared Function Run(f As Form, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
-    End Function
-
     Private Shared Function Column(name As String) As String()
         Return Enumerable.Range(0, W.DataGridView1.Rows.Count).Select(Function(r) CStr(W.DataGridView1(name, r).Value) & "").ToArray()
     End Function
@@ -42,17 +32,17 @@ Public Class MainWindowRowsTests
     <Fact>
     Public Sub 処理日削除はその処理日を消す()
         Dim click As New DataGridViewCellMouseEventArgs(4, 3, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Run(W, "DataGridView1_CellMouseDown", Nothing, click)
-        Run(W, "DataGridView1_CellMouseDown", Nothing, click)
+        RunOn(W, "DataGridView1_CellMouseDown", Nothing, click)
+        RunOn(W, "DataGridView1_CellMouseDown", Nothing, click)
         Assert.True(W.GroupBox1.Visible)
-        Run(W, "Button18_Click", Nothing, EventArgs.Empty)
+        RunOn(W, "Button18_Click", Nothing, EventArgs.Empty)
         Assert.Equal({"2027/01/31", "A社ホームページ改修", "", ""}, {W.DataGridView1(0, 3).Value, W.DataGridView1(1, 3).Value, "" & W.DataGridView1(4, 3).Value, "" & wp3Syoribi(5)})
     End Sub
 
     ''' <summary>J11: below the pinned marked row each project shows its date and name once and keeps its project index.</summary>
     <Fact>
     Public Sub マーク行を上にしても下の行はプロジェクトごと()
-        Run(W, "マーク行を上に表示ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        RunOn(W, "マーク行を上に表示ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
         Assert.Equal({"3", "2", "4", "5", "6", "7", "8", "9", "10", "11"}, Column("dataserialnumber"))
         Assert.Equal({"年末棚卸し", "年末棚卸し", "", "A社ホームページ改修", "", "", "引越し準備", "", "新人研修", ""}, Column("Column2"))
         Assert.Equal({"1", "1", "1", "2", "2", "2", "3", "3", "4", "4"}, Column("PJIndex"))
@@ -64,7 +54,7 @@ Public Class MainWindowRowsTests
         Dim f = Global.WorkPlan3.My.MyProject.Forms.Wp3QuickInput
         f.Text = "Quick Data Input"
         f.Show()
-        Run(f, "TextBox3_MouseClick", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        RunOn(f, "TextBox3_MouseClick", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Application.DoEvents()
         ' the calendar dropped down by its arrow, a day clicked, the calendar closed
         Dim t = GetType(DateTimePicker), toggle = t.GetMethod("DropDownButtonClicked", BindingFlags.NonPublic Or BindingFlags.Instance)

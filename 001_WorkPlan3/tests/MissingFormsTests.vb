@@ -20,8 +20,8 @@ Public Class MissingFormsTests
         WP3DataPF = Path.Combine(Dir, "plan.wp3p")
         File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)
         WP3MemoDataFile = Path.Combine(Dir, "memo.wp3m")
-        Main.各種設定とデータの読み込み()
-        Main.プロジェクト種類()
+        W.各種設定とデータの読み込み()
+        W.プロジェクト種類()
         wp3datachange = False
     End Sub
 
@@ -34,15 +34,9 @@ Public Class MissingFormsTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property Main As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
     ''' <summary>Runs one of WorkCheck's own (private) handlers, as its control would.</summary>
     Private Shared Sub Handler(name As String, Optional e As EventArgs = Nothing)
-        GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main, If(e, EventArgs.Empty)})
+        GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(W, {W, If(e, EventArgs.Empty)})
     End Sub
 
     Private ReadOnly Timers As New List(Of Timer)
@@ -123,7 +117,7 @@ Public Class MissingFormsTests
         For i As Integer = 1 To zenwpdatasu
             If wp3Project(i) = "新人研修" Then wp3Zissibi(i) = (Today.Year - 1) & "/04/01"
         Next
-        Main.プロジェクト種類()
+        W.プロジェクト種類()
         Handler("Button14_Click")
         Dim f As 過去年参照 = Global.WorkPlan3.My.MyProject.Forms.過去年参照
         Try
@@ -160,10 +154,10 @@ Public Class MissingFormsTests
         Dim gone As String = Path.Combine(Dir, "src", "gone.txt")
         wp3FileData(5) = a & ",https://www.example.com/," & gone
         wp3FileData(6) = b
-        Main.DataGridView1.Rows.Clear()
+        W.DataGridView1.Rows.Clear()
         For Each n In {5, 6, 7}
-            Main.DataGridView1.Rows.Add()
-            Main.DataGridView1.Item("dataserialnumber", Main.DataGridView1.Rows.Count - 1).Value = n
+            W.DataGridView1.Rows.Add()
+            W.DataGridView1.Item("dataserialnumber", W.DataGridView1.Rows.Count - 1).Value = n
         Next
         Dim dest As String = Path.Combine(Dir, "out")
         Dim listed As String() = Nothing
@@ -187,9 +181,9 @@ Public Class MissingFormsTests
     Public Sub FileCopyMove_移動してリンクを直す()
         Dim a As String = NewFile("a.txt"), b As String = NewFile("b.txt")
         CDSN = 5
-        Main.ListBox1.Items.Clear()
-        Main.ListBox1.Items.AddRange({a, "https://www.example.com/", b})
-        Main.ListBox1.SetSelected(0, True) : Main.ListBox1.SetSelected(2, True)
+        W.ListBox1.Items.Clear()
+        W.ListBox1.Items.AddRange({a, "https://www.example.com/", b})
+        W.ListBox1.SetSelected(0, True) : W.ListBox1.SetSelected(2, True)
         Dim dest As String = Path.Combine(Dir, "moved")
         Drive(Sub(d)
                   Dim m As FileCopyMove = d
@@ -201,7 +195,7 @@ Public Class MissingFormsTests
         Dim na As String = dest & "\a.txt", nb As String = dest & "\b.txt"
         Assert.False(File.Exists(a))
         Assert.True(File.Exists(Path.Combine(dest, "b.txt")))
-        Assert.Equal({na, "https://www.example.com/", nb}, Main.ListBox1.Items.Cast(Of String).ToArray())
+        Assert.Equal({na, "https://www.example.com/", nb}, W.ListBox1.Items.Cast(Of String).ToArray())
         Assert.Equal(na & ",https://www.example.com/," & nb, wp3FileData(5))
         Assert.True(wp3datachange)
         Assert.Equal(0, Unexpected)
@@ -213,9 +207,9 @@ Public Class MissingFormsTests
         Dim found As String = NewFile(Path.Combine("deep", "plan.txt"))
         Dim gone As String = Path.Combine(Dir, "old", "plan.txt")
         CDSN = 5
-        Main.ListBox1.Items.Clear()
-        Main.ListBox1.Items.Add(gone)
-        Main.ListBox1.SelectedIndex = 0
+        W.ListBox1.Items.Clear()
+        W.ListBox1.Items.Add(gone)
+        W.ListBox1.SelectedIndex = 0
         Dim asked As String = Nothing
         Drive(Answer(DialogResult.OK), Answer(DialogResult.Yes),
               Sub(d)
@@ -225,17 +219,17 @@ Public Class MissingFormsTests
                   k.Button1.PerformClick()
                   k.Button2.PerformClick()
               End Sub, Answer(DialogResult.OK))
-        Main.関連プログラム起動(gone, "PJFile")
+        W.関連プログラム起動(gone, "PJFile")
         Assert.Equal("plan.txt", asked)
-        Assert.Equal(found, Main.ListBox1.Items(0))
+        Assert.Equal(found, W.ListBox1.Items(0))
         Assert.Equal(found, wp3FileData(5))
         Assert.Equal(Path.Combine(Dir, "src"), Kensakudirectry)
 
         ' Cancel: the caller keeps the link
         Drive(Answer(DialogResult.OK), Answer(DialogResult.Yes), Sub(d) CType(d, WpFileKensaku).Button4.PerformClick())
-        Main.ListBox1.Items(0) = gone
-        Main.関連プログラム起動(gone, "PJFile")
-        Assert.Equal(gone, Main.ListBox1.Items(0))
+        W.ListBox1.Items(0) = gone
+        W.関連プログラム起動(gone, "PJFile")
+        Assert.Equal(gone, W.ListBox1.Items(0))
         Assert.Equal(0, Unexpected)
     End Sub
 

@@ -71,23 +71,12 @@ Public Class OtherScreensTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
-    ''' <summary>Calls a handler or routine of the form by name.</summary>
-    Private Shared Function Run(target As Object, name As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
     Private Shared Sub Click(target As Object, name As String)
-        Run(target, name, Nothing, EventArgs.Empty)
+        RunOn(target, name, Nothing, EventArgs.Empty)
     End Sub
 
     Private Shared Sub Key(target As Object, name As String, k As Keys)
-        Run(target, name, Nothing, New KeyEventArgs(k))
+        RunOn(target, name, Nothing, New KeyEventArgs(k))
     End Sub
 
     Private Shared Sub SetField(target As Object, name As String, value As Object)
@@ -141,7 +130,7 @@ Public Class OtherScreensTests
         Dim r As Integer = f.DataGridView1.Rows.Count - 1
         f.DataGridView1("TitleName", r).Value = title
         f.DataGridView1("FullPathFileName", r).Value = fullPath
-        Run(f, "グループ毎データを配列に")
+        RunOn(f, "グループ毎データを配列に")
     End Sub
 
     Private Shared Function Titles(f As DataFileStock) As String()
@@ -167,7 +156,7 @@ Public Class OtherScreensTests
         f.Close()
         Assert.True(File.Exists(Exe & "\TmpStockFile"))
         ' the save (and the exit) of the main window puts the working copy in place as <exe>\<data name>FileDataStock
-        Run(W, "StockDataFile書込")
+        RunOn(W, "StockDataFile書込")
         Assert.True(File.Exists(Exe & "\planFileDataStock"))
         Assert.False(File.Exists(Exe & "\TmpStockFile"))
 
@@ -244,10 +233,10 @@ Public Class OtherScreensTests
         f.TextBox1.Text = "Docs… 移動不可"
         f.ListBox3.SelectedIndex = 0
         Using m As New MsgBoxes("OK", "Yes")
-            Run(f, "MoveWithText1")
+            RunOn(f, "MoveWithText1")
             Assert.Equal("移動元グループと移動先グループが同じです", m.Texts.Single())
             f.TextBox1.Text = "Old"
-            Run(f, "MoveWithText1")
+            RunOn(f, "MoveWithText1")
             Assert.StartsWith("移動先グループがありません。", m.Texts(1))
         End Using
         Assert.Equal({"Memo"}, Titles(f))
@@ -277,14 +266,14 @@ Public Class OtherScreensTests
         sc.TargetPath = target
         sc.Save()
         Dim data As New DataObject(DataFormats.FileDrop, New String() {lnk})
-        Run(f, "DataGridView1_DragDrop", Nothing, New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
+        RunOn(f, "DataGridView1_DragDrop", Nothing, New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
         Assert.Equal(target, f.DataGridView1("FullPathFileName", 0).Value)
         Assert.Equal("tool.sh", f.DataGridView1("TitleName", 0).Value)
-        Run(f, "グループ毎データを配列に")
+        RunOn(f, "グループ毎データを配列に")
 
         ' search: a group must be chosen; " All Group" finds the title, the next search ends
         Click(f, "データ検索ToolStripMenuItem_Click")
-        Run(f, "ListBox2_Gotfocus", Nothing, EventArgs.Empty)
+        RunOn(f, "ListBox2_Gotfocus", Nothing, EventArgs.Empty)
         f.ListBox2.ClearSelected()
         Using m As New MsgBoxes()
             Click(f, "Button1_Click")
@@ -320,7 +309,7 @@ Public Class OtherScreensTests
                                Click(c, "Button3_Click")
                                button3 = c.Button3.Visible
                                ' the third project (引越し準備) is row 3 of the chart: y = 20 × 2 + 5 before scrolling
-                               Run(c, "PictureBox2_MouseDoubleClick", Nothing, New MouseEventArgs(MouseButtons.Left, 2, 10, 45 - c.VScrollBar1.Value * 20, 0))
+                               RunOn(c, "PictureBox2_MouseDoubleClick", Nothing, New MouseEventArgs(MouseButtons.Left, 2, 10, 45 - c.VScrollBar1.Value * 20, 0))
                            End Sub
         t.Start()
         W.DataGridView1.CurrentCell = W.DataGridView1(0, 0)
@@ -365,7 +354,7 @@ Public Class OtherScreensTests
         Assert.True(W.ListBox4.Visible)
         Assert.Equal({"メモ帳"}, W.ListBox4.Items.Cast(Of String)())
         W.ListBox4.SelectedIndex = 0
-        Run(W, "ListBox4_MouseDown", Nothing, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+        RunOn(W, "ListBox4_MouseDown", Nothing, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         Assert.True(W.TextBox3.Visible)
         W.TextBox3.Text = "Tool"
         Key(W, "TextBox3_KeyDown", Keys.Enter)
@@ -463,7 +452,7 @@ Public Class OtherScreensTests
     <Fact>
     Public Sub 更新のダウンロード完了と終了時の展開()
         Using m As New MsgBoxes()
-            Run(W, "DownloadClient_DownloadFileCompleted", Nothing, New AsyncCompletedEventArgs(Nothing, False, Nothing))
+            RunOn(W, "DownloadClient_DownloadFileCompleted", Nothing, New AsyncCompletedEventArgs(Nothing, False, Nothing))
             Assert.StartsWith("「WorkPlan3+Img」(", m.Texts.Single())
         End Using
         Assert.True(DownloadWP3)
@@ -473,7 +462,7 @@ Public Class OtherScreensTests
             End Using
         End Using
         Directory.CreateDirectory(Exe & "\WP3UnZip")
-        Record.Exception(Sub() Run(W, "Application_ApplicationExit", Nothing, EventArgs.Empty))
+        Record.Exception(Sub() RunOn(W, "Application_ApplicationExit", Nothing, EventArgs.Empty))
         DownloadWP3 = False
         Assert.Equal("new", File.ReadAllText(Exe & "\WP3UnZip\新機能.txt"))
         Dim bat() As String = File.ReadAllLines(Exe & "\Wp3CopyFile.bat")

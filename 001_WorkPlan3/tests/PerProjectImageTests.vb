@@ -24,7 +24,7 @@ Public Class PerProjectImageTests
         Using New MsgBoxes("Yes")
             W.Show()
             Application.DoEvents()
-            Run(W, "WorkCheck_Activated", W, EventArgs.Empty)
+            RunOn(W, "WorkCheck_Activated", W, EventArgs.Empty)
         End Using
         ' From here on the data file is a copy in the test folder, with its image folder beside it.
         WP3DataPF = Path.Combine(Dir, "plan.wp3p")
@@ -42,12 +42,6 @@ Public Class PerProjectImageTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
     Private Shared ReadOnly Property I As Imagehyozi
         Get
             Return Global.WorkPlan3.My.MyProject.Forms.Imagehyozi
@@ -55,14 +49,6 @@ Public Class PerProjectImageTests
     End Property
 
     ''' <summary>Calls a handler or routine of a form by name.</summary>
-    Private Shared Function Run(f As Form, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
-    End Function
-
-    Private Shared Function Field(f As Form, name As String) As Object
-        Return f.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-    End Function
-
     Private Shared Sub Picture(file As String, w As Integer, h As Integer)
         Using b As New Bitmap(w, h)
             Graphics.FromImage(b).Clear(Color.SteelBlue)
@@ -88,13 +74,13 @@ Public Class PerProjectImageTests
     ''' <summary>Opens the image screen from WorkCheck's menu (WorkCheck hides; Load lists the projects and the data folder).</summary>
     Private Shared Function OpenImages(ParamArray answers() As String) As MsgBoxes
         Dim m As New MsgBoxes(answers)
-        Run(W, "プロジェクト関連画像表示ToolStripMenuItem_Click", W, EventArgs.Empty)
+        RunOn(W, "プロジェクト関連画像表示ToolStripMenuItem_Click", W, EventArgs.Empty)
         Application.DoEvents()
         Return m
     End Function
 
     Private Shared Function Thumbnails() As PictureBox()
-        Return Field(I, "Picturethumbnail")
+        Return Fld(I, "Picturethumbnail")
     End Function
 
     ''' <summary>J35: the per-project screen from the menu PJごとWorkCheck: projects, tasks, remarks, links, image, mark key.</summary>
@@ -103,7 +89,7 @@ Public Class PerProjectImageTests
         Registered({EntryPJIndex(2), "Wp3S-a.png", "ホームページ"})
         W.Wp3ImageDataPF書込()
         ImgPJgotoTorokusu = Nothing
-        Run(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
+        RunOn(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
         Dim P As PerProjectCheck = Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck
         Assert.Equal(4, P.DataGridView1.Rows.Count)
         Assert.Equal(Dir & "\planImage.dat", WP3ImageDataPF)
@@ -114,14 +100,14 @@ Public Class PerProjectImageTests
         Assert.Equal({"C:\Work\A社\要件メモ.txt", "https://www.example.com/"}, P.ListBox1.Items.Cast(Of String).ToArray())
         Assert.Equal("1", P.Label11.Text)
         ' the registered picture read back from Image.dat, with its memo and real size
-        Run(P, "EntryPicture1_click", CType(Field(P, "EntryPicture1"), PictureBox())(0), EventArgs.Empty)
+        RunOn(P, "EntryPicture1_click", CType(Fld(P, "EntryPicture1"), PictureBox())(0), EventArgs.Empty)
         Assert.Equal("ホームページ", P.TextBox3.Text)
         Assert.Equal("縮小モード： S", P.Label6.Text)
         Assert.Equal("FileSize : " & Format(New FileInfo(Path.Combine(Dir, "planImgFolder", "Wp3S-a.png")).Length, "#,0") & " Byte", P.Label7.Text)
         ' Shift+M marks the task as in WorkCheck
         P.DataGridView2.CurrentCell = P.DataGridView2(0, 1)
         Dim serial As Integer = P.DataGridView2("SerialNumber", 1).Value
-        Run(P, "DataGridView2_KeyDown", P.DataGridView2, New KeyEventArgs(Keys.M Or Keys.Shift))
+        RunOn(P, "DataGridView2_KeyDown", P.DataGridView2, New KeyEventArgs(Keys.M Or Keys.Shift))
         Assert.True(wp3MarkOnOff(serial))
         Assert.True(wp3datachange)
     End Sub
@@ -139,15 +125,15 @@ Public Class PerProjectImageTests
         Assert.Equal(Replace(Dir, "/", "\"), I.TreeView1.SelectedNode.FullPath)
         Assert.Equal("1 ～ 3     　総数:3", I.Label7.Text)
         I.DataGridView1.CurrentCell = I.DataGridView1(0, 1)
-        Run(I, "Picturethumbnail_Click", Thumbnails()(0), EventArgs.Empty)
+        RunOn(I, "Picturethumbnail_Click", Thumbnails()(0), EventArgs.Empty)
         Assert.Equal("Wp3M-a.png", I.Label2.Text)
         Assert.StartsWith("撮影日時：", I.Label1.Text)
         I.RadioButton3.Checked = True
-        Run(I, "RadioButton3_Click", I.RadioButton3, EventArgs.Empty)
+        RunOn(I, "RadioButton3_Click", I.RadioButton3, EventArgs.Empty)
         Assert.Equal("Wp3S-a.png", I.Label2.Text)
         Dim shown As String = I.Label9.Text
         I.TextBox1.Text = "外観"
-        Run(I, "Button1_Click", I.Button1, EventArgs.Empty)
+        RunOn(I, "Button1_Click", I.Button1, EventArgs.Empty)
         Dim pj As Integer = EntryPJIndex(2)
         Assert.Equal(1, ImgPJgotoTorokusu(pj))
         Assert.Equal({"Wp3S-a.png", "外観"}, {Img登録DataName(pj, 1), ImgEntryMemo(pj, 1)})
@@ -169,14 +155,14 @@ Public Class PerProjectImageTests
         Registered({EntryPJIndex(1), "Wp3M-x.png", "一枚目"}, {EntryPJIndex(1), "Wp3L-y.png", "二枚目"})
         OpenImages().Dispose()
         I.RadioButton2.Checked = True
-        Run(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
-        Dim entries = CType(Field(I, "EntryPicture1"), PictureBox())
+        RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+        Dim entries = CType(Fld(I, "EntryPicture1"), PictureBox())
         Assert.True(entries(1).Visible)
-        Run(I, "EntryPicture1_click", entries(1), EventArgs.Empty)
+        RunOn(I, "EntryPicture1_click", entries(1), EventArgs.Empty)
         Assert.Equal("画像削除", I.Button1.Text)
         Assert.Equal("二枚目", I.TextBox1.Text)
         Assert.Equal("FileSize : " & Format(New FileInfo(Path.Combine(Dir, "planImgFolder", "Wp3L-y.png")).Length, "#,0") & " Byte", I.Label9.Text)
-        Run(I, "Button1_Click", I.Button1, EventArgs.Empty)
+        RunOn(I, "Button1_Click", I.Button1, EventArgs.Empty)
         Assert.Equal(1, ImgPJgotoTorokusu(EntryPJIndex(1)))
         Assert.Equal("Wp3M-x.png", Img登録DataName(EntryPJIndex(1), 1))
         Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
@@ -190,7 +176,7 @@ Public Class PerProjectImageTests
         OpenImages().Dispose()
         I.RadioButton2.Checked = True
         Using m As New MsgBoxes()
-            Run(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+            RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
             Assert.Equal("フォルダ" & Dir & "\planImgFolderに該当するファイルがありません", m.Texts.Single())
         End Using
         Assert.Equal(0, ImgPJgotoTorokusu(EntryPJIndex(1)))
@@ -208,14 +194,14 @@ Public Class PerProjectImageTests
         Next
         サムネイル表示段数 = 1
         OpenImages().Dispose()
-        Run(I, "指定フォルダへの移行", Replace(Path.Combine(Dir, "many"), "/", "\"))
+        RunOn(I, "指定フォルダへの移行", Replace(Path.Combine(Dir, "many"), "/", "\"))
         Assert.Equal("1 ～ 20     　総数:25", I.Label7.Text)
         Assert.True(I.Button13.Visible)
-        Run(I, "Button13_Click", I.Button13, EventArgs.Empty)
+        RunOn(I, "Button13_Click", I.Button13, EventArgs.Empty)
         Assert.Equal("21 ～ 25     　総数:25", I.Label7.Text)
         Assert.Equal("p21.png", Thumbnails()(0).Name)
         Assert.False(I.Button13.Visible)
-        Run(I, "Button12_Click", I.Button12, EventArgs.Empty)
+        RunOn(I, "Button12_Click", I.Button12, EventArgs.Empty)
         Assert.Equal("1 ～ 20     　総数:25", I.Label7.Text)
         Assert.False(I.Button12.Visible)
     End Sub
@@ -226,7 +212,7 @@ Public Class PerProjectImageTests
         Registered()
         OpenImages().Dispose()
         Using m As New MsgBoxes()
-            Run(I, "Button2_Click_1", I.Button2, EventArgs.Empty)
+            RunOn(I, "Button2_Click_1", I.Button2, EventArgs.Empty)
             Application.DoEvents()
             Assert.Equal("登録されたフォルダがありません！", m.Texts.Single())
         End Using
@@ -239,12 +225,12 @@ Public Class PerProjectImageTests
         Dim gone As String = ImgFolder(1)
         I.ListBox2.SelectedIndex = 0
         Using m As New MsgBoxes()
-            Run(I, "ListBox2_DoubleClick", I.ListBox2, EventArgs.Empty)
+            RunOn(I, "ListBox2_DoubleClick", I.ListBox2, EventArgs.Empty)
             Assert.StartsWith("検索フォルダ:「" & gone & "」が見つかりません", m.Texts.Single())
         End Using
         Assert.Equal(New String() {Nothing, Replace(Path.Combine(Dir, "pics"), "/", "\")}, ImgFolder)
         I.ListBox2.SelectedIndex = 0
-        Run(I, "ListBox2_DoubleClick", I.ListBox2, EventArgs.Empty)
+        RunOn(I, "ListBox2_DoubleClick", I.ListBox2, EventArgs.Empty)
         Assert.Equal({"z.png"}, I.ListBox1.Items.Cast(Of String).ToArray())
     End Sub
 

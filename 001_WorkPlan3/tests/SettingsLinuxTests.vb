@@ -28,7 +28,7 @@ Public Class SettingsLinuxTests
         Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
             k.DeleteValue("WP3MemotyoFile", False) : k.DeleteValue("FStockX", False)
         End Using
-        Main.各種設定とデータの読み込み()
+        W.各種設定とデータの読み込み()
         PrimaryWp3dataPF = WP3DataPF : PrimaryWP3MemoDataFile = WP3MemoDataFile
         F = New WP3各種設定()
         F.Show()
@@ -43,26 +43,15 @@ Public Class SettingsLinuxTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property Main As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
-    ''' <summary>Calls a handler or routine of a form by name.</summary>
-    Private Shared Function Run(target As Object, name As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
     ''' <summary>J38/J39: the tree opens from "/" at the data file's folder and lists its files; a file picked in the list is read.</summary>
     <Fact>
     Public Sub ツリーでフォルダを開きデータファイルを選ぶ()
         File.Copy(DataFile, Path.Combine(Dir, "other.wp3p"))
-        Run(F, "RadioButton1_Click", F.RadioButton1, EventArgs.Empty)
+        RunOn(F, "RadioButton1_Click", F.RadioButton1, EventArgs.Empty)
         Assert.Equal(Dir, F.TreeView1.SelectedNode.FullPath)
         Assert.Equal({"other.wp3p", "plan.wp3p"}, F.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(t) t).ToArray())
         F.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "other.wp3p").Selected = True
-        Run(F, "ListView1_MouseClick", F.ListView1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        RunOn(F, "ListView1_MouseClick", F.ListView1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Assert.True(File.Exists(WP3DataPF))
         Assert.Equal(Path.Combine(Dir, "other.wp3p"), WP3DataPF.Replace("\", "/"))
         Assert.True(WP3DFChanged)
@@ -100,7 +89,7 @@ Public Class SettingsLinuxTests
         Dim newfile As String = Path.Combine(Dir, "newproj", "Proj1")
         F.TextBox1.Text = newfile
         Using New MsgBoxes("Yes")
-            Run(F, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+            RunOn(F, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
         End Using
         Assert.True(File.Exists(newfile & ".wp3p"))
         Assert.Equal(newfile & ".wp3p", WP3DataPF)
@@ -127,13 +116,13 @@ Public Class SettingsLinuxTests
         Kensakudirectry = "/x/search" : wp3datachange = True
         F.TextBox1.Text = other
         Using m As New MsgBoxes("Yes")
-            Run(F, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+            RunOn(F, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
             Assert.StartsWith("データの変更があります。", m.Texts.Single())
         End Using
         Assert.Equal(other, WP3DataPF)
         Assert.Equal(Path.Combine(Dir, "SampleMemo.wp3m"), F.TextBox2.Text)
         WP3DataPF = DataFile
-        Main.各種設定とデータの読み込み()
+        W.各種設定とデータの読み込み()
         Assert.Equal("/x/search", Kensakudirectry)
     End Sub
 
@@ -160,8 +149,8 @@ Public Class SettingsLinuxTests
     <Fact>
     Public Sub 検索のグループ一覧は一度ずつ()
         Using s = Stocker()
-            Run(s, "ListBox2_Gotfocus", s.ListBox2, EventArgs.Empty)
-            Run(s, "ListBox2_Gotfocus", s.ListBox2, EventArgs.Empty)
+            RunOn(s, "ListBox2_Gotfocus", s.ListBox2, EventArgs.Empty)
+            RunOn(s, "ListBox2_Gotfocus", s.ListBox2, EventArgs.Empty)
             Assert.Equal({" All Group", "Docs"}, s.ListBox2.Items.Cast(Of String)())
         End Using
     End Sub

@@ -25,7 +25,7 @@ Public Class SettingsTests
         Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegistryKeyName())
             k.SetValue("WP3MemotyoFile", WP3MemoDataFile)
         End Using
-        Main.各種設定とデータの読み込み()
+        W.各種設定とデータの読み込み()
         File.Create(WP3MemoDataFile).Close() : WP3dataBackUpFolder = Dir
         PrimaryWp3dataPF = WP3DataPF : PrimaryWP3MemoDataFile = WP3MemoDataFile : PrimaryWP3dataBackUpFolder = WP3dataBackUpFolder
         F = New WP3各種設定()
@@ -38,12 +38,6 @@ Public Class SettingsTests
         F.Dispose()
         Directory.Delete(Dir, True)
     End Sub
-
-    Private Shared ReadOnly Property Main As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
 
     Private Function Run(name As String, ParamArray args() As Object) As Object
         Return GetType(WP3各種設定).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, args)
@@ -102,7 +96,7 @@ Public Class SettingsTests
         Using k = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(RegistryKeyName())
             Assert.Equal(DataFile, k.GetValue("WP3ProjectData"))
         End Using
-        Assert.True(Main.プロジェクト入力ToolStripMenuItem.Enabled)
+        Assert.True(W.プロジェクト入力ToolStripMenuItem.Enabled)
     End Sub
 
     ''' <summary>Opening the dialog keeps the column auto-fit; OK keeps the grid colour shown on Button10.</summary>

@@ -32,6 +32,26 @@ Friend Class MsgBoxes
     End Sub
 End Class
 
+''' <summary>The main window and the forms' own handlers and fields, reached by name from every test class.</summary>
+Friend Module FormsUnderTest
+    ''' <summary>The main window, My.Forms' WorkCheck.</summary>
+    Friend ReadOnly Property W As WorkCheck
+        Get
+            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
+        End Get
+    End Property
+
+    ''' <summary>Calls a handler or routine of a form (or another object) by name.</summary>
+    Friend Function RunOn(target As Object, name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    ''' <summary>A field of a form (or another object) by name.</summary>
+    Friend Function Fld(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
+    End Function
+End Module
+
 ''' <summary>WorkCheck (main window): start, viewing, saving and leaving, through its own handlers on the shipped sample.</summary>
 <Collection("WorkCheck")>
 Public Class WorkCheckTests
@@ -48,15 +68,9 @@ Public Class WorkCheckTests
         Directory.Delete(Dir, True)
     End Sub
 
-    Private Shared ReadOnly Property W As WorkCheck
-        Get
-            Return Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        End Get
-    End Property
-
     ''' <summary>Calls a handler or routine of WorkCheck by name.</summary>
     Private Shared Function Run(name As String, ParamArray args() As Object) As Object
-        Return GetType(WorkCheck).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(W, args)
+        Return RunOn(W, name, args)
     End Function
 
     Private Shared Sub Click(name As String)
@@ -516,10 +530,6 @@ Public Class WorkCheckTests
 
     Private Shared Function Form(Of T As Form)(name As String) As T
         Return CType(GetType(Global.WorkPlan3.My.MyProject.MyForms).GetProperty(name).GetValue(Global.WorkPlan3.My.MyProject.Forms), T)
-    End Function
-
-    Private Shared Function RunOn(f As Form, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
     End Function
 
     ''' <summary>J13: WP3Input registers a task to the chosen project (date from the offset list); an empty field saves nothing; an unknown name is flagged.</summary>
