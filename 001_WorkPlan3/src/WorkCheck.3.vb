@@ -208,6 +208,13 @@ Partial Class WorkCheck
         DataGridView1.RowTemplate.Height = DataGridView1.Font.Height + 6
     End Sub
     ''' <summary>
+    ''' Mono does not pass the grid's ForeColor on to its cells as Windows does, so a display mode's
+    ''' text colour is given to the default cell style too.
+    ''' </summary>
+    Private Sub DataGridView1_ForeColorChanged(sender As Object, e As EventArgs) Handles DataGridView1.ForeColorChanged
+        DataGridView1.DefaultCellStyle.ForeColor = DataGridView1.ForeColor
+    End Sub
+    ''' <summary>
     ''' Work-date view: filtered entries re-ordered through the sorted Workinglist.
     ''' </summary>
     Private Sub 作業予定順表示()

@@ -262,9 +262,10 @@ Partial Public Class WorkCheck
             Next
         Next
 
-        ' A new data file resets the search directory to the startup folder.
+        ' A new data file's first save resets the search directory to the startup folder.
         If WP3bas.NewWP3DataPF = True Then
             WP3bas.Kensakudirectry = Application.StartupPath
+            WP3bas.NewWP3DataPF = False
         End If
         SC = LenB(WP3bas.Kensakudirectry)
         FilePut(1, SC)

@@ -4,7 +4,7 @@ Imports WorkPlan3
 Imports WorkPlan3.WP3bas
 
 ''' <summary>
-''' WorkCheck's rows after 処理日削除 and 「マーク行を上に表示」, and the focus after a date is picked in
+''' WorkCheck's rows after 処理日削除 and 「マーク行を上に表示」 and in a display mode's text colour, and the focus after a date is picked in
 ''' the input forms' calendar; on the shipped sample, started as at a first start (Yes).
 ''' </summary>
 <Collection("WorkCheck")>
@@ -46,6 +46,18 @@ Public Class MainWindowRowsTests
         Assert.Equal({"3", "2", "4", "5", "6", "7", "8", "9", "10", "11"}, Column("dataserialnumber"))
         Assert.Equal({"年末棚卸し", "年末棚卸し", "", "A社ホームページ改修", "", "", "引越し準備", "", "新人研修", ""}, Column("Column2"))
         Assert.Equal({"1", "1", "1", "2", "2", "2", "3", "3", "4", "4"}, Column("PJIndex"))
+    End Sub
+
+    ''' <summary>J38: the rows of display mode 2 show that mode's text colour; marked rows keep their black.</summary>
+    <Fact>
+    Public Sub 表示モードの文字色が行に出る()
+        HyoziModeFontColor(2) = Color.Red
+        Hyozimode = 2
+        W.各HyoziMode毎に表示()
+        For Each r As DataGridViewRow In W.DataGridView1.Rows
+            Dim marked As Boolean = wp3MarkOnOff(CInt(r.Cells("dataserialnumber").Value))
+            Assert.Equal(If(marked, Color.Black, Color.Red), r.Cells(3).InheritedStyle.ForeColor)
+        Next
     End Sub
 
     ''' <summary>J14: a date picked for an empty 作業予定日 lands there and the box keeps the keyboard focus.</summary>

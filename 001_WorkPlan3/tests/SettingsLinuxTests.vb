@@ -83,7 +83,8 @@ Public Class SettingsLinuxTests
         Assert.EndsWith(",tool.exe", UseAppName)
     End Sub
 
-    ''' <summary>J39: a new data file typed in a folder that is not there yet is made, folder and all, after Yes.</summary>
+    ''' <summary>J39: a new data file typed in a folder that is not there yet is made, folder and all, after Yes;
+    ''' J46: once it has been saved, a search folder set afterwards is kept by the next save.</summary>
     <Fact>
     Public Sub 新しいフォルダに新しいデータファイルを作る()
         Dim newfile As String = Path.Combine(Dir, "newproj", "Proj1")
@@ -94,6 +95,14 @@ Public Class SettingsLinuxTests
         Assert.True(File.Exists(newfile & ".wp3p"))
         Assert.Equal(newfile & ".wp3p", WP3DataPF)
         Assert.True(NewWP3DataPF)
+        Using New MsgBoxes("OK")
+            F.Button1.PerformClick()
+        End Using
+        W.各種設定及びＰＪデータ記録()
+        Kensakudirectry = "/x/search"
+        W.各種設定及びＰＪデータ記録()
+        W.各種設定とデータの読み込み()
+        Assert.Equal("/x/search", Kensakudirectry)
     End Sub
 
     ''' <summary>J38 first start: the memo box shows the memo file in use, and OK records it.</summary>
