@@ -93,6 +93,8 @@ Public Class 進捗状況表示
         ' 38, so row 40 is the second row shown. Assumes at least one project row.
         VScrollBar1.Value = (VScrollBar1.Maximum / HyoziPJsu * (CurrentHyoziPJIndex - 1)) * 0.92
         HScrollBar1.Value = GetHS0Value()             'カレント表示位置
+        ' Both values stay 0 for a project on the first row, so no ValueChanged has drawn the chart.
+        If VScrollBar1.Value = 0 Then 進捗状況表作成表示()
         Button3.Visible = True
 
         表示範囲年変更 = False
@@ -111,7 +113,11 @@ Public Class 進捗状況表示
         BringToFront()
     End Sub
 
-    Private Sub 進捗状況表示_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
+    ''' <summary>
+    ''' A right-click closes the chart when the button comes up (here and on the two pictures): closed on
+    ''' the press, Mono never saw the button come up and its menus ignored the next clicks.
+    ''' </summary>
+    Private Sub 進捗状況表示_MouseUp(sender As Object, e As MouseEventArgs) Handles Me.MouseUp
         If e.Button = MouseButtons.Right Then
             Me.Close()
             WorkCheck.Button12.Visible = True   '進捗状況表示ボタンを表示　2015-11 8
@@ -487,7 +493,7 @@ Public Class 進捗状況表示
         Yy = e.Y + 0 + VScrollBar1.Value * yokosenkankaku
         CurrentHyoziPJIndex = Fix(Yy / yokosenkankaku) + 1
         If e.Button = MouseButtons.Right Then
-            Me.Close()
+            ' closed by PictureBox_MouseUp
         ElseIf e.Button = MouseButtons.Left Then
             'ホーム行表示
             カレント行表示()
@@ -499,13 +505,17 @@ Public Class 進捗状況表示
         Yy = e.Y + 0 + VScrollBar1.Value * yokosenkankaku
         CurrentHyoziPJIndex = Fix(Yy / yokosenkankaku) + 1
         If e.Button = MouseButtons.Right Then
-            Me.Close()
+            ' closed by PictureBox_MouseUp
 
         ElseIf e.Button = MouseButtons.Left Then
             'ホーム行表示
             カレント行表示()
 
         End If
+    End Sub
+
+    Private Sub PictureBox_MouseUp(sender As Object, e As MouseEventArgs) Handles PictureBox2.MouseUp, PictureBox3.MouseUp
+        If e.Button = MouseButtons.Right Then Me.Close()
     End Sub
 
     Private Sub HScrollBar2_ValueChanged(sender As Object, e As EventArgs) Handles HScrollBar2.ValueChanged

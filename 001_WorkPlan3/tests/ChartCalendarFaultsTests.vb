@@ -48,9 +48,9 @@ Public Class ChartCalendarFaultsTests
         Return False
     End Function
 
-    ''' <summary>The chart opened (its own Load) on the fourth project, as WorkCheck's 進捗状況 does from its row.</summary>
-    Private Shared Function Chart() As 進捗状況表示
-        CurrentHyoziPJIndex = 4 : CurrentPJindex = EntryPJIndex(4)
+    ''' <summary>The chart opened (its own Load) on the fourth project or the given one, as WorkCheck's 進捗状況 does from its row.</summary>
+    Private Shared Function Chart(Optional row As Integer = 4) As 進捗状況表示
+        CurrentHyoziPJIndex = row : CurrentPJindex = EntryPJIndex(row)
         Dim c As New 進捗状況表示
         c.Show()
         Return c
@@ -58,13 +58,16 @@ Public Class ChartCalendarFaultsTests
 
     ' ---------------------------------------------------------------- J29 progress chart
 
-    ''' <summary>Opening the chart scrolls the current project's row into view: its title is drawn in the title pane.</summary>
+    ''' <summary>Opening the chart draws it with the current project's row in view: its title is drawn in the title
+    ''' pane, also for the first row, which leaves the scroll values as they were.</summary>
     <Fact>
     Public Sub 進捗状況_開くとカレントPJの行が見える()
-        Using c As 進捗状況表示 = Chart()
-            Dim y As Integer = 20 * (CurrentHyoziPJIndex - 1 - c.VScrollBar1.Value)   ' rows are 20 px, drawn from the scroll row
-            Assert.True(Has(c.PictureBox2, New Rectangle(0, y + 4, c.PictureBox2.Width, 14), Color.Black))
-        End Using
+        For Each row In {4, 1}
+            Using c As 進捗状況表示 = Chart(row)
+                Dim y As Integer = 20 * (CurrentHyoziPJIndex - 1 - c.VScrollBar1.Value)   ' rows are 20 px, drawn from the scroll row
+                Assert.True(Has(c.PictureBox2, New Rectangle(0, y + 4, c.PictureBox2.Width, 14), Color.Black))
+            End Using
+        Next
     End Sub
 
     ''' <summary>After a zoom change, CurrentPJ表示 scrolls to the project's 実施日: the task cell on that day is drawn in the project's row.</summary>
@@ -77,6 +80,18 @@ Public Class ChartCalendarFaultsTests
             ' the fourth row: the cell of its task 研修実施, planned on the 実施日
             Assert.True(Has(c.PictureBox3, New Rectangle(0, 65, c.PictureBox3.Width, 10), Color.Chartreuse))
         End Using
+    End Sub
+
+    ''' <summary>A right-click on the chart closes it when the button comes up, not on the press (closed on the press,
+    ''' Mono's menus ignored the next clicks).</summary>
+    <Fact>
+    Public Sub 進捗状況_右クリックはボタンを離すと閉じる()
+        Dim c As 進捗状況表示 = Chart()
+        Dim e As New MouseEventArgs(MouseButtons.Right, 1, 50, 30, 0)
+        GetType(Control).GetMethod("OnMouseDown", F).Invoke(c.PictureBox2, {e})
+        Assert.False(c.IsDisposed)
+        GetType(Control).GetMethod("OnMouseUp", F).Invoke(c.PictureBox2, {e})
+        Assert.True(c.IsDisposed)
     End Sub
 
     ' ---------------------------------------------------------------- J32 list calendar
