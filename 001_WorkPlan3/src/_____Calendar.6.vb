@@ -263,6 +263,8 @@ Partial Public Class 一覧表形式Calendar
                 Me.Hide()
 
         End Select
+        ' Mono: a hidden ShowDialog form leaves the windows it disabled disabled (see 表示変更).
+        If Modal AndAlso ChangeFromCmb Then DialogResult = DialogResult.Cancel
 
     End Sub
     Private Sub ListBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListBox1.KeyDown

@@ -134,7 +134,8 @@ Public Class ChartCalendarFaultsTests
 
     ' ---------------------------------------------------------------- start calendar
 
-    ''' <summary>表示変更 in a calendar opened with ShowDialog (as the start screen is) shows the other calendar and leaves the main window enabled.</summary>
+    ''' <summary>表示変更 in a calendar opened with ShowDialog (as the start screen is) shows the other calendar and leaves the main window enabled;
+    ''' so does 年間計画 chosen in the list calendar's view combo.</summary>
     <Fact>
     Public Sub 開始カレンダー_表示変更後もメイン画面が使える()
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
@@ -143,11 +144,11 @@ Public Class ChartCalendarFaultsTests
             main.Show()
             Application.DoEvents()
         End Using
-        Dim switch = Sub(cal As Form, other As Form)
+        Dim switch = Sub(cal As Form, other As Form, change As Action)
                          Using t As New Timer With {.Interval = 200}
                              AddHandler t.Tick, Sub()
                                                     t.Stop()
-                                                    RunOn(cal, "表示変更ToolStripMenuItem_Click", cal, EventArgs.Empty)
+                                                    change()
                                                 End Sub
                              t.Start()
                              cal.ShowDialog()
@@ -156,7 +157,9 @@ Public Class ChartCalendarFaultsTests
                          Assert.True(main.Enabled)
                          other.Hide()
                      End Sub
-        switch(Global.WorkPlan3.My.MyProject.Forms.月別表示カレンダー, Global.WorkPlan3.My.MyProject.Forms.一覧表形式Calendar)
-        switch(Global.WorkPlan3.My.MyProject.Forms.一覧表形式Calendar, Global.WorkPlan3.My.MyProject.Forms.月別表示カレンダー)
+        Dim month = Global.WorkPlan3.My.MyProject.Forms.月別表示カレンダー, list = Global.WorkPlan3.My.MyProject.Forms.一覧表形式Calendar
+        switch(list, Global.WorkPlan3.My.MyProject.Forms.Nenkankeikaku, Sub() list.ToolStripComboBox2.SelectedIndex = 1)
+        switch(month, list, Sub() RunOn(month, "表示変更ToolStripMenuItem_Click", month, EventArgs.Empty))
+        switch(list, month, Sub() RunOn(list, "表示変更ToolStripMenuItem_Click", list, EventArgs.Empty))
     End Sub
 End Class
