@@ -46,9 +46,7 @@ Public Class ColumnWidthFontTests
 
     ''' <summary>A first start on the sample (Yes to the question), then on a copy of it.</summary>
     Private Sub StartOnCopy()
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        FirstStartState()
         Using New MsgBoxes("Yes")
             Show()
         End Using

@@ -18,9 +18,7 @@ Public Class EditingTests
 
     Public Sub New()
         Directory.CreateDirectory(Dir)
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        FirstStartState()
         ' Shown as at a start (first-run question: Yes), so that the input forms' return to it
         ' (WorkCheck.Show) finds it loaded.
         Using New MsgBoxes("Yes")

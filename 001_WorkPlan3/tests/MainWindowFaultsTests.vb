@@ -34,9 +34,7 @@ Public Class MainWindowFaultsTests
 
     ''' <summary>A first start with no settings key, its questions answered as given, then shown.</summary>
     Private Shared Sub Start(ParamArray answers() As String)
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        FirstStartState()
         Using New MsgBoxes(answers)
             W.Show()
             Application.DoEvents()

@@ -12,9 +12,7 @@ Public Class MainWindowRowsTests
     Implements IDisposable
 
     Public Sub New()
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        FirstStartState()
         Using New MsgBoxes("Yes")
             W.Show()
         End Using

@@ -50,9 +50,7 @@ Public Class OtherScreensTests
     ''' <summary>A first start answered Yes (WorkCheck's own Load and Show), then the data file is a copy in Dir.</summary>
     Public Sub New()
         Directory.CreateDirectory(Dir)
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : StockFileDataChange = False : Hyozimode = 1
+        FirstStartState() : StockFileDataChange = False
         Using New MsgBoxes("Yes")
             W.Show()
             Application.DoEvents()

@@ -17,9 +17,7 @@ Public Class PerProjectImageTests
         Directory.CreateDirectory(Dir)
         ' Get縮小サイズ writes its trial copy into the current folder.
         Environment.CurrentDirectory = Dir
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        FirstStartState()
         PerProjectFirstLoad = False : 登録Imgデータの変更 = False : ImgPJgotoTorokusu = Nothing
         Using New MsgBoxes("Yes")
             W.Show()

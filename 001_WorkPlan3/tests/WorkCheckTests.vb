@@ -32,7 +32,7 @@ Friend Class MsgBoxes
     End Sub
 End Class
 
-''' <summary>The main window and the forms' own handlers and fields, reached by name from every test class.</summary>
+''' <summary>The main window, the forms' own handlers and fields reached by name, and the first-start state, for every test class.</summary>
 Friend Module FormsUnderTest
     ''' <summary>The main window, My.Forms' WorkCheck.</summary>
     Friend ReadOnly Property W As WorkCheck
@@ -45,6 +45,13 @@ Friend Module FormsUnderTest
     Friend Function RunOn(target As Object, name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
     End Function
+
+    ''' <summary>As before a first start: no settings key, no data file, nothing changed, display mode 1.</summary>
+    Friend Sub FirstStartState()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
+        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
+        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+    End Sub
 
     ''' <summary>A field of a form (or another object) by name.</summary>
     Friend Function Fld(target As Object, name As String) As Object
@@ -87,9 +94,7 @@ Public Class WorkCheckTests
 
     ''' <summary>A first start: no settings key, the first-run question answered (WorkCheck's own Load, then shown).</summary>
     Private Shared Function Start(answer As String) As MsgBoxes
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryKeyName(), False)
-        WP3DataPF = Nothing : WP3MemoDataFile = Nothing : WP3dataBackUpFolder = Nothing : WP3DFChanged = False
-        wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
+        FirstStartState()
         Dim m As New MsgBoxes(answer)
         W.Show()
         Application.DoEvents()
