@@ -18,15 +18,7 @@ Public Class ChartCalendarFaultsTests
 
     Public Sub New()
         Directory.CreateDirectory(Dir)
-        WP3DataPF = Path.Combine(Dir, "plan.wp3p")
-        File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)
-        WP3MemoDataFile = Path.Combine(Dir, "memo.wp3m")
-        Dim main As WorkCheck = Global.WorkPlan3.My.MyProject.Forms.WorkCheck
-        main.各種設定とデータの読み込み()
-        main.プロジェクト種類()
-        BeforeNowYear = Math.Max(BeforeNowYear, Today.Year - 2025)   ' keeps the 2026-27 sample in view in later years
-        main.表示対象年データ抽出()
-        wp3datachange = False : Clickday = False
+        SampleCopyForCalendars(Dir) : Clickday = False
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -53,6 +53,18 @@ Friend Module FormsUnderTest
         wp3datachange = False : 設定データ変更有り = False : GroupSetteiChange = False : Hyozimode = 1
     End Sub
 
+    ''' <summary>A copy of the sample in dir, read as the calendars find it after a start: its projects and the years shown.</summary>
+    Friend Sub SampleCopyForCalendars(dir As String)
+        WP3DataPF = Path.Combine(dir, "plan.wp3p")
+        File.Copy(Application.StartupPath & "\SampleWP3Data.wp3p", WP3DataPF)
+        WP3MemoDataFile = Path.Combine(dir, "memo.wp3m")
+        W.各種設定とデータの読み込み()
+        W.プロジェクト種類()
+        BeforeNowYear = Math.Max(BeforeNowYear, Today.Year - 2025)   ' keeps the 2026-27 sample in view in later years
+        W.表示対象年データ抽出()
+        wp3datachange = False
+    End Sub
+
     ''' <summary>A field of a form (or another object) by name.</summary>
     Friend Function Fld(target As Object, name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
