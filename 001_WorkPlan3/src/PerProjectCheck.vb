@@ -84,6 +84,8 @@ Partial Public Class PerProjectCheck
             Me.firstload = False
             Exit Sub
         End If
+        ' The progress chart leaves the row clicked there, also an empty one below the last project: the current project is kept then.
+        If WP3bas.CurrentHyoziPJIndex > DataGridView1.RowCount Then WP3bas.CurrentHyoziPJIndex = DataGridView1.CurrentRow.Index + 1
         DataGridView1.CurrentCell = DataGridView1.Item(0, WP3bas.CurrentHyoziPJIndex - 1)
         DataGridView1.Select()
         ' On return from a program opened from the link list, restore the task row and skip the

@@ -110,6 +110,41 @@ Public Class PerProjectImageTests
         Assert.True(wp3datachange)
     End Sub
 
+    ''' <summary>The progress chart from the per-project screen, closed by a right-click on an empty row below the last
+    ''' project: the screen keeps its project and is enabled again; on a project's row it shows that project.</summary>
+    <Fact>
+    Public Sub PJごとの画面で進捗状況を右クリックで閉じる()
+        RunOn(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
+        Dim P As PerProjectCheck = Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck
+        RunOn(P, "PerProjectCheck_Activated", P, EventArgs.Empty)    ' its first activation after Load, as the window manager gives
+        Dim failure As Exception = Nothing
+        ' thrown by the screen below as the chart closes (Mono would print it and leave the chart's dialog open)
+        Dim record As Threading.ThreadExceptionEventHandler = Sub(s, e)
+                                                                   failure = e.Exception : CurrentHyoziPJIndex = 1
+                                                                   Global.WorkPlan3.My.MyProject.Forms.進捗状況表示.Close()
+                                                               End Sub
+        For Each clicked In {7, 3}                                   ' chart rows: empty, then 引越し準備
+            AddHandler Application.ThreadException, record
+            P.DataGridView1.CurrentCell = P.DataGridView1(0, 1)
+            Using t As New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       t.Stop()
+                                       Dim c As 進捗状況表示 = Global.WorkPlan3.My.MyProject.Forms.進捗状況表示
+                                       Dim e As New MouseEventArgs(MouseButtons.Right, 1, 50, 20 * (clicked - 1 - c.VScrollBar1.Value) + 5, 0)
+                                       GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.PictureBox2, {e})
+                                       GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.PictureBox2, {e})
+                                   End Sub
+                t.Start()
+                RunOn(P, "進捗状況表示ToolStripMenuItem_Click", P, EventArgs.Empty)
+            End Using
+            RemoveHandler Application.ThreadException, record
+            Assert.Null(failure)
+            Assert.True(P.Enabled)
+            Assert.Equal(If(clicked = 7, 1, 2), P.DataGridView1.CurrentRow.Index)
+        Next
+        Assert.Equal("引越し準備", P.DataGridView1("Projects", 2).Value)
+    End Sub
+
     ''' <summary>J36: a picture of the data folder registered to a project as a reduced (S) JPEG copy with a memo.</summary>
     <Fact>
     Public Sub 画像を縮小してプロジェクトに登録する()
