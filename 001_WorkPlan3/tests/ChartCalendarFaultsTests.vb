@@ -80,9 +80,9 @@ Public Class ChartCalendarFaultsTests
     Public Sub 進捗状況_右クリックはボタンを離すと閉じる()
         Dim c As 進捗状況表示 = Chart()
         Dim e As New MouseEventArgs(MouseButtons.Right, 1, 50, 30, 0)
-        GetType(Control).GetMethod("OnMouseDown", F).Invoke(c.PictureBox2, {e})
+        RunOn(c.PictureBox2, "OnMouseDown", e)
         Assert.False(c.IsDisposed)
-        GetType(Control).GetMethod("OnMouseUp", F).Invoke(c.PictureBox2, {e})
+        RunOn(c.PictureBox2, "OnMouseUp", e)
         Assert.True(c.IsDisposed)
     End Sub
 

@@ -131,8 +131,8 @@ Public Class PerProjectImageTests
                                        t.Stop()
                                        Dim c As 進捗状況表示 = Global.WorkPlan3.My.MyProject.Forms.進捗状況表示
                                        Dim e As New MouseEventArgs(MouseButtons.Right, 1, 50, 20 * (clicked - 1 - c.VScrollBar1.Value) + 5, 0)
-                                       GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.PictureBox2, {e})
-                                       GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.PictureBox2, {e})
+                                       RunOn(c.PictureBox2, "OnMouseDown", e)
+                                       RunOn(c.PictureBox2, "OnMouseUp", e)
                                    End Sub
                 t.Start()
                 RunOn(P, "進捗状況表示ToolStripMenuItem_Click", P, EventArgs.Empty)
