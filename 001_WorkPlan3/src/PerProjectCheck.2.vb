@@ -338,7 +338,7 @@ Partial Public Class PerProjectCheck
                     登録Imgデータの変更 = False
                 End If
             ElseIf ans = MsgBoxResult.Cancel Then
-                e.Cancel = True
+                e.Cancel = True : PerProjectCheckSyuryo = False    ' the session goes on: WorkCheck, when shown, hands over to this form again
                 Exit Sub
             End If
         End If
@@ -346,6 +346,11 @@ Partial Public Class PerProjectCheck
         ' it.
         WorkCheck.自動バックアップ処理()
         MsgBox("お疲れ様でした (^.^;)" & vbCrLf & "See You Again !", MsgBoxStyle.Exclamation)
+    End Sub
+    Private Sub PerProjectCheck_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' As the start screen this form ends the session, by its 終了 or its title bar: the hidden
+        ' main form goes with it, which ends the application.
+        If PerProjectFirstLoad Then WorkCheck.Dispose()
     End Sub
 
     Private Sub PerProjectCheck_Move(sender As Object, e As EventArgs) Handles MyBase.Move

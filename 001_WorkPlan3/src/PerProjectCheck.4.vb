@@ -482,10 +482,9 @@ Partial Public Class PerProjectCheck
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        ' When PerProjectFirstLoad is set, the close (unless cancelled) ends the whole application
+        ' rather than just this form: see FormClosed.
         Me.Close()
-        ' When PerProjectFirstLoad is set, End stops the whole application rather than just
-        ' closing this form.
-        If PerProjectFirstLoad Then End
     End Sub
 
     Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click

@@ -217,6 +217,8 @@ Partial Public Class WorkCheck
         WP3ImageDataPF = Application.StartupPath + "\" + "SampleWP3DataImage.dat"
         MsgBox("各種設定をリセットします。パスワードも再度入力する必要があります。" + vbCrLf + _
                "プログラムを終了しますので，再度WorkPlan3+Imgを起動してください。")
+        ' Mono finalizes the live forms at End and a message box's owner then throws: dispose first.
+        Dispose()
         End
     End Sub
 

@@ -35,7 +35,7 @@ Public Class PerProjectImageTests
         Global.WorkPlan3.My.MyProject.Forms.Imagehyozi = Nothing
         Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck = Nothing
         Global.WorkPlan3.My.MyProject.Forms.WorkCheck = Nothing
-        登録Imgデータの変更 = False : ImgPJgotoTorokusu = Nothing : サムネイル表示段数 = 3
+        登録Imgデータの変更 = False : ImgPJgotoTorokusu = Nothing : サムネイル表示段数 = 3 : PerProjectFirstLoad = False
         Environment.CurrentDirectory = OldDir
         Directory.Delete(Dir, True)
     End Sub
@@ -143,6 +143,25 @@ Public Class PerProjectImageTests
             Assert.Equal(If(clicked = 7, 1, 2), P.DataGridView1.CurrentRow.Index)
         Next
         Assert.Equal("引越し準備", P.DataGridView1("Projects", 2).Value)
+    End Sub
+
+    ''' <summary>The per-project start screen's 終了 with a change, answered Cancel: the screen stays open, and WorkCheck shown
+    ''' later (as by the data input's 入力編集作業終了) hands over to it again. Without the mend End ends the test run.</summary>
+    <Fact>
+    Public Sub PJごとの開始画面で終了をキャンセルする()
+        PerProjectFirstLoad = True
+        RunOn(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
+        Dim P As PerProjectCheck = Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck
+        wp3datachange = True
+        Using m As New MsgBoxes("Cancel")
+            RunOn(P, "Button4_Click", P.Button4, EventArgs.Empty)
+            Assert.Equal(1, m.Texts.Count)
+        End Using
+        Assert.True(P.Visible)
+        W.Show()
+        RunOn(W, "WorkCheck_Activated", W, EventArgs.Empty)
+        Assert.False(W.Visible)
+        Assert.True(P.Visible)
     End Sub
 
     ''' <summary>J36: a picture of the data folder registered to a project as a reduced (S) JPEG copy with a memo.</summary>
