@@ -27,7 +27,7 @@ Partial Public Class 月別表示カレンダー
         Me.Height = CType(regkey.GetValue("carenderHeight"), Integer)
         Dim w As Integer = 0
         Dim p As Integer = 0
-        If Me.Width <= 100 Or Me.Height < 100 Then
+        If regkey Is Nothing OrElse (Me.Width <= 100 Or Me.Height < 100) Then
             Me.Width = 1037 : Me.Height = 763
             基準FormHeight = Me.Height
         Else
@@ -42,12 +42,13 @@ Partial Public Class 月別表示カレンダー
             p = regkey.GetValue("月別表示画面Left")
             If p < 0 Or p > Screen.PrimaryScreen.WorkingArea.Width Then p = 0
         End If
-        regkey.Close()
+        On Error GoTo 0
+        If regkey IsNot Nothing Then regkey.Close()
         Me.SetDesktopLocation(p, w)
 
         With NumericUpDown1
             .Maximum = Date.Today.Year + 10
-            .Minimum = Today.Year - 10
+            .Minimum = Math.Min(DataStartYear, Today.Year - 10)
             .Value = TargetYMDserial.Year
         End With
         With NumericUpDown2
