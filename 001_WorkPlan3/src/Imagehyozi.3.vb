@@ -23,6 +23,9 @@ Partial Public Class Imagehyozi
         Dim Imgfilename As String
         Dim torkimgNZYuu() As String
 
+        For num As Integer = 0 To 19
+            If Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).Image IsNot Nothing Then Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).Image.Dispose()
+        Next
         ' Rows are shifted down starting from the bottom, so each row is copied before it is
         ' overwritten. Row rw takes row rw-1, which leaves the top row free for the previous 20
         ' pictures.
@@ -77,7 +80,7 @@ Partial Public Class Imagehyozi
         ' Slot 0 is filler, since registered names are numbered from 1.
         torkimgNZYuu(0) = 0
         For tataku As Integer = 1 To TorplanSu
-            torkimgNZYuu(tataku) = Img登録DataName(DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value, tataku)
+            torkimgNZYuu(tataku) = Mid(Img登録DataName(DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value, tataku), 6)
         Next
         For num As Integer = 0 To 19
 
@@ -107,6 +110,9 @@ Partial Public Class Imagehyozi
         Dim Imgfilename As String
         Dim torkimgNZYuu() As String
 
+        For num As Integer = 0 To 19
+            If Picturethumbnail(num).Image IsNot Nothing Then Picturethumbnail(num).Image.Dispose()
+        Next
         ' Rows are shifted up starting from the top, so each row is copied before it is
         ' overwritten. The bottom row is then reloaded with the next 20 pictures.
         For rw As Integer = 0 To (サムネイル表示段数 - 2)
@@ -170,6 +176,7 @@ Partial Public Class Imagehyozi
                 Picturethumbnail(20 * (サムネイル表示段数 - 1) + num).BackColor = Me.BackColor
             End If
         Next
+        If 表示Endthumbnailnum >= ImgSu Then Button13.Visible = False
         Label7.Visible = True
         Label7.Text = 表示Startthumbnailnum & " ～ " & 表示Endthumbnailnum & "     　総数:" & ImgSu
         PictureBox1.Image = Nothing
@@ -195,19 +202,22 @@ Partial Public Class Imagehyozi
             CurrentPJindex = DataGridView1("ProjectIndex", DataGridView1.Rows.Count - 1).Value
         ElseIf e.KeyCode = Keys.Down Then
             ' Down on the last row wraps to the first row, and Up on the first row wraps to the
-            ' last.
+            ' last. The grid itself moves a row on the key (Mono's even when it is marked handled),
+            ' so the wrap is posted to come after that, and CurrentPJindex is the row moved to.
             If DataGridView1.CurrentRow.Index = DataGridView1.Rows.Count - 1 Then
-                DataGridView1.CurrentCell = DataGridView1(0, 0)
+                BeginInvoke(New MethodInvoker(Sub() DataGridView1.CurrentCell = DataGridView1(0, 0)))
+                CurrentPJindex = DataGridView1("ProjectIndex", 0).Value
             Else
                 DataGridView1.CurrentCell = DataGridView1(0, DataGridView1.CurrentRow.Index)
-                CurrentPJindex = DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value
+                CurrentPJindex = DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index + 1).Value
             End If
         ElseIf e.KeyCode = Keys.Up Then
             If DataGridView1.CurrentRow.Index = 0 Then
-                DataGridView1.CurrentCell = DataGridView1(0, DataGridView1.Rows.Count - 1)
+                BeginInvoke(New MethodInvoker(Sub() DataGridView1.CurrentCell = DataGridView1(0, DataGridView1.Rows.Count - 1)))
+                CurrentPJindex = DataGridView1("ProjectIndex", DataGridView1.Rows.Count - 1).Value
             Else
                 DataGridView1.CurrentCell = DataGridView1(0, DataGridView1.CurrentRow.Index)
-                CurrentPJindex = DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value
+                CurrentPJindex = DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index - 1).Value
             End If
         End If
 
@@ -240,7 +250,7 @@ Partial Public Class Imagehyozi
         ' HyoziMarkIndex holds 1-based row numbers, and CheckIndex is the current row's 1-based
         ' number. When the current row is the last mark, the search starts again from the top.
         If CheckIndex = HyoziMarkIndex(Marksu) Then
-            CheckIndex = 1
+            CheckIndex = 0
         End If
 
         For rowIndex As Integer = CheckIndex To DataGridView1.Rows.Count
@@ -271,7 +281,9 @@ Partial Public Class Imagehyozi
         Label1.Text = "撮影日時："
         Label2.Text = Nothing
         Label9.Text = Nothing
+        RemoveHandler TextBox1.TextChanged, AddressOf TextBox1_TextChanged
         TextBox1.Text = "備考　メモ"
+        AddHandler TextBox1.TextChanged, AddressOf TextBox1_TextChanged
         GroupBox3.Visible = False
         ClickedPJIndex = DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value
 
@@ -434,9 +446,9 @@ Partial Public Class Imagehyozi
         ' An index of 0 means no entry picture is selected, or the group number is not 1 to 3. In
         ' that case no memo is stored.
         If ImgIndexNumber > 0 Then
-            ' The memo is stored against the project in the current grid row, not against the
-            ' group's selected project.
-            ImgEntryMemo(DataGridView1("ProjectIndex", DataGridView1.CurrentRow.Index).Value, ImgIndexNumber) = Memo
+            ' The memo is stored against the group's selected project, not against the project
+            ' in the current grid row.
+            ImgEntryMemo(SelectedPJIndex(CurrentEntryGroupNumber), ImgIndexNumber) = Memo
         End If
     End Sub
 
