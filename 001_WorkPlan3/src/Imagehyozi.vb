@@ -159,7 +159,7 @@ Partial Public Class Imagehyozi
         Dim SagyoLstArray1 As Array
 
         For j = 0 To SagyoLst.Items.Count - 1
-            SagyoLstArray1 = Split(SagyoLst.Items(j), ",")
+            SagyoLstArray1 = Split(SagyoLst.Items(j), ",", 3)
             Img撮影日時(SelectedPJRecIndex, j + 1) = SagyoLstArray1(0)
             Img登録DataName(SelectedPJRecIndex, j + 1) = SagyoLstArray1(1)
             ImgEntryMemo(SelectedPJRecIndex, j + 1) = SagyoLstArray1(2)
@@ -277,15 +277,15 @@ Partial Public Class Imagehyozi
         Next
 
         For i = 1 To PJsu
-            If ImgPJgotoTorokusu(i) > 0 AndAlso SelectedPJIndex(1) <> i AndAlso InStr(KILImgFileName(i), Label2.Text) = 0 Then
-                a += 1
-                ' The file is not deleted here; its path is queued in KillImgFiles, filled from
-                ' index 1 with a as the last used index.
-                ReDim Preserve KillImgFiles(a)
-                KillImgFiles(a) = Wp3ImgFolder & "\" & Label2.Text
+            If ImgPJgotoTorokusu(i) > 0 AndAlso SelectedPJIndex(1) <> i AndAlso InStr(KILImgFileName(i), Label2.Text) > 0 Then
                 Exit Sub
             End If
         Next
+        a += 1
+        ' The file is not deleted here; its path is queued in KillImgFiles, filled from
+        ' index 1 with a as the last used index.
+        ReDim Preserve KillImgFiles(a)
+        KillImgFiles(a) = Wp3ImgFolder & "\" & Label2.Text
     End Sub
 
     Private Sub Imagehyozi_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -305,7 +305,7 @@ Partial Public Class Imagehyozi
             EntryMemoToArry()
             ' The memo still in the text box is saved to the selected image before the form's
             ' state is dropped.
-            ImgEntryMemo(DataGridView1.Item("ProjectIndex", CurrentHyoziPJIndex - 1).Value, ImgRecNo) = TextBox1.Text
+            ImgEntryMemo(SelectedPJIndex(CurrentEntryGroupNumber), ImgRecNo) = TextBox1.Text
         End If
 
         EntryPicture1 = Nothing
@@ -416,12 +416,12 @@ L0:
         EntryPictureWidth = ((Button5.Left - Button6.Left - Button6.Width - 18) / 10)    'entrypictureのwidth
         Dim y As Integer
 
-        For x = StartImgNumber1 To 10
-            ' y is the slot in the ten-element array; the Tag keeps x.
+        For x = StartImgNumber1 To EndImgNumber1
+            ' y is the slot in the ten-element array; the Tag keeps the one-based slot y + 1.
             y = x - StartImgNumber1
             EntryPicture1(y) = New PictureBox()
             EntryPicture1(y).Name = "EntryPicture" & x.ToString
-            EntryPicture1(y).Tag = x.ToString
+            EntryPicture1(y).Tag = (y + 1).ToString
 
             ' Height is 0.7 of the width: 49 gives 34.
             EntryPicture1(y).Size = New Size(EntryPictureWidth, EntryPictureWidth / 4 * 2.8)
@@ -450,7 +450,7 @@ L0:
             y = x - StartImgNumber2
             EntryPicture2(y) = New PictureBox()
             EntryPicture2(y).Name = "EntryPicture2" & x.ToString
-            EntryPicture2(y).Tag = x.ToString
+            EntryPicture2(y).Tag = (y + 1).ToString
 
             EntryPicture2(y).Size = New Size(EntryPictureWidth, EntryPictureWidth / 4 * 2.8)
             EntryPicture2(y).SizeMode = PictureBoxSizeMode.StretchImage
@@ -478,7 +478,7 @@ L0:
             y = x - StartImgNumber3
             EntryPicture3(y) = New PictureBox()
             EntryPicture3(y).Name = "EntryPicture3" & x.ToString
-            EntryPicture3(y).Tag = x.ToString
+            EntryPicture3(y).Tag = (y + 1).ToString
 
             EntryPicture3(y).Size = New Size(EntryPictureWidth, EntryPictureWidth / 4 * 2.8)
             EntryPicture3(y).SizeMode = PictureBoxSizeMode.StretchImage
@@ -526,7 +526,9 @@ L0:
         Using fs As New System.IO.FileStream(imgfile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             ' Image.FromStream needs its stream open while the image is in use. A clone is shown,
             ' and the Using block closes the file.
-            pic = CType(System.Drawing.Image.FromStream(fs).Clone, Bitmap)
+            Using srcImg As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                pic = CType(srcImg.Clone, Bitmap)
+            End Using
             PictureBox1.Image = pic
             fs.Close()
         End Using
