@@ -21,22 +21,22 @@ Partial Public Class 一覧表形式Calendar
         NumericUpDown1.Minimum = DataStartYear
         Button4.Text = "２週間表示へ"
         gg = gg.OpenSubKey(RegistryKeyName())
-        Me.Width = gg.GetValue("一覧Width")
-        Me.Height = gg.GetValue("一覧Height")
+        Me.Width = gg?.GetValue("一覧Width")
+        Me.Height = gg?.GetValue("一覧Height")
         ' A missing or very small stored size falls back to 1000 x 600.
         If Me.Width <= 140 Or Me.Height <= 40 Then
             Me.Width = 1000
             Me.Height = 600
         End If
-        Dim iT As Integer = gg.GetValue("一覧Top")
+        Dim iT As Integer = gg?.GetValue("一覧Top")
         ' A stored top outside 0 to the primary screen's working-area height is reset to 0, so the
         ' window reopens on that screen. Left is checked the same way against its width.
         If iT < 0 Or iT > System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height Then iT = 0
-        Dim iL As Integer = gg.GetValue("一覧Left")
+        Dim iL As Integer = gg?.GetValue("一覧Left")
         If iL < 0 Or iL > System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width Then iL = 0
         Me.Top = iT
         Me.Left = iL
-        gg.Close()
+        gg?.Close()
         Me.SetDesktopLocation(iL, iT)
 
         NumericUpDown1.Value = TargetYMDserial.Year
