@@ -112,6 +112,8 @@ Partial Public Class PerProjectCheck
         Me.SelectedPJIndex = DataGridView1.Item("PJIndex", DataGridView1.CurrentRow.Index).Value
         If WP3bas.ImgPJgotoTorokusu(Me.SelectedPJIndex) > 0 Then '登録画像ありのPJは登録画像表示
             Label11.Text = WP3bas.ImgPJgotoTorokusu(Me.SelectedPJIndex)
+        Else
+            Label11.Text = "0"
         End If
         Me.Visible = True
         DataGridView1.Select()
@@ -293,6 +295,7 @@ L0:
 
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If ListBox1.SelectedIndex < 0 Then Exit Sub
         ' Row is remembered so that Activated can reselect it after the external program.
         Me.SelectedRowIndex = DataGridView2.CurrentRow.Index
         Me.Cursor = Cursors.AppStarting
