@@ -174,6 +174,7 @@ L3:         If ListBox1.Items.Count = 0 Then
                 ComboBox1.Select()
                 Exit Sub
             Else
+                If CStr(ListBox1.SelectedItem) <> TextBox1.Text Then wkselectindex = Wp3proj.IndexOf(TextBox1.Text)
                 ' PjSiwakeData(p, 1) is the project's first task. Its group and target date stand
                 ' for the whole project.
                 ComboBox1.Text = wp3group(PjSiwakeData(CInt(wkselectindex), 1))
@@ -200,7 +201,7 @@ L3:         If ListBox1.Items.Count = 0 Then
     ''' </summary>
     Private Sub TextBox3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.DoubleClick
         '作業予定入力用カレンダー表示
-        If TextBox3.Text <> "" Then
+        If IsDate(TextBox3.Text) Then
             DateTimePicker1.Value = TextBox3.Text
         End If
         DateTimePicker1.Visible = True
@@ -227,6 +228,7 @@ L3:         If ListBox1.Items.Count = 0 Then
             DataGridView1.CurrentCell.Value = Me.DateTimePicker1.Value.ToShortDateString
             wp3Sagyoyoteibi(index) = DataGridView1.Item(0, DataGridView1.CurrentRow.Index).Value
             wp3Syoribi(index) = CStr(DataGridView1.Item(3, DataGridView1.CurrentRow.Index).Value)
+            wp3datachange = True : WP3DFChanged = False : 再表示必要 = True
             DataGridView1.Select()
         End If
         Me.DateTimePicker1.Tag = Nothing
@@ -325,7 +327,7 @@ L3:         If ListBox1.Items.Count = 0 Then
         wp3datachange = True : WP3DFChanged = False : 再表示必要 = True
         If retcode = DialogResult.No Then
             Close()
-            WorkCheck.Show()
+            If WP3bas.PerProjectFirstLoad = False Then WorkCheck.Show()
         End If
 
         ' After "Yes", the project and group stay as they are. TextBox1 is locked so the next
@@ -458,11 +460,13 @@ L3:         If ListBox1.Items.Count = 0 Then
     ''' date and group from the project's first record and refreshes the grid.
     ''' </summary>
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        If ListBox1.SelectedIndex = -1 Then Exit Sub
         TextBox1.Text = ListBox1.SelectedItem
         NewPj = False : TextBox4.Text = "" : ComboBox1.Text = ""       '扱い進行中のプロジェクトが選択されたことなので、，NewProject = False。
         Dim index As Integer
         index = PjSiwakeData(ListBox1.SelectedIndex + 1, 1)
         TextBox4.Text = wp3Zissibi(index)
+        karizissibi = TextBox4.Text
         ComboBox1.Text = wp3group(index)
         ListBox2.Visible = False
         作業内容一覧()
@@ -507,7 +511,7 @@ L3:         If ListBox1.Items.Count = 0 Then
     ''' Starts the calendar at the date already in TextBox3.
     ''' </summary>
     Private Sub DateTimePicker1_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.DropDown
-        If DateTimePicker1.Tag = "tx3" And TextBox3.Text <> Nothing Then
+        If DateTimePicker1.Tag = "tx3" And IsDate(TextBox3.Text) Then
             DateTimePicker1.Value = CDate(TextBox3.Text)
         End If
     End Sub
@@ -522,7 +526,7 @@ L3:         If ListBox1.Items.Count = 0 Then
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If TextBox3.Text = Nothing Or TextBox2.Text = Nothing Then
             Me.Close()
-            WorkCheck.Show()
+            If WP3bas.PerProjectFirstLoad = False Then WorkCheck.Show()
         Else
             MsgBox("Cancelをクリックしてから「GoCheck」or 「入力編集作業終了」をクリックしてください")
         End If
@@ -645,7 +649,7 @@ L0:
         ElseIf e.Button = System.Windows.Forms.MouseButtons.Left Then
             ListBox2.Visible = False : DateTimePicker1.Visible = True
             DateTimePicker1.Tag = "tx3"
-            If TextBox3.Text <> "" Then
+            If IsDate(TextBox3.Text) Then
                 DateTimePicker1.Value = TextBox3.Text
             End If
             DateTimePicker1.Select()
@@ -771,6 +775,7 @@ L0:
             ListBox2.Visible = True
             ListBox2.SelectedIndex = 6
         End If
+        karizissibi = TextBox4.Text
         TextBox1.BackColor = Color.White
 
         NewPj = False : Button2.BackColor = Color.Thistle
