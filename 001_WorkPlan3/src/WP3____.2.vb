@@ -100,7 +100,7 @@ Partial Public Class WP3各種設定
                         System.IO.Directory.CreateDirectory(NewFileFolder)
                     End If
                     On Error Resume Next
-                    System.IO.File.Create(targetfile)
+                    System.IO.File.Create(targetfile).Close()
                     TreeView1.Nodes.Clear()
                     ListView1.Clear()
                     ' The file exists now, so this second pass takes the navigation branch and
@@ -109,6 +109,7 @@ Partial Public Class WP3各種設定
                     Dim targetFname As String = NewFileFolder
                     ListFolderItems(targetFname)
                     On Error GoTo 0
+                    Exit For
                 ElseIf result = MsgBoxResult.No Then
                     ' Declining puts the primary memo file back into the text box.
                     TextBox2.Text = WP3bas.PrimaryWP3MemoDataFile
@@ -319,7 +320,12 @@ L0:     CtrlListViewName.EndUpdate() 'リストを更新する
         ElseIf e.KeyCode = Keys.Delete And Control.ModifierKeys = Keys.Shift Then
             ' Without the recursive flag Directory.Delete removes only an empty folder and throws
             ' for one that has contents.
-            Directory.Delete(TreeView1.SelectedNode.FullPath)
+            Try
+                Directory.Delete(TreeView1.SelectedNode.FullPath)
+                TreeView1.SelectedNode.Remove()
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            End Try
         End If
     End Sub
     Private Sub TreeView1_DoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.DoubleClick
@@ -514,7 +520,7 @@ L0:         PictureBox1.Image = My.Resources._01_08
             ' starts a drag that carries the full path as text.
             If Control.ModifierKeys = Keys.Shift Then
                 AppFdataEntry()
-            Else
+            ElseIf ListView3.SelectedItems.Count > 0 Then
                 'ListViewからのドラッグをシミュレート
                 'ドラッグされた時
                 Dim targetStr As String = SelectNodeFullPath + "\" + ListView3.SelectedItems(0).Text
@@ -579,7 +585,7 @@ L0:         PictureBox1.Image = My.Resources._01_08
                 TextBox2.Text = TreeView1.SelectedNode.FullPath + "\" + ListView1.SelectedItems(0).Text
                 Exit Sub
             End If
-            If RadioButton2.Checked And e.KeyCode = Keys.Delete And Control.ModifierKeys = Keys.Shift Then
+            If RadioButton2.Checked And e.KeyCode = Keys.Delete And Control.ModifierKeys = Keys.Shift And ListView1.SelectedItems.Count = 1 Then
                 If WP3bas.WP3DataPF = TreeView1.SelectedNode.FullPath + "\" + ListView1.SelectedItems(0).Text Then
                     MsgBox("削除指定ファイルがカレントデータファイルと同じです" + vbCrLf + "削除されません　！", MsgBoxStyle.Exclamation)
                 Else
@@ -597,7 +603,7 @@ L0:         PictureBox1.Image = My.Resources._01_08
     Private Sub ListView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDown
         ' ListView上でマウスボタンが押された時のイベントは，さまざまな機能に使えます．
         '.右クリックでファイル削除
-        If e.Button = Windows.Forms.MouseButtons.Right And Control.ModifierKeys = Keys.Shift Then
+        If e.Button = Windows.Forms.MouseButtons.Right And Control.ModifierKeys = Keys.Shift And ListView1.SelectedItems.Count > 0 Then
             ' 右クリックかつShift 
             If RadioButton1.Checked And e.Button = Windows.Forms.MouseButtons.Right And Control.ModifierKeys = Keys.Shift Then
                 ' 右クリックかつShift 
