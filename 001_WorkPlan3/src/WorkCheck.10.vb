@@ -486,7 +486,7 @@ err_:
             TextBox4.ImeMode = ImeMode.Hiragana
         End If
 
-        TextBox4.Text = DataGridView1(CurrentColumn, DataGridView1.CurrentRow.Index).Value.ToString
+        TextBox4.Text = Convert.ToString(DataGridView1(CurrentColumn, DataGridView1.CurrentRow.Index).Value)
         ' TextBox4 is overlaid on the cell. The cell rectangle is relative to the grid, so the
         ' grid's Left and Top are added to place it in the form.
         TextBox4.Left = DataGridView1.GetCellDisplayRectangle(ci, DataGridView1.CurrentRow.Index, True).X + DataGridView1.Left
@@ -511,6 +511,8 @@ err_:
             If tmpres = MsgBoxResult.Ok Then
                 Hyozimode = 1
                 各HyoziMode毎に表示()
+            Else
+                Exit Sub
             End If
         End If
         tmpres = MsgBox("指定年を （ " & (Today.Year).ToString & "年）" & vbCrLf _
