@@ -244,6 +244,8 @@ Partial Public Class WorkCheck
             If Msgans = MsgBoxResult.Ok Then
                 Hyozimode = 1
                 各HyoziMode毎に表示()
+            Else
+                Exit Sub
             End If
         End If
 
@@ -294,7 +296,7 @@ Partial Public Class WorkCheck
 
             Kaunter = 0
             For r As Integer = 1 To Workinglist.Items.Count
-                If WP3DelKill(r) <> "Kill" Then
+                If WP3DelKill(CInt(Strings.Right(Workinglist.Items(r - 1), 4))) <> "Kill" Then
                     Kaunter = Kaunter + 1
                 End If
             Next
@@ -313,7 +315,7 @@ Partial Public Class WorkCheck
             ReDim wp3MarkOnOff(Kaunter)
 
             For r As Integer = 1 To Workinglist.Items.Count
-                If tmpWP3DelKill(r) <> "Kill" Then
+                If tmpWP3DelKill(CInt(Strings.Right(Workinglist.Items(r - 1), 4))) <> "Kill" Then
                     Kauneter = Kauneter + 1
                     ' The last four characters of each list item are the entry's old array index,
                     ' written by the "000#" format in the duplicate removal. Because the list is
