@@ -16,11 +16,11 @@ Partial Public Class WorkCheck
             Dim xDirName As String = System.Windows.Forms.Application.StartupPath
             Dim fs As New System.IO.StreamWriter(xDirName & "\Wp3CopyFile.bat", False)
             fs.WriteLine("@echo off")
-            fs.WriteLine("CD " & xDirName & "\WP3UnZip")
-            fs.WriteLine("Copy /y *.* " & System.Windows.Forms.Application.StartupPath & "\*.*")
+            fs.WriteLine("CD """ & xDirName & "\WP3UnZip""")
+            fs.WriteLine("Copy /y *.* """ & System.Windows.Forms.Application.StartupPath & "\*.*""")
             fs.WriteLine("CD \")
-            fs.WriteLine("RD /s/q  " & xDirName & "\WP3UnZip")
-            fs.WriteLine("DEL " & xDirName & "\Wp3CopyFile.bat")
+            fs.WriteLine("RD /s/q  """ & xDirName & "\WP3UnZip""")
+            fs.WriteLine("DEL """ & xDirName & "\Wp3CopyFile.bat""")
             fs.Close()
             Shell(Application.StartupPath & "\Wp3CopyFile.bat", AppWinStyle.MinimizedFocus)
         End If
@@ -100,6 +100,7 @@ Partial Public Class WorkCheck
                 End If
             End If
         ElseIf (e.Modifiers = (Keys.Control) And (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up)) Then
+            If ListBox1.SelectedIndex < 0 Then Exit Sub
             Dim ListItemBuffer As String = ListBox1.Items(ListBox1.SelectedIndex).ToString
             Dim MovedIndex As Integer
             If e.KeyCode = Keys.Down Then
@@ -221,7 +222,6 @@ NextRecord:
                     If Date.TryParse(TextBox4.Text, TextBox4DateTime) = True Then
                         Dim TextShortDateString As String = CDate(TextBox4.Text).ToShortDateString
                         DataGridView1.Item(CurrentColumn, WP3bas.RR - 1).Value = TextShortDateString
-                        DataGridView1.Item(CurrentColumn, WP3bas.RR - 1).Value = TextBox4.Text
                         CellEditRecordKeep()
                         プロジェクト種類()
                         表示対象年データ抽出()
@@ -257,10 +257,10 @@ NextRecord:
         End If
         If e.KeyCode = Keys.Enter Then
             If TextBox5.Text = "" Then Exit Sub
-            For CNT = Lst3SerchStart To ListBox3.Items.Count - 1
-                If InStr(CStr(ListBox3.Items(CNT)), TextBox5.Text) > 0 Then
-                    ListBox3.SelectedIndex = CNT
-                    Lst3SerchStart = CNT + 1
+            For CNT = Lst3SerchStart To Lst3SerchStart + ListBox3.Items.Count - 1
+                If InStr(CStr(ListBox3.Items(CNT Mod ListBox3.Items.Count)), TextBox5.Text) > 0 Then
+                    ListBox3.SelectedIndex = CNT Mod ListBox3.Items.Count
+                    Lst3SerchStart = CNT Mod ListBox3.Items.Count + 1
                     Exit For
                 Else
                     Lst3SerchStart = 0
@@ -333,6 +333,7 @@ NextRecord:
 
     Private Sub DataGridView1_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseDoubleClick
         If WP3bas.Hyozimode <> 5 And e.Button = Windows.Forms.MouseButtons.Left Then
+            If DataGridView1.CurrentCell Is Nothing Then Exit Sub
             If (WP3bas.Hyozimode <> 2 And DataGridView1.CurrentCell.ColumnIndex = 4) Or (WP3bas.Hyozimode = 2 And DataGridView1.CurrentCell.ColumnIndex = 2) Then Exit Sub
             WP3bas.CDSN = DataGridView1.Item("dataserialnumber", DataGridView1.CurrentRow.Index).Value
             WP3bas.CurrentPJindex = DataGridView1.Item("PJIndex", DataGridView1.CurrentRow.Index).Value
@@ -348,6 +349,7 @@ NextRecord:
         End If
     End Sub
     Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.Click
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         WP3bas.CurrentHyoziPJIndex = DataGridView1.Item("HyoziPJNum", DataGridView1.CurrentRow.Index).Value
     End Sub
 

@@ -464,7 +464,7 @@ Public Class OtherScreensTests
         DownloadWP3 = False
         Assert.Equal("new", File.ReadAllText(Exe & "\WP3UnZip\新機能.txt"))
         Dim bat() As String = File.ReadAllLines(Exe & "\Wp3CopyFile.bat")
-        Assert.Equal({"@echo off", "CD " & Exe & "\WP3UnZip", "Copy /y *.* " & Exe & "\*.*"}, bat.Take(3))
+        Assert.Equal({"@echo off", "CD """ & Exe & "\WP3UnZip""", "Copy /y *.* """ & Exe & "\*.*"""}, bat.Take(3))
     End Sub
 
 End Class
