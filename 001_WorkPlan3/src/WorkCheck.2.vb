@@ -91,11 +91,13 @@ Partial Public Class WorkCheck
     On Error GoTo 0
 
     If 設定データ変更有り Then
+      Dim oldBackImage As Image = Me.BackgroundImage
       If My.Computer.FileSystem.FileExists(WPCheckBackImage) Then
         Me.BackgroundImage = Image.FromFile(WPCheckBackImage)
       Else
         Me.BackgroundImage = My.Resources.HAPT_079
       End If
+      If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
     End If
     DataStartYear = Today.Year - BeforeNowYear
     ' The string becomes the first day of DataStartYear. For example, in 2025 with BeforeNowYear =
@@ -262,7 +264,7 @@ Partial Public Class WorkCheck
         End If
       Next
     Next
-    If zenwpdatasu = 0 Or DataHyozisu = 0 Then Exit Sub
+    If zenwpdatasu = 0 Then Exit Sub
     If DataHyozisu = 0 And WP3DFChanged = True Then
       Me.Visible = True
       MsgBox("データの日付が表示対象外にあります。表示対象年を修正してください。")
@@ -281,7 +283,7 @@ Partial Public Class WorkCheck
     RegistrySet()
     ' In per-project mode this screen is only hidden. The save prompt and the backup below do not
     ' run.
-    If PerProjectFirstLoad Then PerProjectCheck.Show() : Me.Hide() : Exit Sub
+    If PerProjectFirstLoad Then e.Cancel = True : PerProjectCheck.Show() : Me.Hide() : Exit Sub
     Dim FileDataStockFilePF As String = Application.StartupPath & "\TmpStockFile"
     Dim wkNum As Integer
     If wp3datachange Or 設定データ変更有り Or 登録Imgデータの変更 Or StockFileDataChange Or GroupSetteiChange Then
