@@ -438,7 +438,7 @@ Partial Class WorkCheck
                 If 前行の予定日 = wp3Zissibi(配列) And 前行の作業 = wp3Project(配列) And 各行表示 = False Then
                     DataGridView1(0, rowsu).Value = vbNullString
                     DataGridView1(1, rowsu).Value = vbNullString
-                    PJ名各行表示OnOff(rowsu) = False
+                    PJ名各行表示OnOff(rowsu) = True
                 Else
                     DataGridView1(0, rowsu).Value = wp3Zissibi(配列)
                     DataGridView1(1, rowsu).Value = wp3Project(配列)
