@@ -78,6 +78,7 @@ Partial Public Class WorkCheck
 			Label3.Text = "Row= 0"
 			Label4.Text = "Total= 0"
 			Label5.Text = "Marks= 0"
+			Marksu = 0
 			Exit Sub
 		End If
 
@@ -196,7 +197,7 @@ ErrAria:
 			' A blank title is filled with the default 実施予定日. ReDim Preserve first grows the array
 			' when the index lies past its end.
 			If GroupsiteiTitlemei(ii) = "" Then
-				ReDim Preserve GroupsiteiTitlemei(ii)
+				If GroupsiteiTitlemei Is Nothing OrElse ii > UBound(GroupsiteiTitlemei) Then ReDim Preserve GroupsiteiTitlemei(ii)
 				GroupsiteiTitlemei(ii) = "実施予定日"
 			End If
 			' The padding before the comma only separates name and title on screen. The Return key
@@ -258,6 +259,7 @@ FileRead:
 			Dim cursorlinei As Integer
 			Dim ReplasableItem As String
 			cursorlinei = ListBox5.SelectedIndex
+			If cursorlinei < 0 Then Exit Sub
 			ReplasableItem = ListBox5.Items(cursorlinei)
 			If e.KeyCode = Keys.Down And e.Shift = True Then
 
