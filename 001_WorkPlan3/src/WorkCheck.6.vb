@@ -141,6 +141,7 @@ Partial Public Class WorkCheck
         ' With no current row the lookup fails and the error is skipped. A serial of 0 means no
         ' data, so the fields stay cleared.
         On Error Resume Next
+        CDSN = 0
         CDSN = DataGridView1.Item("dataserialnumber", DataGridView1.CurrentRow.Index).Value
         If CDSN = 0 Then
             Exit Sub
@@ -317,6 +318,9 @@ Partial Public Class WorkCheck
         NextPJ()
     End Sub
     Private Sub 表の最後にEndキーToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 表の最後にEndキーToolStripMenuItem.Click
+        If DataGridView1.Rows.Count = 0 Then
+            Exit Sub
+        End If
 
         CDSN = DataGridView1.Item("dataserialnumber", DataGridView1.Rows.Count - 1).Value
         ' RR is one-based, so the last row equals the row count.
@@ -419,7 +423,7 @@ Partial Public Class WorkCheck
             TextBox4.Select()
         ElseIf DateTimePicker1.Tag() = 5 Then
             ' The cell's earlier value is kept in its Tag before the picked date overwrites it.
-            DataGridView1.CurrentCell.Tag = DataGridView1.CurrentCell.Value
+            DataGridView1.Item(CurrentColumn, DataGridView1.CurrentRow.Index).Tag = DataGridView1.Item(CurrentColumn, DataGridView1.CurrentRow.Index).Value
             DataGridView1.Item(CurrentColumn, DataGridView1.CurrentRow.Index).Value =
              DateTimePicker1.Value.ToShortDateString + "済"
             CDSN = DataGridView1.Item("dataserialnumber", DataGridView1.CurrentRow.Index).Value
