@@ -174,8 +174,8 @@ L0:
         表示表消()
         DataGridView1.Select()
         If QuickInpEdt = "Quick Data Input" Then
-            ' Moves the current cell straight to row CDSN - 1 without using RowFromCDSN.
-            DataGridView1.CurrentCell = DataGridView1(0, CDSN - 1)
+            ' Moves the current cell to the row that RowFromCDSN gives for CDSN.
+            DataGridView1.CurrentCell = DataGridView1(0, RowFromCDSN(CDSN) - 1)
         End If
         If Hyozimode < 5 Then
             For i = 0 To 9
@@ -229,6 +229,16 @@ L0:
             End If
         Next R
     End Sub
+    Private Function 行の基本カラー(ByVal P As Integer) As Color
+        Dim c As Color = PJkogoBackcolor1
+        For R As Integer = 1 To P
+            If Not (wp3Project(DataGridView1("dataserialnumber", R).Value) = wp3Project(DataGridView1("dataserialnumber", R - 1).Value) _
+                    And wp3Zissibi(DataGridView1("dataserialnumber", R).Value) = wp3Zissibi(DataGridView1("dataserialnumber", R - 1).Value)) Then
+                If c = PJkogoBackcolor1 Then c = PJkogoBackcolor2 Else c = PJkogoBackcolor1
+            End If
+        Next R
+        Return c
+    End Function
     ''' <summary>
     ''' Toggles the mark on the current row, keeps Marksu in step, and recolours only that row
     ''' unless the mark-on-top view is active.
@@ -245,13 +255,13 @@ L0:
             wp3MarkOnOff(DataGridView1("dataserialnumber", DataGridView1.CurrentRow.Index).Value) = False
             If Markを上に表示 = False Then
                 ' An unmarked row in the same project and Zissibi group as the row above takes
-                ' that row's colours.
+                ' that group's back colour and that row's fore colour.
                 If P > 0 AndAlso (wp3Project(DataGridView1("dataserialnumber", P).Value) = wp3Project(DataGridView1("dataserialnumber", P - 1).Value) _
                     And wp3Zissibi(DataGridView1("dataserialnumber", P).Value) = wp3Zissibi(DataGridView1("dataserialnumber", P - 1).Value)) Then
-                    DataGridView1.Rows(P).DefaultCellStyle.BackColor = DataGridView1.Rows(P - 1).DefaultCellStyle.BackColor : DataGridView1.Rows(P).DefaultCellStyle.ForeColor = DataGridView1.Rows(P - 1).DefaultCellStyle.ForeColor
+                    DataGridView1.Rows(P).DefaultCellStyle.BackColor = 行の基本カラー(P) : DataGridView1.Rows(P).DefaultCellStyle.ForeColor = DataGridView1.Rows(P - 1).DefaultCellStyle.ForeColor
                 Else
                     Dim c As Color
-                    If DataGridView1.Rows(P).DefaultCellStyle.BackColor = PJkogoBackcolor1 Then
+                    If P > 0 AndAlso 行の基本カラー(P - 1) = PJkogoBackcolor1 Then
                         c = PJkogoBackcolor2
                     Else
                         c = PJkogoBackcolor1
@@ -363,6 +373,15 @@ L0:     '範囲出力はエクセルデータなので、プリントドキュ�
         CopyToFolder.ShowDialog()
     End Sub
 
+    Private 印刷次行 As Integer
+    Private 印刷次ファイル As Integer
+    Private 表示印刷次行 As Integer
+    Private Sub 印刷開始位置設定(ByVal sender As Object, ByVal e As PrintEventArgs) Handles PrintDocument1.BeginPrint, PrintDocument2.BeginPrint
+        印刷次行 = StartRowIndex
+        印刷次ファイル = 0
+        表示印刷次行 = StartRowIndex
+    End Sub
+
     ''' <summary>
     ''' Prints each comma-separated entry of wp3FileData on its own line. The project name is
     ''' printed only when it changes. Lines are 20 units apart from y = 80, so the 50th portrait
@@ -376,7 +395,7 @@ L0:     '範囲出力はエクセルデータなので、プリントドキュ�
         Dim ZZ As Array
         ' pagecount holds the number of pages already printed, so the header shows pagecount + 1.
         e.Graphics.DrawString("Page: " & pagecount + 1, New Font("ＭＳ Ｐ明朝", 10), Brushes.Black, 700, 60)
-        For R As Integer = StartRowIndex To EndRowIndex
+        For R As Integer = 印刷次行 To EndRowIndex
             cds = DataGridView1("dataserialnumber", R).Value
             If OldWP3Project <> wp3Project(cds) Then
                 e.Graphics.DrawString(wp3Project(cds), New Font("ＭＳ Ｐ明朝", 10), Brushes.Black, xL, 20 * Y + yP)
@@ -384,7 +403,7 @@ L0:     '範囲出力はエクセルデータなので、プリントドキュ�
             End If
             ZZ = Split(wp3FileData(cds), ",", -1, CompareMethod.Text)
             If UBound(ZZ) <> -1 Then
-                For f = 0 To UBound(ZZ)
+                For f = 印刷次ファイル To UBound(ZZ)
                     e.Graphics.DrawString(ZZ(f), New Font("ＭＳ Ｐ明朝", 10), Brushes.Black, 200 + xL, 20 * Y + yP)
                     Y = Y + 1
                     If R = EndRowIndex Then e.HasMorePages = False
@@ -392,18 +411,19 @@ L0:     '範囲出力はエクセルデータなので、プリントドキュ�
                         e.HasMorePages = True
                         Y = 0
                         pagecount += 1
-                        R = R + 1
+                        印刷次行 = R : 印刷次ファイル = f + 1
                         Exit Sub                                        '次の R のデータがある為 Next R はエラー
                     ElseIf PrintDocument1.DefaultPageSettings.Landscape = True And Y = 35 Then
                         e.HasMorePages = True
                         Y = 0
                         pagecount += 1
-                        R = R + 1
+                        印刷次行 = R : 印刷次ファイル = f + 1
                         Exit Sub                                        '次の R のデータがある為 Next R はエラー
                     End If
                 Next f
             End If
             ZZ = Nothing
+            印刷次ファイル = 0
         Next R
         MsgBox("印刷が終了しました。")
     End Sub
@@ -467,7 +487,7 @@ L1:
             w = w + (DataGridView1.Columns(Y).Width * SZmag - 10)
         Next Y
         e.Graphics.DrawLine(Pens.Black, xL - 10, yP - 2, w + xL - 10, yP - 2)
-        For r As Integer = StartRowIndex To EndRowIndex
+        For r As Integer = 表示印刷次行 To EndRowIndex
             L = L + 1
             w = 0
             For Y = 0 To 4
@@ -478,7 +498,7 @@ L1:
             ' The last row ends printing before the 35-row check, so a final page of exactly 35
             ' rows does not ask for another page.
             If r = EndRowIndex Then e.HasMorePages = False : Exit Sub
-            If L = 35 Then e.HasMorePages = True : pagecount += 1 : Exit Sub
+            If L = 35 Then e.HasMorePages = True : pagecount += 1 : 表示印刷次行 = r + 1 : Exit Sub
         Next r
         MsgBox("印刷が終了しました。")
     End Sub
