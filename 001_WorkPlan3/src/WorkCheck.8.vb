@@ -178,9 +178,10 @@ Partial Public Class WorkCheck
             FileGet(1, G)
             FileGet(1, B)
             FileGet(1, K)
-            PJFontArry3(dd) = Color.FromArgb(R, G, B, K)
-            If R > 256 Or G > 256 Or B > 256 Or K > 256 Then
+            If R > 255 Or G > 255 Or B > 255 Or K > 255 Then
                 PJFontArry3(dd) = Color.Black
+            Else
+                PJFontArry3(dd) = Color.FromArgb(R, G, B, K)
             End If
 
             FileGet(1, I)
@@ -317,7 +318,7 @@ Partial Public Class WorkCheck
         ' 255, and that case alone sets FileBroken.
         On Error GoTo L3
         WorkCheckGridColor = Color.FromArgb(R, G, B, K)
-        On Error GoTo 0
+        On Error GoTo L2
         FileGet(1, I)
         Ca = Space(I)
         FileGet(1, Ca)
