@@ -125,6 +125,8 @@ Partial Public Class 一覧表形式Calendar
         ' BackgroundImage from the last full draw stays, and only the new frame layer in bmp2
         ' replaces PictureBox1.Image.
         If WP3bas.Clickday = True And MemoCopyMove = "" Then
+            g.Dispose()
+            bmp.Dispose()
 
         Else
 
@@ -175,13 +177,15 @@ Partial Public Class 一覧表形式Calendar
                     RNo = d - 20
                 End If
                 '日づけ印字---------------------------
-                If d < 10 Then
-                    g.DrawString(" " & d, New Font("ＭＳ Ｐ明朝", 10, FontStyle.Regular), Brushes.Black, 13, 列タイトル高 + OneDayheight * (d - 1) + OneDayheight / 2 - 3)
-                ElseIf d = 10 Then
-                    g.DrawString(d, New Font("ＭＳ Ｐ明朝", 10, FontStyle.Regular), Brushes.Black, 13, 列タイトル高 + OneDayheight * (d - 1) + OneDayheight / 2 - 3)
-                Else
-                    g.DrawString(Format(d, "##"), New Font("ＭＳ Ｐ明朝", 10, FontStyle.Regular), Brushes.Black, 12 + LNo, 列タイトル高 + OneDayheight * (RNo - 1) + OneDayheight / 2 - 3)
-                End If
+                Using DayFnt As New Font("ＭＳ Ｐ明朝", 10, FontStyle.Regular)
+                    If d < 10 Then
+                        g.DrawString(" " & d, DayFnt, Brushes.Black, 13, 列タイトル高 + OneDayheight * (d - 1) + OneDayheight / 2 - 3)
+                    ElseIf d = 10 Then
+                        g.DrawString(d, DayFnt, Brushes.Black, 13, 列タイトル高 + OneDayheight * (d - 1) + OneDayheight / 2 - 3)
+                    Else
+                        g.DrawString(Format(d, "##"), DayFnt, Brushes.Black, 12 + LNo, 列タイトル高 + OneDayheight * (RNo - 1) + OneDayheight / 2 - 3)
+                    End If
+                End Using
 
 
                 thisweekday = Weekday(DateSerial(ynen, mtuki, d), FirstDayOfWeek.Sunday)
@@ -197,7 +201,9 @@ Partial Public Class 一覧表形式Calendar
                     PFnt = Brushes.Black
                     Pstyle = FontStyle.Regular
                 End If
-                g.DrawString(LineString, New Font("ＭＳ Ｐ明朝", 10, Pstyle), PFnt, 49 + LNo, 列タイトル高 + OneDayheight * (RNo - 1) + OneDayheight / 2 - 3)
+                Using WeekFnt As New Font("ＭＳ Ｐ明朝", 10, Pstyle)
+                    g.DrawString(LineString, WeekFnt, PFnt, 49 + LNo, 列タイトル高 + OneDayheight * (RNo - 1) + OneDayheight / 2 - 3)
+                End Using
 
 
             Next
@@ -306,6 +312,7 @@ Partial Public Class 一覧表形式Calendar
                                 Dim Syoribi As Array
                                 Syoribi = Split(WP3bas.hyozibi(T), ",")
                                 For ShoriSu = 0 To UBound(Syoribi, 1)
+                                    If CInt(Syoribi(ShoriSu)) > Date.DaysInMonth(ynen, mtuki) Then Continue For
                                     TargetYMD = DateSerial(ynen, mtuki, Syoribi(ShoriSu))
                                     Calendarday = TargetYMD
                                     LNo = GetIndentWidth(Calendarday, OneDayWidth, LNo)  '索引処理
@@ -375,15 +382,15 @@ Partial Public Class 一覧表形式Calendar
                                         If NitiSu <= SuuIchiNi Then
                                             'Modori3候補①
                                             Modori3 = 1
-                                        ElseIf NitiSu > SuuIchiNi And NitiSu <= SHoukou + 7 Then
+                                        ElseIf NitiSu > SuuIchiNi And NitiSu <= SuuIchiNi + 7 Then
                                             Modori3 = 2
-                                        ElseIf NitiSu > SuuIchiNi + 7 And NitiSu <= SHoukou + 14 Then
+                                        ElseIf NitiSu > SuuIchiNi + 7 And NitiSu <= SuuIchiNi + 14 Then
                                             Modori3 = 3
-                                        ElseIf NitiSu > SuuIchiNi + 14 And NitiSu <= SHoukou + 21 Then
+                                        ElseIf NitiSu > SuuIchiNi + 14 And NitiSu <= SuuIchiNi + 21 Then
                                             Modori3 = 4
-                                        ElseIf NitiSu > SuuIchiNi + 21 And NitiSu <= SHoukou + 28 Then
+                                        ElseIf NitiSu > SuuIchiNi + 21 And NitiSu <= SuuIchiNi + 28 Then
                                             Modori3 = 5
-                                        ElseIf NitiSu > SuuIchiNi + 28 And NitiSu <= SHoukou + 35 Then
+                                        ElseIf NitiSu > SuuIchiNi + 28 And NitiSu <= SuuIchiNi + 35 Then
                                             Modori3 = 6
                                         End If
 
@@ -700,11 +707,15 @@ MemoLavel:
             ' The graphics are disposed before the bitmap is handed to the picture box. The bitmap
             ' itself stays in use as the background.
             g.Dispose()
+            Dim oldBg As Image = PictureBox1.BackgroundImage
             PictureBox1.BackgroundImage = bmp
+            If oldBg IsNot Nothing Then oldBg.Dispose()
         End If
 
         g2.Dispose()
+        Dim oldImg As Image = PictureBox1.Image
         PictureBox1.Image = bmp2
+        If oldImg IsNot Nothing Then oldImg.Dispose()
 
         firstload = False
         WP3bas.Clickday = False       '月が変わったのでスイッチオフ　1月31日表示後２月を選択すると２月３０日３１日が表示されるため。
