@@ -161,12 +161,9 @@ Partial Public Class 一覧表形式Calendar
                             owaribi = CDate(Mid(wp3Syoribi(PjSiwakeData(maxday, ii)), 1, 10))
                         End If
                         ' And binds tighter than Or, so a task counts if either its project date
-                        ' or its end date lies after shoribi and within DaysInMonth days of it.
-                        ' The window follows the week start, not the month: for a 30-day month
-                        ' starting on a Wednesday it runs from the 1st minus 2 days to the 1st
-                        ' plus 27 days.
-                        If DateValue(jikkoubi) > shoribi And DateValue(jikkoubi) <= shoribi.AddDays(DateTime.DaysInMonth(ynen, mtuki)) Or
-                            DateValue(owaribi) > shoribi And DateValue(owaribi) <= shoribi.AddDays(DateTime.DaysInMonth(ynen, mtuki)) Then
+                        ' or its end date lies within the month, from the 1st to its last day.
+                        If DateValue(jikkoubi) >= Symday And DateValue(jikkoubi) <= Symday.AddDays(DateTime.DaysInMonth(ynen, mtuki) - 1) Or
+                            DateValue(owaribi) >= Symday And DateValue(owaribi) <= Symday.AddDays(DateTime.DaysInMonth(ynen, mtuki) - 1) Then
                             GetTukiPjsu += 1
                             ' Counts each project at most once.
                             Exit For
@@ -204,9 +201,8 @@ Partial Public Class 一覧表形式Calendar
     Private Sub 表示変更ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 表示変更ToolStripMenuItem.Click
         ChangeFromCmb = False
         Clickday = True
-        ' DateSerial carries extra days forward, so day 31 in a 30-day month lands in the
-        ' following month.
-        TargetYMDserial = DateSerial(NumericUpDown1.Value, NumericUpDown2.Value, TargetYMDserial.Day)
+        ' The day is capped at the chosen month's length so that DateSerial stays in that month.
+        TargetYMDserial = DateSerial(NumericUpDown1.Value, NumericUpDown2.Value, Math.Min(TargetYMDserial.Day, DateTime.DaysInMonth(CInt(NumericUpDown1.Value), CInt(NumericUpDown2.Value))))
         月別表示カレンダー.Show()
         Me.Hide()
         ' Mono: when a form opened with ShowDialog (a start calendar) hides, its ShowDialog ends but
