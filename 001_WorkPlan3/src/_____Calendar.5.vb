@@ -90,7 +90,8 @@ Partial Public Class 一覧表形式Calendar
                 プリントX = sX + 2 + 72 + OneDayWidth
             End If
             プリントY = sY + 列タイトル高 + OneDayheight * (Y - 1)
-            e.Graphics.DrawString(Format(HyoziDateSerial(zz), "MM/dd"), New Font("ＭＳ Ｐ明朝", 10, Weekfontstyle), Brushes.Black, プリントX + 1, プリントY + OneDayheight / 2 - 5)
+            Dim rowFont As New Font("ＭＳ Ｐ明朝", 10, Weekfontstyle)
+            e.Graphics.DrawString(Format(HyoziDateSerial(zz), "MM/dd"), rowFont, Brushes.Black, プリントX + 1, プリントY + OneDayheight / 2 - 5)
             Dim HDweeknen As Integer
             HDweeknen = Weekday(HyoziDateSerial(zz), vbSunday)
             If HDweeknen = 1 Then
@@ -102,7 +103,8 @@ Partial Public Class 一覧表形式Calendar
             End If
             ' Weekday numbers 1 to 7 map to the kanji day names.
             WeekdayStrings = CStr(IIf(HDweeknen = 1, "日", IIf(HDweeknen = 2, "月", IIf(HDweeknen = 3, "火", IIf(HDweeknen = 4, "水", IIf(HDweeknen = 5, "木", IIf(HDweeknen = 6, "金", IIf(HDweeknen = 7, "土", 0))))))))
-            e.Graphics.DrawString(WeekdayStrings, New Font("ＭＳ Ｐ明朝", 10, Weekfontstyle), wkfillcolor, 48 + プリントX, プリントY + OneDayheight / 2 - 5)
+            e.Graphics.DrawString(WeekdayStrings, rowFont, wkfillcolor, 48 + プリントX, プリントY + OneDayheight / 2 - 5)
+            rowFont.Dispose()
         Next
         ' The two rectangles, one unit apart, make a double outer frame.
         e.Graphics.DrawRectangle(Pens.BlueViolet, sX, sY, 印刷長 - 1, 印刷幅 - 1)
@@ -170,9 +172,11 @@ Partial Public Class 一覧表形式Calendar
                     Dim hb As Array
                     hb = Split(hyozibi(ww), ",")
                     For zi = 0 To UBound(hb)
-                        ' Day numbers are always taken in HyoziStartDay's month. DateSerial rolls
+                        ' Day numbers are taken in HyoziStartDay's month, or in the next month when
+                        ' that day falls before HyoziStartDay. DateSerial rolls
                         ' a day past the month end into the following month.
                         Valdate = DateSerial(HyoziStartDay.Year, HyoziStartDay.Month, hb(zi))
+                        If Valdate < HyoziStartDay Then Valdate = DateSerial(HyoziStartDay.Year, HyoziStartDay.Month + 1, hb(zi))
                         Calendarday = Valdate
                         '　どの列か決定する
                         If HyoziStartDay <= Calendarday And Calendarday < HyoziStartDay.AddDays(7) Then
@@ -181,10 +185,10 @@ Partial Public Class 一覧表形式Calendar
                             プリントX = sX + 5 + 144 + OneDayWidth
                         End If
                         プリントY = sY + 列タイトル高 + 2 + (Weekday(Valdate, vbSunday) - 1) * OneDayheight
-                        ' A day outside the 14-day window ends the whole day list for this entry,
-                        ' not just this one day.
+                        ' A day outside the 14-day window is skipped, and the rest of the day
+                        ' list is still read.
                         zz = DateDiff(DateInterval.Day, HyoziStartDay, Valdate, vbSunday) + 1
-                        If zz > 14 Or zz <= 0 Then Exit For
+                        If zz > 14 Or zz <= 0 Then Continue For
                         TWork(zz) = 1
                         Worktext = hyozitext(ww)
                         ' The new text is measured together with what the day already holds. If
@@ -268,7 +272,7 @@ Partial Public Class 一覧表形式Calendar
                                     MidTorisumi = Mid(hyoziyobi(ww), s, 1)                 '取り込み済文字
                                     Seekday = CInt(IIf(MidTorisumi = "日", 1, IIf(MidTorisumi = "月", 2, IIf(MidTorisumi = "火", 3, IIf(MidTorisumi = "水", 4, IIf(MidTorisumi = "木", 5, IIf(MidTorisumi = "金", 6, 7)))))))
                                     For s1 = 0 To UBound(ry)
-                                        If ry(s1) = torisumi And Seekday = Weekday(DateSerial(HyoziStartDay.Year, HyoziStartDay.Month, ri), vbSunday) Then
+                                        If ry(s1) = torisumi And Seekday = Weekday(Calendarday, vbSunday) Then
                                             If zz > 14 Or zz <= 0 Then Exit For
                                             TWork(zz) = 1
                                             Worktext = hyozitext(ww)
@@ -409,7 +413,7 @@ PLSkip2:
             End If
             OLFont = New Font(PJFontArry1(PJNumber), PJFontArry2(PJNumber), PJFontArry4(PJNumber))
             Label3.Font = OLFont
-            If GroupSelectList.Items.IndexOf(wp3group(PjSiwakeData(PJNumber, 1))) Or
+            If GroupSelectList.Items.IndexOf(wp3group(PjSiwakeData(PJNumber, 1))) >= 0 Or
                 GroupSelectList.SelectedItem = "All Group" Or
                 GListIndexSelected(0) Then
                 For i = 1 To PjSiwakeDatasu(PJNumber)
@@ -552,6 +556,8 @@ PLSkip1:
                     Brh = New SolidBrush(TukigotoMemoTextFontColor(i))
                 End If
                 e.Graphics.DrawString(Worktext, TukiFont, Brh, New Point(プリントX + 10, プリントY + Bmoji + (TWork(zz) - 1) * 13))
+                TukiFont.Dispose()
+                Brh.Dispose()
             End If
         Next
         On Error GoTo 0
