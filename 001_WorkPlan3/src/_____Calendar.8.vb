@@ -245,7 +245,6 @@ Partial Public Class 一覧表形式Calendar
         ' Errors, Cancel and normal completion all end at errHandler, which clears MemoCopyMove.
         On Error GoTo errHandler
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
-        If TukigotoMemoTextFontColor(TukigotoMemoIndex) = ColorDialog1.Color Then Exit Sub
         MemoCopyMove = "MemoFontColor"
         ' Alpha 0 marks a memo with no colour of its own, so the default memo colour is offered.
         If TukigotoMemoTextFontColor(TukigotoMemoIndex).A = 0 Then
@@ -309,11 +308,6 @@ errHandler:
         On Error GoTo errHandler
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
 
-        ' Sizes are compared after the same CInt rounding used when storing them.
-        If TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name And TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size) And TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style Then
-            Exit Sub
-        End If
-
         MemoCopyMove = "MemoFontNameSizeStyle"
 
         With FontDialog1
@@ -335,15 +329,15 @@ errHandler:
         ' without a redraw.
         Do
             If FontDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then GoTo errHandler
-            TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name
             ' CInt rounds half to even, so 12.5 is stored as 12 and accepted while 12.6 becomes 13
             ' and is refused.
-            TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size)
-            TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style
-            If TukigotoMemoTextFontSize(TukigotoMemoIndex) > 12 Then
+            If CInt(FontDialog1.Font.Size) > 12 Then
 
                 MsgBox("データ表示数の関係から、12ポイント以下で指定してください。")
             Else
+                TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name
+                TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size)
+                TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style
                 Exit Do
             End If
 
