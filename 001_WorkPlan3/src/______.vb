@@ -58,7 +58,7 @@ Public Class 進捗状況表示
 
 
         On Error GoTo 0
-        Rk.Close()
+        If Rk IsNot Nothing Then Rk.Close()
         Me.SetDesktopLocation(stp, stk)
 
         Label2.Text = WorkCheck.Label18.Text
@@ -154,6 +154,9 @@ Public Class 進捗状況表示
 
     Private Sub 進捗状況表作成表示()
 
+        If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
+        If PictureBox2.BackgroundImage IsNot Nothing Then PictureBox2.BackgroundImage.Dispose()
+        If PictureBox3.BackgroundImage IsNot Nothing Then PictureBox3.BackgroundImage.Dispose()
         PictureBox1.BackgroundImage = Nothing
         PictureBox2.BackgroundImage = Nothing
         PictureBox3.BackgroundImage = Nothing
@@ -247,7 +250,7 @@ Public Class 進捗状況表示
                 yokosen = (AF(i, m - 1)) * itinitihaba
                 gb1.DrawLine(Pens.BlueViolet, xys + yokosen - HX, tati, xys + yokosen - HX, PictureBox1.Height)
                 If m < 13 Then
-                    gb1.DrawString(m & "月/" & Now.Year + i, font1, Brushes.DarkSlateBlue, xys + HF(m - 1) * itinitihaba - HX + 10, tati + 20)
+                    gb1.DrawString(m & "月/" & Now.Year + i, font1, Brushes.DarkSlateBlue, xys + yokosen - HX + 10, tati + 20)
                     YMStartIti(beforenowyear + 1 + i, m) = xys + yokosen
 
                 End If
@@ -259,7 +262,12 @@ Public Class 進捗状況表示
         Hyozisaisyutuki = xys
         ' While firstload is True, only the month grid and YMStartIti are built. The bitmaps are
         ' not handed to the picture boxes.
-        If firstload Then Return
+        If firstload Then
+            gb1.Dispose() : G2.Dispose() : g3.Dispose()
+            bm1.Dispose() : bm2.Dispose() : bm3.Dispose()
+            font1.Dispose() : fontY.Dispose() : fnt3.Dispose()
+            Return
+        End If
 
 
         Dim HS1, HS2, YY1, wi, ts As Integer
@@ -338,6 +346,7 @@ Public Class 進捗状況表示
                     ' Entries whose planned date holds "*" get no cell. The title for such a
                     ' project is marked "←作業日等未修正".
                     If InStr(wp3Sagyoyoteibi(ir), "*") = 0 Then
+                        Err.Clear()
                         If wp3Syoribi(ir) <> "" Then
                             Dim y0 As String = Mid(wp3Syoribi(ir), 1, 4)  '年月日のフォーマット確認 要　2015-7-17
                             Dim m0 As String = Mid(wp3Syoribi(ir), 6, 2)
@@ -345,7 +354,7 @@ Public Class 進捗状況表示
                             wyr = 0
 
                             wyr = 日付からX座標(y0, m0, d0)
-                            g3.FillRectangle(Brushes.YellowGreen, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5)   'yellowgreen
+                            If Err.Number = 0 Then g3.FillRectangle(Brushes.YellowGreen, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5)   'yellowgreen
                         Else
                             Dim y1 As String = Mid(wp3Sagyoyoteibi(ir), 1, 4)  '年月日のフォーマット確認 要　2015-7-17
                             Dim m1 As String = Mid(wp3Sagyoyoteibi(ir), 6, 2)
@@ -353,9 +362,9 @@ Public Class 進捗状況表示
                             wyr = 0
 
                             wyr = 日付からX座標(y1, m1, d1)
-                            g3.FillRectangle(Brushes.Chartreuse, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5)  'Chartreuse
+                            If Err.Number = 0 Then g3.FillRectangle(Brushes.Chartreuse, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5)  'Chartreuse
                         End If
-                        g3.DrawRectangle(Pens.DarkOliveGreen, wyr - HX, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 2, itinitihaba, yokosenkankaku - 4) 'DarkOliveGreen
+                        If Err.Number = 0 Then g3.DrawRectangle(Pens.DarkOliveGreen, wyr - HX, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 2, itinitihaba, yokosenkankaku - 4) 'DarkOliveGreen
                     End If
                     If 実施日表示無し = False Then
                         ' The last row skips the next-index comparison.
@@ -364,18 +373,19 @@ Public Class 進捗状況表示
                             Dim m1 As String = Mid(wp3Zissibi(ir), 6, 2)
                             Dim d1 As String = Mid(wp3Zissibi(ir), 9, 2)
                             wyr = 0
+                            Err.Clear()
 
                             wyr = 日付からX座標(y1, m1, d1)
 
                             ' Due dates before today are drawn pale; today and later are drawn
                             ' strong.
                             If wp3Zissibi(ir) < Today Then
-                                g3.FillRectangle(Brushes.DarkSalmon, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5)  'DarkSalmon
+                                If Err.Number = 0 Then g3.FillRectangle(Brushes.DarkSalmon, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5)  'DarkSalmon
                             Else
-                                g3.FillRectangle(Brushes.OrangeRed, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5) 'OrangeRed
+                                If Err.Number = 0 Then g3.FillRectangle(Brushes.OrangeRed, wyr - HX + 1, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 3, itinitihaba - 1, yokosenkankaku - 5) 'OrangeRed
 
                             End If
-                            g3.DrawRectangle(Pens.DarkRed, wyr - HX, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 2, itinitihaba, yokosenkankaku - 4)     'DarkRed
+                            If Err.Number = 0 Then g3.DrawRectangle(Pens.DarkRed, wyr - HX, (ts - VScrollBar1.Value - 1) * yokosenkankaku + 2, itinitihaba, yokosenkankaku - 4)     'DarkRed
                         End If
                     End If
                 Next
@@ -412,6 +422,7 @@ Public Class 進捗状況表示
         gb1.Dispose()
         G2.Dispose()
         g3.Dispose()
+        font1.Dispose() : fontY.Dispose() : fnt3.Dispose()
         PictureBox1.BackgroundImage = bm1
         PictureBox2.BackgroundImage = bm2
         PictureBox3.BackgroundImage = bm3
@@ -479,8 +490,11 @@ Public Class 進捗状況表示
         g3.DrawLine(rpn, 0, yokosenkankaku * (gyo1), PictureBox3.Width, yokosenkankaku * (gyo1))
         g2.Dispose()
         g3.Dispose()
+        rpn.Dispose()
+        If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
         PictureBox2.Image = rctbm2
 
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = rctbm3
 
     End Sub
@@ -651,6 +665,7 @@ Public Class 進捗状況表示
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
 
         Dim gyo2 As Integer = CurrentHyoziPJIndex
+        If gyo2 > HyoziPJsu Then Return
         ' Maps the 1-based display row back to a project index.
         CurrentPJindex = HyoziPJIndex(gyo2)
         HScrollBar1.Value = GetHS0Value()
@@ -659,14 +674,14 @@ Public Class 進捗状況表示
     Private Sub PictureBox2_MouseWheel(sender As Object, e As MouseEventArgs) Handles PictureBox2.MouseWheel
         ' One wheel notch of 120 moves 12 rows.
         Dim vsv As Integer = VScrollBar1.Value + e.Delta / 10
-        If vsv > 0 And vsv <= VScrollBar1.Maximum Then
+        If vsv >= 0 And vsv <= VScrollBar1.Maximum Then
             VScrollBar1.Value += e.Delta / 10
         End If
     End Sub
 
     Private Sub PictureBox3_MouseWheel(sender As Object, e As MouseEventArgs) Handles PictureBox3.MouseWheel
         Dim vsv As Integer = VScrollBar1.Value + e.Delta / 10
-        If vsv > VScrollBar1.Minimum And vsv <= VScrollBar1.Maximum Then
+        If vsv >= VScrollBar1.Minimum And vsv <= VScrollBar1.Maximum Then
             VScrollBar1.Value += e.Delta / 10
         End If
     End Sub
