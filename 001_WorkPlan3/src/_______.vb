@@ -100,9 +100,10 @@ Partial Public Class 月別表示カレンダー
 
     Private Sub GroupSelectList_MouseClick(sender As Object, e As MouseEventArgs) Handles GroupSelectList.MouseClick
         Dim SelectListIndex As Integer
-        ' The row is the click's Y divided by the item height. For example, Y 47 with 15-pixel
-        ' items gives row 3.
-        SelectListIndex = e.Y \ GroupSelectList.GetItemHeight(0)
+        ' The row is the top visible index plus the click's Y divided by the item height. For
+        ' example, unscrolled, Y 47 with 15-pixel items gives row 3.
+        SelectListIndex = GroupSelectList.TopIndex + e.Y \ GroupSelectList.GetItemHeight(0)
+        If SelectListIndex >= GroupSelectList.Items.Count Then Exit Sub
         GroupListSelect(SelectListIndex)
     End Sub
 
@@ -201,8 +202,6 @@ Partial Public Class 月別表示カレンダー
         ' The memo is chosen from the vertical position YY.
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
 
-        If TukigotoMemoTextFontColor(TukigotoMemoIndex) = ColorDialog1.Color Then Exit Sub
-
         MemoCopyMove = "MemoFontColor"
 
         ' An alpha of 0 means this memo has no colour of its own, so the dialog starts from the
@@ -218,7 +217,7 @@ Partial Public Class 月別表示カレンダー
         End If
         ColorDialog1.FullOpen = False
 
-        If ColorDialog1.ShowDialog = DialogResult.OK Then
+        If ColorDialog1.ShowDialog = DialogResult.OK AndAlso TukigotoMemoTextFontColor(TukigotoMemoIndex) <> ColorDialog1.Color Then
             TukigotoMemoTextFontColor(TukigotoMemoIndex) = ColorDialog1.Color
             wp3datachange = True
             カレンダー表示()
@@ -233,12 +232,6 @@ skip:
         ' Any runtime error jumps to skip, so MemoCopyMove is still cleared.
         On Error GoTo skip
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
-        '変更がない場合、処理を中断
-        If TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name And
-            TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size) And
-        TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style Then
-            Exit Sub
-        End If
         MemoCopyMove = "MemoFontNameSizeStyle"
         With FontDialog1
             .AllowScriptChange = True
@@ -255,18 +248,24 @@ skip:
         End If
 skiped1:
         If FontDialog1.ShowDialog = DialogResult.OK Then
-            TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name
+            '変更がない場合、処理を中断
+            If TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name And
+                TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size) And
+            TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style Then
+                GoTo skip
+            End If
             ' CInt rounds to the nearest whole point, with halves going to the even number. For
             ' example, 12.5 is stored as 12 and passes the cap, while 12.6 becomes 13 and is
             ' refused.
-            TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size)
-            TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style
-            If TukigotoMemoTextFontSize(TukigotoMemoIndex) > 12 Then
+            If CInt(FontDialog1.Font.Size) > 12 Then
                 MsgBox("データ表示数の関係から、12ポイント以下で指定してください。")
                 ' A size over 12 points is refused by jumping back to skiped1, which reopens the
                 ' font dialog until a smaller size is accepted or the dialog is cancelled.
                 GoTo skiped1
             End If
+            TukigotoMemoTextFontName(TukigotoMemoIndex) = FontDialog1.Font.Name
+            TukigotoMemoTextFontSize(TukigotoMemoIndex) = CInt(FontDialog1.Font.Size)
+            TukigotoMemoTextFontStyle(TukigotoMemoIndex) = FontDialog1.Font.Style
             wp3datachange = True
             カレンダー表示()
         End If
