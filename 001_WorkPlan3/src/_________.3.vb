@@ -222,7 +222,9 @@ Partial Public Class 月別表示カレンダー
 
             If TargetYMDserial = Today Then
                 wGraph.DrawRectangle(pw, bi, bj, bk, bl)
+                Dim _oldImg1 As Image = PictureBox4.Image
                 PictureBox4.Image = wbmp
+                If _oldImg1 IsNot Nothing Then _oldImg1.Dispose()
             Else
                 Calendarday = DateDiff(DateInterval.Day, FirstD, TargetYMDserial, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
                 _w_rec = Int((Calendarday - 1) / 7) + 1
@@ -248,7 +250,9 @@ Partial Public Class 月別表示カレンダー
                     wGraph.DrawRectangle(pw, _w_youbi, _youbicode, widsiz, hsizer)
                 End If
 
+                Dim _oldImg2 As Image = PictureBox4.Image
                 PictureBox4.Image = wbmp
+                If _oldImg2 IsNot Nothing Then _oldImg2.Dispose()
                 wGraph.Dispose()
                 '   クリックにより色別表示データを設定した場合は
                 '   クリック部の色別表示を消す。
@@ -256,6 +260,8 @@ Partial Public Class 月別表示カレンダー
                     ' Only the outline image is replaced here. Everything up to ITa is
                     ' skipped, so B is never assigned and the previous background, notes and
                     ' ruler stay as they were last drawn.
+                    GRPH.Dispose()
+                    B.Dispose()
                     GoTo ITa
                 End If
             End If
@@ -826,6 +832,8 @@ IT:
 
             End If
 
+            Label6.Font = TukigotoMemoFont
+            If f IsNot Nothing Then f.Dispose()
         Next j1
 
 IZra:
@@ -961,7 +969,9 @@ IZra:
         On Error GoTo 0
 
         GRPH.Dispose()
+        Dim _oldBack As Image = PictureBox4.BackgroundImage
         PictureBox4.BackgroundImage = B
+        If _oldBack IsNot Nothing Then _oldBack.Dispose()
 
         ' In list-only mode the ruler pictures have height 0 and are not drawn.
         If GroupSelectList.GetSelected(GroupSelectList.Items.Count - 1) = True Then GoTo ITa
@@ -983,9 +993,9 @@ IZra:
         For k As Integer = 5 To _daysuu
             If k Mod 5 = 0 Then GRP.DrawString(k, drawFont, Brushes.Coral, Mdd * k + _tukiOffset, 10)
         Next
-        ' The label text is fixed, and its position is five day-widths before day 0, which is
-        ' the previous month's last day.
-        GRP.DrawString("25", drawFont, Brushes.Coral, Mdd * -5 + _tukiOffset, 10)
+        ' The label text is fixed, and its position is the previous month's 25th, counted back
+        ' from day 0, which is the previous month's last day.
+        GRP.DrawString("25", drawFont, Brushes.Coral, Mdd * (25 - sdate.AddDays(-1).Day) + _tukiOffset, 10)
         ' These marks sit at the positions of the next month's 1st and 5th.
         GRP.DrawString("/1", drawFont, Brushes.Coral, Mdd * (_daysuu + 1) + _tukiOffset, 10)
         GRP.DrawString(" 5", drawFont, Brushes.Coral, Mdd * (_daysuu + 5) + _tukiOffset, 10)
@@ -1066,6 +1076,7 @@ IZra:
                     End If
                 End If
             Next
+            If f IsNot Nothing Then f.Dispose()
         Next
         On Error GoTo 0
 
