@@ -78,8 +78,8 @@ Partial Public Class 月別表示カレンダー
             .AllowVectorFonts = True
         End With
 
-        FontDialog1.Font = New Font(PJFontArry1(PJID), PJFontArry2(PJID), PJFontArry4(PJID))
-        If PJFontArry1(PJID) <> Nothing Then FontDialog1.Font = New Font(PJFontArry1(PJID), PJFontArry2(PJID), PJFontArry4(PJID))    'フォントの設定
+        FontDialog1.Font = Me.Font
+        If PJFontArry1(PJID) <> Nothing AndAlso PJFontArry2(PJID) > 0 Then FontDialog1.Font = New Font(PJFontArry1(PJID), PJFontArry2(PJID), PJFontArry4(PJID))    'フォントの設定
         With ColorDialog1
             .AnyColor = True
             .FullOpen = True
