@@ -123,7 +123,8 @@ Partial Public Class 月別表示カレンダー
         End If
 
         If TeikeiDataPrint Then
-            Dim Fontx As Font
+            Dim Fontx As Font = Nothing
+            Dim prevFontx As Font
             Dim Fontcolorx As SolidBrush
             If 定型データ数 > 0 AndAlso 定型データ表示 Then
                 '   定型表示が１件以上ある場合
@@ -162,8 +163,11 @@ Partial Public Class 月別表示カレンダー
                             定型FntStyle(h) = FontStyle.Regular
                             定型FntColor(h) = Color.DarkGreen
                         End If
+                        prevFontx = Fontx
                         Fontx = New Font(定型FntName(h), 定型FntSize(h), 定型FntStyle(h))    'フォントの指定
                         Fontcolorx = New SolidBrush(定型FntColor(h))    'フォント色の設定
+                        Label6.Font = Fontx
+                        If prevFontx IsNot Nothing Then prevFontx.Dispose()
 
                         If hyozibi(h) <> Nothing Then
                             '通常の表示種別が選択されている場合
@@ -172,6 +176,7 @@ Partial Public Class 月別表示カレンダー
                             Str_Renamae = Split(hyozibi(h), ",")
                             For mjj = 0 To UBound(Str_Renamae, 1)
                                 '各表示日付について実行
+                                If CInt(Str_Renamae(mjj)) > DateTime.DaysInMonth(Fmyy, Fmmm) Then Continue For
                                 ldate = DateValue("" & Fmyy & "/" & Fmmm & "/" & Str_Renamae(mjj))
                                 ' Day numbers belong to the printed month, so Dys is mb plus the
                                 ' day minus 1. With the 1st on a Wednesday, the 10th gives Dys 13,
@@ -194,7 +199,7 @@ Partial Public Class 月別表示カレンダー
                                 End If
                                 ' y is the row top, plus the 20-unit header, plus 13 per entry
                                 ' already in this cell, plus 2.
-                                e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
+                                If pnikbi(Dys) <= hr Then e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
                             Next mjj
                         ElseIf InStr(hyozisyu(h), "毎週") > 0 Then
                             '毎週
@@ -213,7 +218,7 @@ Partial Public Class 月別表示カレンダー
                                         dvb = a1str.Length
                                         strV = GetPrintString(Fmxw)
                                     End If
-                                    e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (Mx - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
+                                    If pnikbi(Dys) <= hr Then e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (Mx - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
                                 Next
                             Next
                         Else '"毎月"
@@ -243,7 +248,7 @@ Partial Public Class 月別表示カレンダー
                                             dvb = a1str.Length
                                             strV = GetPrintString(Fmxw)
                                         End If
-                                        e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
+                                        If pnikbi(Dys) <= hr Then e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
                                     Next Mz
                                 Next
                             End If
@@ -279,7 +284,7 @@ Partial Public Class 月別表示カレンダー
                                                         dvb = a1str.Length
                                                         strV = GetPrintString(Fmxw)
                                                     End If
-                                                    e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
+                                                    If pnikbi(Dys) <= hr Then e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
                                                 End If
                                             End If
                                         Next wi1
@@ -287,6 +292,7 @@ Partial Public Class 月別表示カレンダー
                                 Next strnum
                             End If    ' 毎月表示 End
                         End If
+                        Fontcolorx.Dispose()
                     End If
                 Next
             End If
@@ -299,11 +305,13 @@ Partial Public Class 月別表示カレンダー
                     年定型FntStyle(j) = FontStyle.Regular
                     年定型FntColor(j) = Color.DarkGreen
                 End If
+                prevFontx = Fontx
                 Fontx = New Font(年定型FntName(j), 年定型FntSize(j), 年定型FntStyle(j))    'フォントの指定
                 Fontcolorx = New SolidBrush(年定型FntColor(j))    'フォント色の設定
-                ' Widths below are measured in the yearly item's font, while the scheduled entries
-                ' above were measured in whatever font Label6 already held.
+                ' Widths below are measured in the yearly item's font, as the scheduled entries
+                ' above are measured in theirs.
                 Label6.Font = Fontx
+                If prevFontx IsNot Nothing Then prevFontx.Dispose()
                 ' A December grid can show early January of the next year, and a January grid late
                 ' December of the previous year, so those anniversaries take the adjacent year.
                 ' Any other month uses Fmyy. DateSerial rolls an impossible day forward, so 29
@@ -349,8 +357,9 @@ Partial Public Class 月別表示カレンダー
                         dvb = a1str.Length
                         strV = GetPrintString(Fmxw)
                     End If
-                    e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
+                    If pnikbi(Dys) <= hr Then e.Graphics.DrawString(strV, Fontx, Fontcolorx, Fmxw * (wybi - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + 20 + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray)
                 End If
+                Fontcolorx.Dispose()
             Next j
             ' This text check is reached only when TeikeiDataPrint is True.
             If GroupSelectList.SelectedItem = "Only Memo" Then GoTo Memoonly
@@ -377,12 +386,12 @@ Partial Public Class 月別表示カレンダー
                             Dys = DateDiff(DateInterval.Day, dkara, datestr1)
                             dowb = Weekday(datestr1, FirstDayOfWeek.Sunday)
                             pnikbi(Dys) += 1 '該当月日の登録件数インクリメント
-                            ' Exit For leaves this project's whole task loop, so its remaining
-                            ' tasks are dropped even when they fall in other cells. Fmyw/15 is
-                            ' about 8.1, so this trips on a cell's 9th entry; the hr test below
-                            ' already stops drawing after the 7th.
+                            ' A full cell skips only the project name, and the project's tasks
+                            ' are still processed. Fmyw/15 is about 8.1, so this trips on a
+                            ' cell's 9th entry; the hr test below already stops drawing after the
+                            ' 7th.
                             If pnikbi(Dys) > (Fmyw / 15) Then
-                                Exit For '表示可能件数を超えたら終了
+                                GoTo PjSagyo '表示可能件数を超えたらプロジェクト名は表示しない
                             End If
                             yyweek = Int((Dys - 1) / 7) + 1
                             kystr = "◎" & WP3bas.wp3Project(WP3bas.PjSiwakeData(hin, 1))
@@ -398,6 +407,7 @@ Partial Public Class 月別表示カレンダー
                             End If
                         End If
                     End If
+PjSagyo:
                     sagyoIdx = PjSiwakeData(hin, w)  'プリントする作業行
                     If InStr(wp3Sagyoyoteibi(sagyoIdx), "*") = 0 Then
                         ' A completion date takes precedence over the planned date, and only its
@@ -414,11 +424,11 @@ Partial Public Class 月別表示カレンダー
                             pnikbi(Dys) += 1
 
 
-                            ' Same rule as for the project name: the rest of this project's tasks
-                            ' are skipped.
+                            ' Same rule as for the project name: only this task is skipped, and
+                            ' later tasks still print.
                             If pnikbi(Dys) > (Fmyw / 15) Then
-                                '表示可能件数を超えたら終了
-                                Exit For
+                                '表示可能件数を超えたらこの作業は表示しない
+                                Continue For
                             End If
                             yyweek = Int((Dys - 1) / 7) + 1
                             mstr = WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(hin, w))
@@ -436,6 +446,8 @@ Partial Public Class 月別表示カレンダー
                     End If '仮登録の場合は外す
                 End If
             Next w
+            PjFont.Dispose()
+            PjfontColors.Dispose()
         Next pjn
 Memoonly:
         If Memoprint Then
@@ -497,6 +509,8 @@ Memoonly:
                             DateFontColors = New SolidBrush(TukigotoMemoTextFontColor(j))
                         End If
                         e.Graphics.DrawString(strV, DateFont, DateFontColors, Fmxw * (dowb - 1) + 2 + PrtMgn_dkarax, Fmyw * (yyweek - 1) + (pnikbi(Dys) - 1) * 13 + 2 + PrtMgn_dkaray + 20)
+                        DateFont.Dispose()
+                        DateFontColors.Dispose()
                     End If
                 End If
             Next j
