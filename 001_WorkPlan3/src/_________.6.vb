@@ -497,14 +497,19 @@ L0:
 
 
 
+    Private MoveSourceIndex As Integer
+    Private MoveSourceText As String = ""
+
     Private Sub メモを他の日に移動ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メモを他の日に移動ToolStripMenuItem.Click
         MemoCopyMove = "MemoMove"
         On Error GoTo L0
         TargetYMDserial = BasisYMDserial
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
         Clipboard.SetText(TukigotoMemoText(TukigotoMemoIndex))
-        ' A move blanks the source memo at once, so until it is pasted the text exists only on the
-        ' clipboard.
+        ' A move blanks the source memo at once; its index and text are kept so that cancelling
+        ' restores it.
+        MoveSourceIndex = TukigotoMemoIndex
+        MoveSourceText = TukigotoMemoText(TukigotoMemoIndex)
         TukigotoMemoText(TukigotoMemoIndex) = ""
         MemoCopyMoveMode()
         PictureBox4.Select()
@@ -531,7 +536,12 @@ L0:
     End Sub
 
     Private Sub キャンセルToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles キャンセルToolStripMenuItem.Click
+        If MemoCopyMove = "MemoMove" Then
+            TukigotoMemoText(MoveSourceIndex) = MoveSourceText
+        End If
         MemoCopyMove = Nothing
+        Label7.Visible = False
+        カレンダー表示()
     End Sub
 
     Private Sub メモの削除ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メモの削除ToolStripMenuItem.Click
