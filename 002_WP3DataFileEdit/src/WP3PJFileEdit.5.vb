@@ -49,6 +49,7 @@ Partial Public Class WP3PJFileEdit
         g.Clear(Me.BackColor)
         g.DrawRectangle(myPen, ListBox1.Left - 2, ListBox1.Top - 2, ListBox1.Width + 2, ListBox1.Height + 2)
         g.Dispose()
+        myPen.Dispose()
 
         'その他作業区分更新ボタンを配置
         Button4.Left = ListBox1.Left + ListBox1.Width - Button4.Width
@@ -86,6 +87,7 @@ Partial Public Class WP3PJFileEdit
         g.Clear(Me.BackColor)
         g.DrawRectangle(myPen, ListBox2.Left - 2, ListBox2.Top - 2, ListBox2.Width + 2, ListBox2.Height + 2)
         g.Dispose()
+        myPen.Dispose()
 
         'その他作業区分更新ボタンを配置
         Button4.Left = ListBox2.Left + ListBox2.Width - Button4.Width
