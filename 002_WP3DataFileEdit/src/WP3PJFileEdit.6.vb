@@ -17,6 +17,7 @@ Partial Public Class WP3PJFileEdit
         Label5.Text = AWP3DataPF
         ' File number 1 is hard-coded, so no other file may hold number 1 while this runs.
         FileOpen(1, AWP3DataPF, OpenMode.Binary, , , -1)
+        On Error GoTo ErrOpen
 
         'WP3CnstFile 
         FileGet(1, R)
@@ -96,8 +97,10 @@ Partial Public Class WP3PJFileEdit
         Else
             ANNK = Split(NNK, ",")
             ReDim ANNK1(UBound(ANNK) + 1)
+            ReDim AGroupsiteiTitlemei(UBound(ANNK) + 1)
             For mm = 0 To UBound(ANNK)
                 ANNK1(mm + 1) = ANNK(mm)
+                AGroupsiteiTitlemei(mm + 1) = ANNK(mm)
             Next mm
         End If
 
@@ -161,10 +164,10 @@ Partial Public Class WP3PJFileEdit
             FileGet(1, B1)
             FileGet(1, A1)
 
-            APJFontArry3(BRR) = Color.FromArgb(R1, G1, B1, A1)
-
-            If R1 > 256 Or G1 > 256 Or B1 > 256 Or A1 > 256 Then
+            If R1 > 255 Or G1 > 255 Or B1 > 255 Or A1 > 255 Then
                 APJFontArry3(BRR) = Color.Black
+            Else
+                APJFontArry3(BRR) = Color.FromArgb(R1, G1, B1, A1)
             End If
 
             FileGet(1, R)
@@ -533,6 +536,10 @@ Errline:
         If RR = 0 Then
             RR = 1
         End If
+        Exit Sub
+ErrOpen:
+        FileClose(1)
+        Throw Err.GetException()
     End Sub
 
     ''' <summary>
