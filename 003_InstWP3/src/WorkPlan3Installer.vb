@@ -49,8 +49,8 @@ Public Class WorkPlan3Installer
         On Error Resume Next
         di.Attributes = di.Attributes And Not IO.FileAttributes.ReadOnly
         Dim i As Integer
-        For i = 1 To 50
-            File.SetAttributes(siteifolder & "\*.*", Not FileAttributes.ReadOnly)
+        For Each f As String In Directory.GetFiles(siteifolder)
+            File.SetAttributes(f, File.GetAttributes(f) And Not FileAttributes.ReadOnly)
         Next
         ' Every file and subfolder beside the running installer is a candidate for copying.
         Dim UsbDir As String = Application.StartupPath
@@ -123,6 +123,9 @@ Public Class WorkPlan3Installer
         ' Save the shortcut object to disk.
         shortcutInstance.GetType().InvokeMember(
           "Save", BindingFlags.InvokeMethod, Nothing, shortcutInstance, Nothing)
+        ' A copy or shortcut step that failed is reported below; releasing the automation objects
+        ' is not part of the install.
+        Dim InstallError As String = Err.Description
         ' Release the automation objects that were created.
         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(shortcutInstance)
         System.Runtime.InteropServices.Marshal.FinalReleaseComObject(shellInstance)
@@ -140,6 +143,10 @@ Public Class WorkPlan3Installer
                   msg & "実行ファイル(.exe)とヘルプファイルは，総て上書きされます。"
         Label3.Text = "「" & siteifolder & "」というフォルダの中に必要なファイルがコピーされ,ディスクトップにWorkPlan3+Imgのアイコンが作成されました。" & vbCrLf &
                       "アンインストールする場合は，このフォルダの中の「UnInstWP3.exe」をダブルクリックしてください。"
+        If InstallError <> "" Then
+            Label2.Text = "インストール中にエラーが発生しました。" & vbCrLf & InstallError
+            Label3.Text = "「" & siteifolder & "」へのファイルのコピー，またはディスクトップのアイコンの作成が完了していない可能性があります。"
+        End If
 
     End Sub
 
