@@ -348,13 +348,18 @@ L0:     MemoCopyMove = vbNullString
         Label7.Visible = False
     End Sub
 
+    Private MoveSourceIndex As Integer
+    Private MoveSourceText As String = ""
+
     Private Sub メモを他の日に移動ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles メモを他の日に移動ToolStripMenuItem.Click
         MemoCopyMove = "MemoMove"
         On Error GoTo L0
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
         Clipboard.SetDataObject(TukigotoMemoText(TukigotoMemoIndex))
         ' The source text is emptied here. The pasting click then writes a new entry from the
-        ' clipboard.
+        ' clipboard; its index and text are kept so that cancelling restores it.
+        MoveSourceIndex = TukigotoMemoIndex
+        MoveSourceText = TukigotoMemoText(TukigotoMemoIndex)
         TukigotoMemoText(TukigotoMemoIndex) = ""
         GetTextLabelIti()
         Label7.Text = "MemoMove"
@@ -388,7 +393,16 @@ L0:     MemoCopyMove = vbNullString
     End Sub
 
     Private Sub キャンセルToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles キャンセルToolStripMenuItem.Click
+        If MemoCopyMove = "MemoMove" Then
+            TukigotoMemoText(MoveSourceIndex) = MoveSourceText
+        End If
         MemoCopyMove = Nothing
+        Label7.Visible = False
+        If Button4.Text = "２週間表示へ" Then
+            一覧表示()
+        Else
+            DualWeek一覧表示()
+        End If
     End Sub
 
     Private Sub GetTextLabelIti()
