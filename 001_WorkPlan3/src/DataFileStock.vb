@@ -492,10 +492,16 @@ L0:
     Private Sub DataGridView1_MouseLeave(sender As Object, e As EventArgs) Handles DataGridView1.MouseLeave
         Label1.Visible = False
     End Sub
+
+    Private 印刷次行 As Integer
+    Private Sub 印刷開始位置設定(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
+        印刷次行 = DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected)
+    End Sub
+
     ''' <summary>
-    ''' Prints the first two columns of the selected span. Lines are Voffset apart below TopMergin,
-    ''' so the 11th line sits at 110 + 20 × 10 = 310. The second column starts at 480 in landscape
-    ''' and at 280 in portrait.
+    ''' Prints the first two columns of the selected span, each page from the row where the last
+    ''' one stopped. Lines are Voffset apart below TopMergin, so the 11th line sits at 110 + 20 × 10
+    ''' = 310. The second column starts at 480 in landscape and at 280 in portrait.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim LeftMergin As Integer = 60   'PointPrinterによるが，自動的に左右のマージン(50/100inchずつ)がある様だ．
@@ -508,7 +514,7 @@ L0:
 
         ' headerline 印字
         e.Graphics.DrawString("DataFileStocker EntryFile         (" & Today.ToShortDateString() & ")", New Font("ＭＳ Ｐ明朝", 12), Brushes.Black, 200, 60)
-        StartRowIndex = DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected)
+        StartRowIndex = 印刷次行
         EndRowIndex = DataGridView1.Rows.GetLastRow(DataGridViewElementStates.Selected)
         '用紙方向をよみとる   横=400,Windows縦=200  
         If PrintDocument1.DefaultPageSettings.Landscape Then
@@ -526,10 +532,10 @@ L0:
                     e.HasMorePages = False
                 End If
                 If PrintDocument1.DefaultPageSettings.Landscape = False And findcount = 50 Then
-                    e.HasMorePages = True
+                    e.HasMorePages = True : 印刷次行 = RowNo
                     Exit Sub
                 ElseIf PrintDocument1.DefaultPageSettings.Landscape = True And findcount = 35 Then
-                    e.HasMorePages = True
+                    e.HasMorePages = True : 印刷次行 = RowNo
                     Exit Sub
                 End If
             Next
