@@ -158,9 +158,14 @@ Public Class CalendarTests
         Assert.Equal(n + 1, CType(Fld(Cal, "日毎メモIndex"), Integer(,))(Cell(#12/17/2026#), 1))
     End Sub
 
-    ''' <summary>J31 right-click menu on a memo line: move it to another day, then delete it there; a line with no memo is refused.</summary>
+    ''' <summary>J31 right-click menu on a memo line: a move cancelled keeps the memo; move it to another day, then delete it there; a line with no memo is refused.</summary>
     <Fact>
     Public Sub 月別_メモの移動と削除()
+        RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/24/2026#))
+        RunOn(Cal, "メモを他の日に移動ToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        RunOn(Cal, "キャンセルToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        Assert.Equal({"忘年会 18:00"}, MemoAt(#12/24/2026#))
+
         RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/24/2026#))
         RunOn(Cal, "メモを他の日に移動ToolStripMenuItem_Click", Cal, EventArgs.Empty)
         Assert.Empty(MemoAt(#12/24/2026#))

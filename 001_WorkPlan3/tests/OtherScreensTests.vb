@@ -446,6 +446,32 @@ Public Class OtherScreensTests
         Assert.Single(preview.GetPreviewPageInfo())
     End Sub
 
+    ''' <summary>A preview that stops a print running past a few pages.</summary>
+    Private Class PagesUpTo5
+        Inherits PreviewPrintController
+        Public Pages As Integer
+        Public Overrides Function OnStartPage(document As PrintDocument, e As PrintPageEventArgs) As Graphics
+            Pages += 1
+            If Pages > 5 Then Throw New InvalidOperationException("the print never ends")
+            Return MyBase.OnStartPage(document, e)
+        End Function
+    End Class
+
+    ''' <summary>J44: the data-file names of a row longer than a page (60 lines, 50 a page) print on two pages and end.</summary>
+    <Fact>
+    Public Sub 作業ファイル名の印刷は次のページへ進む()
+        wp3FileData(W.DataGridView1("dataserialnumber", 0).Value) = String.Join(",", Enumerable.Range(1, 60).Select(Function(i) "C:\f" & i & ".txt"))
+        SetField(W, "StartRowIndex", 0)
+        SetField(W, "EndRowIndex", 0)
+        Dim preview As New PagesUpTo5
+        W.PrintDocument1.PrintController = preview
+        Using m As New MsgBoxes("OK")
+            W.PrintDocument1.Print()
+            Assert.Equal({"印刷が終了しました。"}, m.Texts)
+        End Using
+        Assert.Equal(2, preview.Pages)
+    End Sub
+
     ''' <summary>J47: a finished update download is unpacked at exit and the copy batch is written (cmd itself is Windows only).</summary>
     <Fact>
     Public Sub 更新のダウンロード完了と終了時の展開()

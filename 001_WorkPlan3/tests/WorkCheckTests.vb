@@ -549,7 +549,8 @@ Public Class WorkCheckTests
         Return CType(GetType(Global.WorkPlan3.My.MyProject.MyForms).GetProperty(name).GetValue(Global.WorkPlan3.My.MyProject.Forms), T)
     End Function
 
-    ''' <summary>J13: WP3Input registers a task to the chosen project (date from the offset list); an empty field saves nothing; an unknown name is flagged.</summary>
+    ''' <summary>J13: WP3Input registers a task to the chosen project (date from the offset list); an empty field saves nothing; an unknown name is flagged;
+    ''' Enter on the target day keeps the project, a new target day makes a new project of the same name.</summary>
     <Fact>
     Public Sub プロジェクト入力で作業を登録する()
         StartOnCopy()
@@ -581,6 +582,16 @@ Public Class WorkCheckTests
             Assert.Equal("未登録の新プロジェクトです", m.Texts.Single())
         End Using
         Assert.Equal("", f.TextBox1.Text)
+        f.Close()
+        f = Form(Of WP3Input)("WP3Input")
+        f.Show()
+        Dim name As String = f.TextBox1.Text, n As Integer = f.ListBox1.Items.Count
+        RunOn(f, "TextBox4_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(n, f.ListBox1.Items.Count)
+        f.TextBox4.Text = "2027/05/01"
+        RunOn(f, "TextBox4_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(name, f.TextBox1.Text)
+        Assert.Equal(name, f.ListBox1.Items(n))
         f.Close()
     End Sub
 
