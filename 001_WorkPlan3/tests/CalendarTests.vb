@@ -97,9 +97,9 @@ Public Class CalendarTests
         Return False
     End Function
 
-    ' ---------------------------------------------------------------- J30 monthly calendar
+    ' ---------------------------------------------------------------- monthly calendar
 
-    ''' <summary>J30: month 13 and 0 roll into the next / previous year; a year before the range gives the message and goes back to this year.</summary>
+    ''' <summary>Month 13 and 0 roll into the next / previous year; a year before the range gives the message and goes back to this year.</summary>
     <Fact>
     Public Sub 月別_月送りと表示範囲()
         Cal.GetType().GetField("firstload", F).SetValue(Cal, False)   ' as Activated does
@@ -131,7 +131,7 @@ Public Class CalendarTests
         Assert.Equal(CDate(last), CDate(RunOn(Cal, "GetYMD", w - w \ 14, h - h \ 12)))
     End Sub
 
-    ''' <summary>J30 group display: only the chosen group's tasks are drawn; the choice shows in Label18.</summary>
+    ''' <summary>Group display: only the chosen group's tasks are drawn; the choice shows in Label18.</summary>
     <Fact>
     Public Sub 月別_表示グループの指定()
         Assert.Equal(1, Lines(#12/14/2026#))          ' 要件ヒアリング (顧客), done 12/14
@@ -143,9 +143,9 @@ Public Class CalendarTests
         Assert.Equal(1, Lines(#12/20/2026#))          ' 棚卸し担当の割当 (社内)
     End Sub
 
-    ' ---------------------------------------------------------------- J31 day memos
+    ' ---------------------------------------------------------------- day memos
 
-    ''' <summary>J31 Shift+click, type, Enter: a new memo on the clicked day.</summary>
+    ''' <summary>Shift+click, type, Enter: a new memo on the clicked day.</summary>
     <Fact>
     Public Sub 月別_メモ入力Enterで追加()
         Dim n As Integer = Tukigotomemolabelsu
@@ -158,7 +158,7 @@ Public Class CalendarTests
         Assert.Equal(n + 1, CType(Fld(Cal, "日毎メモIndex"), Integer(,))(Cell(#12/17/2026#), 1))
     End Sub
 
-    ''' <summary>J31 right-click menu on a memo line: a move cancelled keeps the memo; move it to another day, then delete it there; a line with no memo is refused.</summary>
+    ''' <summary>Right-click menu on a memo line: a move cancelled keeps the memo; move it to another day, then delete it there; a line with no memo is refused.</summary>
     <Fact>
     Public Sub 月別_メモの移動と削除()
         RunOn(Cal, "PictureBox4_MouseDown", Cal.PictureBox4, Punkt(#12/24/2026#))
@@ -186,7 +186,7 @@ Public Class CalendarTests
         Assert.True(shown)                              ' 「メモ行ではありませんので…」
     End Sub
 
-    ''' <summary>J31 memo search: hits listed as yyyy/MM/dd + text; a double-click jumps to the day.</summary>
+    ''' <summary>Memo search: hits listed as yyyy/MM/dd + text; a double-click jumps to the day.</summary>
     <Fact>
     Public Sub 月別_メモ検索()
         Cal.ComboBox1.Text = "忘年会"
@@ -202,7 +202,7 @@ Public Class CalendarTests
         Assert.Equal("    ******該当データなし******", Cal.ListBox1.Items(0))
     End Sub
 
-    ''' <summary>J31 double-click a day: メモ追加編集 adds, edits and deletes that day's memos.</summary>
+    ''' <summary>Double-click a day: メモ追加編集 adds, edits and deletes that day's memos.</summary>
     <Fact>
     Public Sub メモ追加編集_追加修正削除()
         Dim n As Integer = Tukigotomemolabelsu
@@ -226,9 +226,9 @@ Public Class CalendarTests
         Assert.True(wp3datachange)
     End Sub
 
-    ' ---------------------------------------------------------------- J33 per-project font
+    ' ---------------------------------------------------------------- per-project font
 
-    ''' <summary>J33: double-clicking a project name while 「プロジェクト毎のカラー表示」 is off only warns.</summary>
+    ''' <summary>Double-clicking a project name while 「プロジェクト毎のカラー表示」 is off only warns.</summary>
     <Fact>
     Public Sub 月別_プロジェクト毎フォント_設定なしは警告()
         PJgotoColor = False
@@ -242,9 +242,9 @@ Public Class CalendarTests
         Assert.False(wp3datachange)
     End Sub
 
-    ' ---------------------------------------------------------------- J34 recurring entries
+    ' ---------------------------------------------------------------- recurring entries
 
-    ''' <summary>J34: an empty new row is refused on OK; a 「第2 火曜日」 row is stored and drawn on the 2nd Tuesday only.</summary>
+    ''' <summary>An empty new row is refused on OK; a 「第2 火曜日」 row is stored and drawn on the 2nd Tuesday only.</summary>
     <Fact>
     Public Sub 定型データ_第n曜日を追加して表示()
         Dim refused As Boolean = False
@@ -286,9 +286,9 @@ Public Class CalendarTests
         Assert.Equal(0, Lines(#1/3/2027#))
     End Sub
 
-    ' ---------------------------------------------------------------- J32 list calendar
+    ' ---------------------------------------------------------------- list calendar
 
-    ''' <summary>J32: a click picks day column*10+row in the month list; 「２週間表示へ」 starts the two weeks on the target's Sunday and draws each memo in its own day's row.</summary>
+    ''' <summary>A click picks day column*10+row in the month list; 「２週間表示へ」 starts the two weeks on the target's Sunday and draws each memo in its own day's row.</summary>
     <Fact>
     Public Sub 一覧_月毎と２週間表示()
         Using c As New 一覧表形式Calendar

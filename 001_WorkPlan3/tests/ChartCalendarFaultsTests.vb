@@ -5,7 +5,7 @@ Imports WorkPlan3
 Imports WorkPlan3.WP3bas
 
 ''' <summary>
-''' Issue 19: the progress chart's scroll positions, the list calendar's two weeks across two months, the
+''' The progress chart's scroll positions, the list calendar's two weeks across two months, the
 ''' recurring-entry editor's edit box and a start calendar left by 表示変更; through the forms' own code on a
 ''' copy of the shipped sample (fourth and last project 新人研修, 実施日 2027/04/01; 月次報告 on the 25th).
 ''' </summary>
@@ -48,7 +48,7 @@ Public Class ChartCalendarFaultsTests
         Return c
     End Function
 
-    ' ---------------------------------------------------------------- J29 progress chart
+    ' ---------------------------------------------------------------- progress chart
 
     ''' <summary>Opening the chart draws it with the current project's row in view: its title is drawn in the title
     ''' pane, also for the first row, which leaves the scroll values as they were.</summary>
@@ -86,7 +86,7 @@ Public Class ChartCalendarFaultsTests
         Assert.True(c.IsDisposed)
     End Sub
 
-    ' ---------------------------------------------------------------- J32 list calendar
+    ' ---------------------------------------------------------------- list calendar
 
     ''' <summary>Two weeks from 2026/11/29 show the monthly entries that fall in December: days 25,10 on 12/10, 第2 火曜日 on 12/8.</summary>
     <Fact>
@@ -107,7 +107,7 @@ Public Class ChartCalendarFaultsTests
         End Using
     End Sub
 
-    ' ---------------------------------------------------------------- J34 recurring entries
+    ' ---------------------------------------------------------------- recurring entries
 
     ''' <summary>The right-click editor of a new row: its box is in front of the grid and takes the keys, though the grid had opened its own editor (as Mono's grid does on the click).</summary>
     <Fact>

@@ -4,7 +4,7 @@ Imports Xunit
 Imports WorkPlan3
 Imports WorkPlan3.WP3bas
 
-''' <summary>WorkCheck's column widths (J12) and display-mode fonts (J38), through its own handlers on a copy of the sample.</summary>
+''' <summary>WorkCheck's column widths and display-mode fonts, through its own handlers on a copy of the sample.</summary>
 <Collection("WorkCheck")>
 Public Class ColumnWidthFontTests
     Implements IDisposable
@@ -66,7 +66,7 @@ Public Class ColumnWidthFontTests
         End Using
     End Sub
 
-    ''' <summary>J12: widths dragged in mode 1 (column 0 among them) survive a mode switch, a save and a new start.</summary>
+    ''' <summary>Widths dragged in mode 1 (column 0 among them) survive a mode switch, a save and a new start.</summary>
     <Fact>
     Public Sub 変えた列幅が次の起動まで残る()
         StartOnCopy()
@@ -80,7 +80,7 @@ Public Class ColumnWidthFontTests
         Assert.Equal({140, 300}, {W.DataGridView1.Columns(0).Width, W.DataGridView1.Columns(3).Width})
     End Sub
 
-    ''' <summary>J12: auto adjust on with a column not fully on screen, then every mode, a save and a new start with it on.</summary>
+    ''' <summary>Auto adjust on with a column not fully on screen, then every mode, a save and a new start with it on.</summary>
     <Fact>
     Public Sub 列幅自動調整で全モードを表示する()
         StartOnCopy()
@@ -103,7 +103,7 @@ Public Class ColumnWidthFontTests
         Assert.True(row.Height >= font.Height + 5, $"row {row.Height} px, font {font.Height} px")
     End Sub
 
-    ''' <summary>J38: mode 1 set to IPAゴシック 14 pt Bold shows its rows tall enough for that font.</summary>
+    ''' <summary>Mode 1 set to IPAゴシック 14 pt Bold shows its rows tall enough for that font.</summary>
     <Fact>
     Public Sub 大きいフォントの行に文字が入る()
         StartOnCopy()
@@ -114,7 +114,7 @@ Public Class ColumnWidthFontTests
         Fits(W.DataGridView1.Rows(0), W.DataGridView1.RowsDefaultCellStyle.Font)
     End Sub
 
-    ''' <summary>J38: the settings' font grids show a 14 pt mode font and a 14 pt project font in rows tall enough for them.</summary>
+    ''' <summary>The settings' font grids show a 14 pt mode font and a 14 pt project font in rows tall enough for them.</summary>
     <Fact>
     Public Sub 設定のフォント表に文字が入る()
         StartOnCopy()

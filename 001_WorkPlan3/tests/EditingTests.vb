@@ -5,7 +5,7 @@ Imports WorkPlan3
 Imports WorkPlan3.WP3bas
 
 ''' <summary>
-''' The rules the editing jobs (J13-J24) rest on and the branches WorkCheckTests' one test per job
+''' The rules the editing jobs rest on and the branches WorkCheckTests' one test per job
 ''' leaves out: WP3Input's new project, checks and date helpers, Wp3QuickInput's checks and
 ''' project-wide edit and copy, which rows each display mode shows after an edit, Del/Kill, and
 ''' the year shift of 「本年データを次年データにCopyして追加」. Each starts on a copy of the sample.
@@ -91,7 +91,7 @@ Public Class EditingTests
         Return Array.IndexOf(wp3Sagyo, task)
     End Function
 
-    ''' <summary>J13: a new project in a new group, its date from the offset list; an empty field saves nothing, a non-date is cleared.</summary>
+    ''' <summary>A new project in a new group, its date from the offset list; an empty field saves nothing, a non-date is cleared.</summary>
     <Fact>
     Public Sub 新しいプロジェクトを新しいグループで登録する()
         Dim f = OpenInput(1)
@@ -125,7 +125,7 @@ Public Class EditingTests
         Assert.Equal(4, Groupsu)
     End Sub
 
-    ''' <summary>J13: a known name typed as new asks (Cancel clears it); clicking 実施日 of a project warns; leaving with a typed task asks for Cancel first.</summary>
+    ''' <summary>A known name typed as new asks (Cancel clears it); clicking 実施日 of a project warns; leaving with a typed task asks for Cancel first.</summary>
     <Fact>
     Public Sub プロジェクト入力の確認()
         Dim f = OpenInput(4)
@@ -152,7 +152,7 @@ Public Class EditingTests
         Assert.True(f.IsDisposed)
     End Sub
 
-    ''' <summary>J13: dates picked in the calendar go to 実施日 and, in the lower grid, to the task; a task name edited in the grid is kept.</summary>
+    ''' <summary>Dates picked in the calendar go to 実施日 and, in the lower grid, to the task; a task name edited in the grid is kept.</summary>
     <Fact>
     Public Sub カレンダーと下の表で直す()
         Dim f = OpenInput(1)
@@ -171,7 +171,7 @@ Public Class EditingTests
         Assert.Equal("2026/12/27", wp3Sagyoyoteibi(i))
     End Sub
 
-    ''' <summary>J14: an empty 実施日 is asked for and any other empty field only gets the focus; the form stays open and nothing is added.</summary>
+    ''' <summary>An empty 実施日 is asked for and any other empty field only gets the focus; the form stays open and nothing is added.</summary>
     <Fact>
     Public Sub 簡易入力の空欄では閉じない()
         Dim f = OpenQuick("Quick Data Input")
@@ -198,7 +198,7 @@ Public Class EditingTests
         Assert.Contains("勉強会", groupSyurui)
     End Sub
 
-    ''' <summary>J15: 「プロジェクト単位を対象」 renames and redates every task of the project, keeps each task's own fields, and a new group name is kept.</summary>
+    ''' <summary>「プロジェクト単位を対象」 renames and redates every task of the project, keeps each task's own fields, and a new group name is kept.</summary>
     <Fact>
     Public Sub プロジェクト単位で編集する()
         Dim f = OpenQuick("Data 編集", 8)
@@ -217,7 +217,7 @@ Public Class EditingTests
         Assert.DoesNotContain("引越し準備", wp3Project)
     End Sub
 
-    ''' <summary>J16: a whole project copied to a new 実施日: every task, each 作業予定日 marked *, hidden in all five display modes.</summary>
+    ''' <summary>A whole project copied to a new 実施日: every task, each 作業予定日 marked *, hidden in all five display modes.</summary>
     <Fact>
     Public Sub プロジェクトをコピーすると未修正で隠れる()
         Dim f = OpenQuick("RowDataをCopyして追加", 10)
@@ -236,7 +236,7 @@ Public Class EditingTests
         Next
     End Sub
 
-    ''' <summary>J18 and the display modes: a task done today leaves mode 4 and sinks below the undone ones in mode 3; a picked date and a clear are stored too.</summary>
+    ''' <summary>処理日 and the display modes: a task done today leaves mode 4 and sinks below the undone ones in mode 3; a picked date and a clear are stored too.</summary>
     <Fact>
     Public Sub 処理日で表示が変わる()
         wp3Sagyoyoteibi(4) = Today.ToString("yyyy/MM/dd") : Tomenmae = 3 : Tomenato = 3
@@ -264,7 +264,7 @@ Public Class EditingTests
         Assert.True(wp3Syoribi(2) = "")
     End Sub
 
-    ''' <summary>J21: Cancel at the keep-question deletes nothing; a kept row (Del) shows in mode 5 only; there Shift+Delete always drops (Kill).</summary>
+    ''' <summary>Cancel at the keep-question deletes nothing; a kept row (Del) shows in mode 5 only; there Shift+Delete always drops (Kill).</summary>
     <Fact>
     Public Sub 削除の保存と完全削除()
         W.DataGridView1.CurrentCell = W.DataGridView1(0, 5)
@@ -298,7 +298,7 @@ Public Class EditingTests
         Assert.Equal(1, WP3DelKill.Count(Function(d) d = "Del"))
     End Sub
 
-    ''' <summary>J23 「本年データを次年データにCopyして追加」: asks for mode 1, then copies this year's projects a year on with 処理日 as the new 作業予定日 and remarks cleared; No lets GroupBox4 choose the years.</summary>
+    ''' <summary>「本年データを次年データにCopyして追加」: asks for mode 1, then copies this year's projects a year on with 処理日 as the new 作業予定日 and remarks cleared; No lets GroupBox4 choose the years.</summary>
     <Fact>
     Public Sub 次年データに処理日で作業予定日を書き換えてコピーする()
         Click(W, "Button2_Click")

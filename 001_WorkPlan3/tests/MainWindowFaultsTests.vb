@@ -42,7 +42,7 @@ Public Class MainWindowFaultsTests
         End Using
     End Sub
 
-    ''' <summary>J22: with unsaved changes, the redraw run as the question's box closes (the window enabled again) leaves
+    ''' <summary>With unsaved changes, the redraw run as the question's box closes (the window enabled again) leaves
     ''' the row chosen for Data復活 selected for 削除データ復活, which reads it after the box. (A box answered by MsgBoxes
     ''' closes from a timer inside Mono's own message fetch, which also runs what is posted before the box returns.)</summary>
     <Fact>
@@ -60,7 +60,7 @@ Public Class MainWindowFaultsTests
         Assert.Equal(1, W.DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected))
     End Sub
 
-    ''' <summary>J20, J08, J09: Ctrl+Up in the link box, Shift+Down in the group order list and Tab in the grid reach their handlers
+    ''' <summary>Ctrl+Up in the link box, Shift+Down in the group order list and Tab in the grid reach their handlers
     ''' (Ctrl+Up no further: Mono's list would select the neighbour too, and Shift+Delete then remove both).</summary>
     <Fact>
     Public Sub Monoが取るキーも届く()
@@ -82,7 +82,7 @@ Public Class MainWindowFaultsTests
         Assert.Equal(3, W.DataGridView1.CurrentRow.Index)
     End Sub
 
-    ''' <summary>J09: End goes to the last row and Up on from there; Home to the first and Down on from there.</summary>
+    ''' <summary>End goes to the last row and Up on from there; Home to the first and Down on from there.</summary>
     <Fact>
     Public Sub 最終行から矢印で移動する()
         Start("Yes")
@@ -97,7 +97,7 @@ Public Class MainWindowFaultsTests
         Assert.Equal(1, W.DataGridView1.CurrentRow.Index)
     End Sub
 
-    ''' <summary>J21: in mode 5, deleting the last row listed leaves an empty list.</summary>
+    ''' <summary>In mode 5, deleting the last row listed leaves an empty list.</summary>
     <Fact>
     Public Sub 削除時保存データの最後の行を削除する()
         Start("Yes")
@@ -110,7 +110,7 @@ Public Class MainWindowFaultsTests
         Assert.Equal({"Row= 0", "Total= 0"}, {W.Label3.Text, W.Label4.Text})
     End Sub
 
-    ''' <summary>J02: first start, No, then Cancel in the settings: the empty window is enabled again after a message box
+    ''' <summary>First start, No, then Cancel in the settings: the empty window is enabled again after a message box
     ''' (as after the exit question, which closing it asks since its remarks check finds no data) without an error.</summary>
     <Fact>
     Public Sub データなしの画面でメッセージを閉じる()

@@ -26,7 +26,7 @@ Public Class MainWindowRowsTests
         Return Enumerable.Range(0, W.DataGridView1.Rows.Count).Select(Function(r) CStr(W.DataGridView1(name, r).Value) & "").ToArray()
     End Function
 
-    ''' <summary>J18: two clicks on a 処理日 cell, then 処理日削除, clear that cell and leave 実施日 shown.</summary>
+    ''' <summary>Two clicks on a 処理日 cell, then 処理日削除, clear that cell and leave 実施日 shown.</summary>
     <Fact>
     Public Sub 処理日削除はその処理日を消す()
         Dim click As New DataGridViewCellMouseEventArgs(4, 3, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
@@ -37,7 +37,7 @@ Public Class MainWindowRowsTests
         Assert.Equal({"2027/01/31", "A社ホームページ改修", "", ""}, {W.DataGridView1(0, 3).Value, W.DataGridView1(1, 3).Value, "" & W.DataGridView1(4, 3).Value, "" & wp3Syoribi(5)})
     End Sub
 
-    ''' <summary>J11: below the pinned marked row each project shows its date and name once and keeps its project index.</summary>
+    ''' <summary>Below the pinned marked row each project shows its date and name once and keeps its project index.</summary>
     <Fact>
     Public Sub マーク行を上にしても下の行はプロジェクトごと()
         RunOn(W, "マーク行を上に表示ToolStripMenuItem_Click", Nothing, EventArgs.Empty)
@@ -46,7 +46,7 @@ Public Class MainWindowRowsTests
         Assert.Equal({"1", "1", "1", "2", "2", "2", "3", "3", "4", "4"}, Column("PJIndex"))
     End Sub
 
-    ''' <summary>J38: the rows of display mode 2 show that mode's text colour; marked rows keep their black.</summary>
+    ''' <summary>The rows of display mode 2 show that mode's text colour; marked rows keep their black.</summary>
     <Fact>
     Public Sub 表示モードの文字色が行に出る()
         HyoziModeFontColor(2) = Color.Red
@@ -58,7 +58,7 @@ Public Class MainWindowRowsTests
         Next
     End Sub
 
-    ''' <summary>J14: a date picked for an empty 作業予定日 lands there and the box keeps the keyboard focus.</summary>
+    ''' <summary>A date picked for an empty 作業予定日 lands there and the box keeps the keyboard focus.</summary>
     <Fact>
     Public Sub 日付を選ぶと入力欄にフォーカスが戻る()
         Dim f = Global.WorkPlan3.My.MyProject.Forms.Wp3QuickInput

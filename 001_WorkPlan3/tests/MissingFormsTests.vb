@@ -78,7 +78,7 @@ Public Class MissingFormsTests
         Return p
     End Function
 
-    ''' <summary>J48 年間計画 (Button13): a year's projects by month and group, for the chosen groups; widths into the data, geometry into the registry.</summary>
+    ''' <summary>年間計画 (Button13): a year's projects by month and group, for the chosen groups; widths into the data, geometry into the registry.</summary>
     <Fact>
     Public Sub 年間計画_月とグループで表示する()
         Handler("Button13_Click")
@@ -111,7 +111,7 @@ Public Class MissingFormsTests
         End Try
     End Sub
 
-    ''' <summary>J48 過去年参照 (Button14): this year and nine years back side by side by month; 11 widths into the data.</summary>
+    ''' <summary>過去年参照 (Button14): this year and nine years back side by side by month; 11 widths into the data.</summary>
     <Fact>
     Public Sub 過去年参照_年ごとに並べる()
         For i As Integer = 1 To zenwpdatasu
@@ -133,7 +133,7 @@ Public Class MissingFormsTests
         End Try
     End Sub
 
-    ''' <summary>J47 Information (menu): the name, version and maker the splash shows.</summary>
+    ''' <summary>Information (menu): the name, version and maker the splash shows.</summary>
     <Fact>
     Public Sub Information_名前と版を表示する()
         Dim ver As String = Nothing
@@ -147,7 +147,7 @@ Public Class MissingFormsTests
         Assert.Equal(0, Unexpected)
     End Sub
 
-    ''' <summary>J44 データファイルをフォルダに出力 → 全出力: the linked files of the rows are copied; URLs and missing files are left out.</summary>
+    ''' <summary>データファイルをフォルダに出力 → 全出力: the linked files of the rows are copied; URLs and missing files are left out.</summary>
     <Fact>
     Public Sub CopyToFolder_行のファイルをフォルダにコピーする()
         Dim a As String = NewFile("a.txt"), b As String = NewFile("b.txt")
@@ -176,7 +176,7 @@ Public Class MissingFormsTests
         Assert.Equal(0, Unexpected)
     End Sub
 
-    ''' <summary>J20 Alt on the link list: the selected files are moved and the links follow them.</summary>
+    ''' <summary>Alt on the link list: the selected files are moved and the links follow them.</summary>
     <Fact>
     Public Sub FileCopyMove_移動してリンクを直す()
         Dim a As String = NewFile("a.txt"), b As String = NewFile("b.txt")
@@ -201,7 +201,7 @@ Public Class MissingFormsTests
         Assert.Equal(0, Unexpected)
     End Sub
 
-    ''' <summary>J20 a link whose file is gone: ファイル検索 finds it by name and the link is replaced; Cancel leaves it.</summary>
+    ''' <summary>A link whose file is gone: ファイル検索 finds it by name and the link is replaced; Cancel leaves it.</summary>
     <Fact>
     Public Sub WpFileKensaku_見つけたファイルでリンクを直す()
         Dim found As String = NewFile(Path.Combine("deep", "plan.txt"))

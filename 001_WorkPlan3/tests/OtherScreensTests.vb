@@ -33,7 +33,7 @@ Friend Class InputAnswers
 End Class
 
 ''' <summary>
-''' The main program's other screens and outputs (issue 14): DataFileStocker, progress chart, password, favourite
+''' The main program's other screens and outputs: DataFileStocker, progress chart, password, favourite
 ''' applications, memo pad and editor start, Excel, JustCalc, printing, update install; through their own handlers
 ''' on a copy of the shipped sample.
 ''' </summary>
@@ -135,7 +135,7 @@ Public Class OtherScreensTests
         Return f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("TitleName").Value)).ToArray()
     End Function
 
-    ''' <summary>J37: first use asks for a group; rows and a second group are kept in the stock file across a save and a new start.</summary>
+    ''' <summary>First use asks for a group; rows and a second group are kept in the stock file across a save and a new start.</summary>
     <Fact>
     Public Sub ストッカー_初回のグループ登録から保存と次回の読込まで()
         Dim f As DataFileStock
@@ -169,7 +169,7 @@ Public Class OtherScreensTests
         f.Dispose()
     End Sub
 
-    ''' <summary>J37: groups are renamed, reordered (rows follow their group) and deleted.</summary>
+    ''' <summary>Groups are renamed, reordered (rows follow their group) and deleted.</summary>
     <Fact>
     Public Sub ストッカー_グループの名前変更と並べ替えと削除()
         Dim f = OpenStocker("Docs")
@@ -206,7 +206,7 @@ Public Class OtherScreensTests
         f.Dispose()
     End Sub
 
-    ''' <summary>J37: rows are copied and pasted, moved to another group, deleted; each check message is shown.</summary>
+    ''' <summary>Rows are copied and pasted, moved to another group, deleted; each check message is shown.</summary>
     <Fact>
     Public Sub ストッカー_行のコピー貼付け移動削除()
         Dim f = OpenStocker("Docs")
@@ -250,7 +250,7 @@ Public Class OtherScreensTests
         f.Dispose()
     End Sub
 
-    ''' <summary>J37: a dropped shortcut is stored as its target; search by title over all groups; an entry is opened.</summary>
+    ''' <summary>A dropped shortcut is stored as its target; search by title over all groups; an entry is opened.</summary>
     <Fact>
     Public Sub ストッカー_ドロップと検索と起動()
         Dim f = OpenStocker("Docs")
@@ -294,7 +294,7 @@ Public Class OtherScreensTests
         f.Dispose()
     End Sub
 
-    ''' <summary>J29: the chart from button 進捗状況 lists the projects; a double-click on a row returns to that project's row.</summary>
+    ''' <summary>The chart from button 進捗状況 lists the projects; a double-click on a row returns to that project's row.</summary>
     <Fact>
     Public Sub 進捗状況_行のダブルクリックでその行へ戻る()
         Dim title As String = Nothing, button3 As Boolean = True
@@ -320,7 +320,7 @@ Public Class OtherScreensTests
         Assert.Equal("引越し準備", W.DataGridView1(1, 6).Value)
     End Sub
 
-    ''' <summary>J03: a wrong password is refused (boxes cleared, nothing recorded); the label toggles the masking.</summary>
+    ''' <summary>A wrong password is refused (boxes cleared, nothing recorded); the label toggles the masking.</summary>
     <Fact>
     Public Sub パスワード_違うと受け付けず表示は切り替わる()
         RecognizedUser = False
@@ -345,7 +345,7 @@ Public Class OtherScreensTests
         p.Dispose()
     End Sub
 
-    ''' <summary>J45: the favourite list shows, renames and launches; an empty list and a missing program are reported.</summary>
+    ''' <summary>The favourite list shows, renames and launches; an empty list and a missing program are reported.</summary>
     <Fact>
     Public Sub よく使うアプリ_表示と名前変更と起動()
         Click(W, "よく使うＡｐｐToolStripMenuItem_Click")
@@ -381,7 +381,7 @@ Public Class OtherScreensTests
         Assert.False(W.ListBox4.Visible)
     End Sub
 
-    ''' <summary>J40/J41: the memo pad and the editor start from the exe folder; the main window hides and comes back; the editor's save
+    ''' <summary>The memo pad and the editor start from the exe folder; the main window hides and comes back; the editor's save
     ''' of the open file is read again and shown.</summary>
     <Fact>
     Public Sub メモ帳と編集プログラムを起動して戻る()
@@ -412,7 +412,7 @@ Public Class OtherScreensTests
         Assert.False(WP3DFChanged Or 再表示必要) ' and shown
     End Sub
 
-    ''' <summary>J42: Excel export writes every row into a new sheet (the stand-in keeps it as Book&lt;n&gt;-Sheet1.tsv beside the exe).</summary>
+    ''' <summary>Excel export writes every row into a new sheet (the stand-in keeps it as Book&lt;n&gt;-Sheet1.tsv beside the exe).</summary>
     <Fact>
     Public Sub エクセル全行出力()
         Click(W, "Excel全行出力ToolStripMenuItem_Click")
@@ -423,7 +423,7 @@ Public Class OtherScreensTests
         Assert.Equal({"2027/04/01", "新人研修", "2027/04/01", "研修実施", ""}, lines(9).Split(vbTab).Take(5))
     End Sub
 
-    ''' <summary>J43: the rows go to the clipboard; JustCalc.exe is not in the current folder here, so its message shows.</summary>
+    ''' <summary>The rows go to the clipboard; JustCalc.exe is not in the current folder here, so its message shows.</summary>
     <Fact>
     Public Sub JustCalc全行出力()
         Using m As New MsgBoxes("OK", "OK")
@@ -435,7 +435,7 @@ Public Class OtherScreensTests
         Assert.Contains(vbTab & "A社ホームページ改修" & vbTab & "2026/12/15" & vbTab & "要件ヒアリング", rows(3))
     End Sub
 
-    ''' <summary>J44: printing the grid as shown (そのまま出力 全行) gives one page for the sample's ten rows.</summary>
+    ''' <summary>Printing the grid as shown (そのまま出力 全行) gives one page for the sample's ten rows.</summary>
     <Fact>
     Public Sub そのまま出力の印刷()
         SetField(W, "StartRowIndex", 0)
@@ -457,7 +457,7 @@ Public Class OtherScreensTests
         End Function
     End Class
 
-    ''' <summary>J44: the data-file names of a row longer than a page (60 lines, 50 a page) print on two pages and end.</summary>
+    ''' <summary>The data-file names of a row longer than a page (60 lines, 50 a page) print on two pages and end.</summary>
     <Fact>
     Public Sub 作業ファイル名の印刷は次のページへ進む()
         wp3FileData(W.DataGridView1("dataserialnumber", 0).Value) = String.Join(",", Enumerable.Range(1, 60).Select(Function(i) "C:\f" & i & ".txt"))
@@ -472,7 +472,7 @@ Public Class OtherScreensTests
         Assert.Equal(2, preview.Pages)
     End Sub
 
-    ''' <summary>J47: a finished update download is unpacked at exit and the copy batch is written (cmd itself is Windows only).</summary>
+    ''' <summary>A finished update download is unpacked at exit and the copy batch is written (cmd itself is Windows only).</summary>
     <Fact>
     Public Sub 更新のダウンロード完了と終了時の展開()
         Using m As New MsgBoxes()

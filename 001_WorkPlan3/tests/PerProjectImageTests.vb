@@ -5,7 +5,7 @@ Imports Xunit
 Imports WorkPlan3
 Imports WorkPlan3.WP3bas
 
-''' <summary>PerProjectCheck (J35) and Imagehyozi (J36) through their own handlers, on a copy of the shipped sample.</summary>
+''' <summary>PerProjectCheck and Imagehyozi through their own handlers, on a copy of the shipped sample.</summary>
 <Collection("WorkCheck")>
 Public Class PerProjectImageTests
     Implements IDisposable
@@ -81,7 +81,7 @@ Public Class PerProjectImageTests
         Return Fld(I, "Picturethumbnail")
     End Function
 
-    ''' <summary>J35: the per-project screen from the menu PJごとWorkCheck: projects, tasks, remarks, links, image, mark key.</summary>
+    ''' <summary>The per-project screen from the menu PJごとWorkCheck: projects, tasks, remarks, links, image, mark key.</summary>
     <Fact>
     Public Sub PJごとの画面で作業と登録画像を見る()
         Registered({EntryPJIndex(2), "Wp3S-a.png", "ホームページ"})
@@ -164,7 +164,7 @@ Public Class PerProjectImageTests
         Assert.True(P.Visible)
     End Sub
 
-    ''' <summary>J36: a picture of the data folder registered to a project as a reduced (S) JPEG copy with a memo.</summary>
+    ''' <summary>A picture of the data folder registered to a project as a reduced (S) JPEG copy with a memo.</summary>
     <Fact>
     Public Sub 画像を縮小してプロジェクトに登録する()
         For Each n In {"b.png", "a.png", "c.png"}
@@ -201,7 +201,7 @@ Public Class PerProjectImageTests
         Assert.Equal({"a.png"}, I.SagyoLst.Items.Cast(Of String).ToArray())
     End Sub
 
-    ''' <summary>J36: the registered pictures of a project shown with memo and size, and one registration deleted.</summary>
+    ''' <summary>The registered pictures of a project shown with memo and size, and one registration deleted.</summary>
     <Fact>
     Public Sub 登録画像を表示して削除する()
         Registered({EntryPJIndex(1), "Wp3M-x.png", "一枚目"}, {EntryPJIndex(1), "Wp3L-y.png", "二枚目"})
@@ -236,7 +236,7 @@ Public Class PerProjectImageTests
         Assert.True(登録Imgデータの変更)
     End Sub
 
-    ''' <summary>J36: 20 thumbnails a row; Button13 and Button12 page through a folder of 25.</summary>
+    ''' <summary>20 thumbnails a row; Button13 and Button12 page through a folder of 25.</summary>
     <Fact>
     Public Sub サムネイルをページ送りする()
         Registered()
@@ -258,7 +258,7 @@ Public Class PerProjectImageTests
         Assert.False(I.Button12.Visible)
     End Sub
 
-    ''' <summary>J36: recorded folders: none recorded; a recorded folder opened from the list; a vanished one dropped.</summary>
+    ''' <summary>Recorded folders: none recorded; a recorded folder opened from the list; a vanished one dropped.</summary>
     <Fact>
     Public Sub 記録フォルダを開く()
         Registered()

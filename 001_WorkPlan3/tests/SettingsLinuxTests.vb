@@ -5,7 +5,7 @@ Imports WorkPlan3
 Imports WorkPlan3.WP3bas
 
 ''' <summary>
-''' WP3各種設定 and DataFileStocker on this machine's file system (issue 22): the folder tree from "/", a new data
+''' WP3各種設定 and DataFileStocker on this machine's file system: the folder tree from "/", a new data
 ''' file in a new folder, the memo path on a first start, the search group list, and a data file switch with
 ''' unsaved changes; through the forms' own handlers on a copy of the sample.
 ''' </summary>
@@ -43,7 +43,7 @@ Public Class SettingsLinuxTests
         Directory.Delete(Dir, True)
     End Sub
 
-    ''' <summary>J38/J39: the tree opens from "/" at the data file's folder and lists its files; a file picked in the list is read.</summary>
+    ''' <summary>The tree opens from "/" at the data file's folder and lists its files; a file picked in the list is read.</summary>
     <Fact>
     Public Sub ツリーでフォルダを開きデータファイルを選ぶ()
         File.Copy(DataFile, Path.Combine(Dir, "other.wp3p"))
@@ -57,7 +57,7 @@ Public Class SettingsLinuxTests
         Assert.True(WP3DFChanged)
     End Sub
 
-    ''' <summary>J38: a start picture picked from the tree's list is shown and kept as a path this machine's image reader opens.</summary>
+    ''' <summary>A start picture picked from the tree's list is shown and kept as a path this machine's image reader opens.</summary>
     <Fact>
     Public Sub ツリーで起動画像を選ぶ()
         Directory.CreateDirectory(Path.Combine(Dir, "pics"))
@@ -73,7 +73,7 @@ Public Class SettingsLinuxTests
         Assert.NotNull(F.PictureBox1.Image)
     End Sub
 
-    ''' <summary>J45: a favourite without a backslash in its path is named after its file.</summary>
+    ''' <summary>A favourite without a backslash in its path is named after its file.</summary>
     <Fact>
     Public Sub よく使うアプリの名前はファイル名()
         F.ListBox1.Items.Add("/usr/local/bin/tool.exe")
@@ -83,8 +83,8 @@ Public Class SettingsLinuxTests
         Assert.EndsWith(",tool.exe", UseAppName)
     End Sub
 
-    ''' <summary>J39: a new data file typed in a folder that is not there yet is made, folder and all, after Yes;
-    ''' J46: once it has been saved, a search folder set afterwards is kept by the next save.</summary>
+    ''' <summary>A new data file typed in a folder that is not there yet is made, folder and all, after Yes;
+    ''' Once it has been saved, a search folder set afterwards is kept by the next save.</summary>
     <Fact>
     Public Sub 新しいフォルダに新しいデータファイルを作る()
         Dim newfile As String = Path.Combine(Dir, "newproj", "Proj1")
@@ -105,7 +105,7 @@ Public Class SettingsLinuxTests
         Assert.Equal("/x/search", Kensakudirectry)
     End Sub
 
-    ''' <summary>J38 first start: the memo box shows the memo file in use, and OK records it.</summary>
+    ''' <summary>First start: the memo box shows the memo file in use, and OK records it.</summary>
     <Fact>
     Public Sub 初回起動のメモファイルをOKで記録する()
         Assert.Equal(Path.Combine(Dir, "SampleMemo.wp3m"), F.TextBox2.Text)
@@ -117,7 +117,7 @@ Public Class SettingsLinuxTests
         End Using
     End Sub
 
-    ''' <summary>J39: switching to another data file with unsaved changes asks first; Yes writes them to the file being left.</summary>
+    ''' <summary>Switching to another data file with unsaved changes asks first; Yes writes them to the file being left.</summary>
     <Fact>
     Public Sub 切替の前に変更を保存する()
         Dim other As String = Path.Combine(Dir, "other.wp3p")
@@ -145,7 +145,7 @@ Public Class SettingsLinuxTests
         Return s
     End Function
 
-    ''' <summary>J37: the group selector is on the menu bar at the window's default size.</summary>
+    ''' <summary>The group selector is on the menu bar at the window's default size.</summary>
     <Fact>
     Public Sub グループ選択は初期の幅で出る()
         Using s = Stocker()
@@ -154,7 +154,7 @@ Public Class SettingsLinuxTests
         End Using
     End Sub
 
-    ''' <summary>J37: the search panel's group list holds each group once, however often it gets the focus.</summary>
+    ''' <summary>The search panel's group list holds each group once, however often it gets the focus.</summary>
     <Fact>
     Public Sub 検索のグループ一覧は一度ずつ()
         Using s = Stocker()

@@ -61,7 +61,7 @@ Public Class SettingsTests
         t.Start()
     End Sub
 
-    ''' <summary>J38: Load shows the settings of the data file in use, and takes the unchanged baseline.</summary>
+    ''' <summary>Load shows the settings of the data file in use, and takes the unchanged baseline.</summary>
     <Fact>
     Public Sub 設定を表示する()
         Assert.Equal(DataFile, F.TextBox1.Text)
@@ -79,7 +79,7 @@ Public Class SettingsTests
         Assert.Equal(初期環境設定データチェーン, Run("設定データチェーン"))
     End Sub
 
-    ''' <summary>J38: OK with changes puts them in force and records the paths in the registry.</summary>
+    ''' <summary>OK with changes puts them in force and records the paths in the registry.</summary>
     <Fact>
     Public Sub OKで設定を反映する()
         F.NumericUpDown1.Value = 3
@@ -114,7 +114,7 @@ Public Class SettingsTests
         Assert.Equal(4, Tomenato)
     End Sub
 
-    ''' <summary>J38: a favourite application added to the list alone is a change, and OK takes it.</summary>
+    ''' <summary>A favourite application added to the list alone is a change, and OK takes it.</summary>
     <Fact>
     Public Sub よく使うアプリを追加する()
         F.ListBox1.Items.Add("C:\Tools\calc.exe")
@@ -125,7 +125,7 @@ Public Class SettingsTests
         Assert.EndsWith(",calc.exe", UseAppName)
     End Sub
 
-    ''' <summary>J39: Enter on another existing data file reads it at once; OK keeps it.</summary>
+    ''' <summary>Enter on another existing data file reads it at once; OK keeps it.</summary>
     <Fact>
     Public Sub 別のデータファイルに切り替える()
         Dim other As String = Path.Combine(Dir, "other.wp3p")
@@ -143,7 +143,7 @@ Public Class SettingsTests
         Assert.True(File.Exists(other))
     End Sub
 
-    ''' <summary>J39: a new name (the extension is added) is made empty after Yes; Cancel deletes it and reads the previous file back.</summary>
+    ''' <summary>A new name (the extension is added) is made empty after Yes; Cancel deletes it and reads the previous file back.</summary>
     <Fact>
     Public Sub 新しいデータファイルを作りキャンセルする()
         Dim newfile As String = Path.Combine(Dir, "new")
@@ -162,7 +162,7 @@ Public Class SettingsTests
         Assert.False(WP3DFChanged)
     End Sub
 
-    ''' <summary>J39 on a first start (no primary file): Cancel after creating deletes it and reads nothing back.</summary>
+    ''' <summary>On a first start (no primary file): Cancel after creating deletes it and reads nothing back.</summary>
     <Fact>
     Public Sub 初回起動で作ってキャンセルする()
         PrimaryWp3dataPF = Nothing
@@ -175,7 +175,7 @@ Public Class SettingsTests
         Assert.Null(WP3DataPF)
     End Sub
 
-    ''' <summary>J39: No leaves the name typed and nothing made; Esc and Primaryに戻す put the primary paths back.</summary>
+    ''' <summary>No leaves the name typed and nothing made; Esc and Primaryに戻す put the primary paths back.</summary>
     <Fact>
     Public Sub 作らない_Primaryに戻す()
         F.TextBox1.Text = Path.Combine(Dir, "none.wp3p")
@@ -195,7 +195,7 @@ Public Class SettingsTests
         Assert.False(WP3DFChanged)
     End Sub
 
-    ''' <summary>J39: a memo file and a backup folder that are not there are made after Yes.</summary>
+    ''' <summary>A memo file and a backup folder that are not there are made after Yes.</summary>
     <Fact>
     Public Sub メモファイルとバックアップフォルダを作る()
         Dim memo As String = Path.Combine(Dir, "m2.wp3m")

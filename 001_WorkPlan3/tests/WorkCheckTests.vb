@@ -147,7 +147,7 @@ Public Class WorkCheckTests
         Assert.Equal(2, Tukigotomemolabelsu)
     End Sub
 
-    ''' <summary>J02: the first start asks, and Yes opens the shipped sample in display mode 1.</summary>
+    ''' <summary>The first start asks, and Yes opens the shipped sample in display mode 1.</summary>
     <Fact>
     Public Sub 初回起動でサンプルを開く()
         Using m = Start("Yes")
@@ -160,7 +160,7 @@ Public Class WorkCheckTests
     End Sub
 
 
-    ''' <summary>J01: the splash shows the trial notice; F3 makes it sizable, Enter goes on to the main window.</summary>
+    ''' <summary>The splash shows the trial notice; F3 makes it sizable, Enter goes on to the main window.</summary>
     <Fact>
     Public Sub スプラッシュからメイン画面へ()
         RecognizedUser = True
@@ -176,7 +176,7 @@ Public Class WorkCheckTests
         Assert.True(W.Enabled)
     End Sub
 
-    ''' <summary>J04: 設定を初期値に戻す drops the settings key and puts the defaults back.</summary>
+    ''' <summary>設定を初期値に戻す drops the settings key and puts the defaults back.</summary>
     <Fact>
     Public Sub 設定を初期値に戻す()
         Start("Yes").Dispose()
@@ -189,7 +189,7 @@ Public Class WorkCheckTests
         Assert.True(設定データ変更有り)
     End Sub
 
-    ''' <summary>J05: the five display modes, their colours, and the empty case.</summary>
+    ''' <summary>The five display modes, their colours, and the empty case.</summary>
     <Fact>
     Public Sub 表示モードを切り替える()
         Start("Yes").Dispose()
@@ -213,7 +213,7 @@ Public Class WorkCheckTests
         Assert.Equal(Color.GreenYellow, W.Button1.BackColor)
     End Sub
 
-    ''' <summary>J06: Label11 opens the years box; Button16 applies the new count.</summary>
+    ''' <summary>Label11 opens the years box; Button16 applies the new count.</summary>
     <Fact>
     Public Sub 表示年数を変える()
         Start("Yes").Dispose()
@@ -228,7 +228,7 @@ Public Class WorkCheckTests
         Assert.Equal(10, Rows())
     End Sub
 
-    ''' <summary>J07: choosing one group in Panel2 and applying it with Button25.</summary>
+    ''' <summary>Choosing one group in Panel2 and applying it with Button25.</summary>
     <Fact>
     Public Sub グループで絞り込む()
         Start("Yes").Dispose()
@@ -242,7 +242,7 @@ Public Class WorkCheckTests
         Assert.False(W.Panel2.Visible)
     End Sub
 
-    ''' <summary>J08: Shift+Down moves a group in ListBox5, Enter takes the new order.</summary>
+    ''' <summary>Shift+Down moves a group in ListBox5, Enter takes the new order.</summary>
     <Fact>
     Public Sub グループの順を変える()
         Start("Yes").Dispose()
@@ -256,7 +256,7 @@ Public Class WorkCheckTests
         Assert.True(wp3datachange)
     End Sub
 
-    ''' <summary>J09: End, Tab (wraps to the top), Space (next mark), Home and NearToday.</summary>
+    ''' <summary>End, Tab (wraps to the top), Space (next mark), Home and NearToday.</summary>
     <Fact>
     Public Sub 表の中を移動する()
         Start("Yes").Dispose()
@@ -275,7 +275,7 @@ Public Class WorkCheckTests
         Assert.Equal(nearest, W.DataGridView1(0, W.DataGridView1.CurrentRow.Index).Value)
     End Sub
 
-    ''' <summary>J10: the project list, a search that finds, and one that does not.</summary>
+    ''' <summary>The project list, a search that finds, and one that does not.</summary>
     <Fact>
     Public Sub プロジェクトを探す()
         Start("Yes").Dispose()
@@ -292,7 +292,7 @@ Public Class WorkCheckTests
         End Using
     End Sub
 
-    ''' <summary>J11: Shift+M marks the row; マーク行を上に表示 pins the marked rows on top.</summary>
+    ''' <summary>Shift+M marks the row; マーク行を上に表示 pins the marked rows on top.</summary>
     <Fact>
     Public Sub マークを付ける()
         Start("Yes").Dispose()
@@ -306,7 +306,7 @@ Public Class WorkCheckTests
         Assert.Equal("マーク行を元に戻す", W.マーク行を上に表示ToolStripMenuItem.Text)
     End Sub
 
-    ''' <summary>J12: Label17 switches the automatic column widths on and off.</summary>
+    ''' <summary>Label17 switches the automatic column widths on and off.</summary>
     <Fact>
     Public Sub 列幅自動調整()
         Start("Yes").Dispose()
@@ -318,7 +318,7 @@ Public Class WorkCheckTests
         Assert.Equal("列幅自動調整OFF", W.Label17.Text)
     End Sub
 
-    ''' <summary>J25: the menu save writes the .wp3p, and every record comes back by the reader, Japanese text included.</summary>
+    ''' <summary>The menu save writes the .wp3p, and every record comes back by the reader, Japanese text included.</summary>
     <Fact>
     Public Sub 保存して読み直す()
         StartOnCopy()
@@ -334,7 +334,7 @@ Public Class WorkCheckTests
         Assert.Equal(2, Tukigotomemolabelsu)
     End Sub
 
-    ''' <summary>J25: with no group at all, what the writer puts down the reader reads back.</summary>
+    ''' <summary>With no group at all, what the writer puts down the reader reads back.</summary>
     <Fact>
     Public Sub グループなしで保存して読み直す()
         StartOnCopy()
@@ -350,7 +350,7 @@ Public Class WorkCheckTests
         Assert.Equal("Calendar", 表示形式)
     End Sub
 
-    ''' <summary>J25: an unregistered user with more than 40 records gets the trial message and nothing is written.</summary>
+    ''' <summary>An unregistered user with more than 40 records gets the trial message and nothing is written.</summary>
     <Fact>
     Public Sub 試用中は40件を超えると保存しない()
         Dim f = StartOnCopy()
@@ -370,7 +370,7 @@ Public Class WorkCheckTests
         Assert.Equal(bytes, File.ReadAllBytes(f))
     End Sub
 
-    ''' <summary>J26: backup now, without a backup folder and with one.</summary>
+    ''' <summary>Backup now, without a backup folder and with one.</summary>
     <Fact>
     Public Sub 今すぐバックアップ()
         StartOnCopy()
@@ -387,7 +387,7 @@ Public Class WorkCheckTests
         Assert.Equal(File.ReadAllBytes(WP3DataPF), File.ReadAllBytes(Path.Combine(Dir, "bak", "plan.wp3p.bak")))
     End Sub
 
-    ''' <summary>J27 and J28: leaving with changes asks; Cancel stays, Yes saves, then the automatic backup runs.</summary>
+    ''' <summary>Leaving with changes asks; Cancel stays, Yes saves, then the automatic backup runs.</summary>
     <Fact>
     Public Sub 終了時に保存とバックアップ()
         Dim f = StartOnCopy()
@@ -433,7 +433,7 @@ Public Class WorkCheckTests
         W.各種設定とデータの読み込み()
     End Sub
 
-    ''' <summary>J18: Button8 stamps today's date with 済 on the current task.</summary>
+    ''' <summary>Button8 stamps today's date with 済 on the current task.</summary>
     <Fact>
     Public Sub 処理日を記録する()
         StartOnCopy()
@@ -445,7 +445,7 @@ Public Class WorkCheckTests
         Assert.Equal(stamp, wp3Syoribi(4))
     End Sub
 
-    ''' <summary>J19: remarks typed in TextBox1 are kept on Enter.</summary>
+    ''' <summary>Remarks typed in TextBox1 are kept on Enter.</summary>
     <Fact>
     Public Sub 備考を書く()
         StartOnCopy()
@@ -456,7 +456,7 @@ Public Class WorkCheckTests
         Assert.Equal("会議室を予約", wp3Bikoran(4))
     End Sub
 
-    ''' <summary>J20: a path typed in TextBox2 joins the task's links; Ctrl+Up reorders; a missing file is reported.</summary>
+    ''' <summary>A path typed in TextBox2 joins the task's links; Ctrl+Up reorders; a missing file is reported.</summary>
     <Fact>
     Public Sub 関連ファイルを登録する()
         StartOnCopy()
@@ -476,7 +476,7 @@ Public Class WorkCheckTests
         Assert.Equal(3, Split(wp3FileData(5), ",").Length)
     End Sub
 
-    ''' <summary>J21: Shift+Delete; Yes keeps the rows as Del (mode 5), No drops them (Kill, gone after a save).</summary>
+    ''' <summary>Shift+Delete; Yes keeps the rows as Del (mode 5), No drops them (Kill, gone after a save).</summary>
     <Fact>
     Public Sub 行を削除する()
         StartOnCopy()
@@ -498,7 +498,7 @@ Public Class WorkCheckTests
         Assert.Equal(3, WP3DelKill.Count(Function(d) d = "Del"))
     End Sub
 
-    ''' <summary>J22: in mode 5, Button11 (Data復活) brings the kept row back; with none left it says so and returns to mode 1.</summary>
+    ''' <summary>In mode 5, Button11 (Data復活) brings the kept row back; with none left it says so and returns to mode 1.</summary>
     <Fact>
     Public Sub 削除データを復活する()
         StartOnCopy()
@@ -514,7 +514,7 @@ Public Class WorkCheckTests
         Assert.True(WP3DelKill(1) = "")
     End Sub
 
-    ''' <summary>J23: this year's projects are copied to next year, dates shifted, done dates cleared.</summary>
+    ''' <summary>This year's projects are copied to next year, dates shifted, done dates cleared.</summary>
     <Fact>
     Public Sub 本年データを次年度にコピーする()
         StartOnCopy()
@@ -529,7 +529,7 @@ Public Class WorkCheckTests
         Assert.All(copies, Sub(i) Assert.True(wp3Syoribi(i) = ""))
     End Sub
 
-    ''' <summary>J24: a task entered twice in one project is removed once.</summary>
+    ''' <summary>A task entered twice in one project is removed once.</summary>
     <Fact>
     Public Sub 重複データを削除する()
         StartOnCopy()
@@ -549,7 +549,7 @@ Public Class WorkCheckTests
         Return CType(GetType(Global.WorkPlan3.My.MyProject.MyForms).GetProperty(name).GetValue(Global.WorkPlan3.My.MyProject.Forms), T)
     End Function
 
-    ''' <summary>J13: WP3Input registers a task to the chosen project (date from the offset list); an empty field saves nothing; an unknown name is flagged;
+    ''' <summary>WP3Input registers a task to the chosen project (date from the offset list); an empty field saves nothing; an unknown name is flagged;
     ''' Enter on the target day keeps the project, a new target day makes a new project of the same name.</summary>
     <Fact>
     Public Sub プロジェクト入力で作業を登録する()
@@ -595,7 +595,7 @@ Public Class WorkCheckTests
         f.Close()
     End Sub
 
-    ''' <summary>J14: quick input adds a task to an existing project.</summary>
+    ''' <summary>Quick input adds a task to an existing project.</summary>
     <Fact>
     Public Sub 簡易入力で作業を追加する()
         StartOnCopy()
@@ -612,7 +612,7 @@ Public Class WorkCheckTests
         Assert.Equal({"社内", "2027/04/01", "新人研修", "2027/03/25"}, {wp3group(i), wp3Zissibi(i), wp3Project(i), wp3Sagyoyoteibi(i)})
     End Sub
 
-    ''' <summary>J15: Data 編集 changes the chosen row only, after its confirmation.</summary>
+    ''' <summary>Data 編集 changes the chosen row only, after its confirmation.</summary>
     <Fact>
     Public Sub 行データを編集する()
         StartOnCopy()
@@ -632,7 +632,7 @@ Public Class WorkCheckTests
         Assert.DoesNotContain("荷造り", wp3Sagyo)
     End Sub
 
-    ''' <summary>J16: a copied row gets the new 実施日 and a * on its 作業予定日, and stays hidden until fixed.</summary>
+    ''' <summary>A copied row gets the new 実施日 and a * on its 作業予定日, and stays hidden until fixed.</summary>
     <Fact>
     Public Sub 行をコピーして追加する()
         StartOnCopy()
@@ -654,7 +654,7 @@ Public Class WorkCheckTests
         Assert.Equal(10, Rows())
     End Sub
 
-    ''' <summary>J17: セルデータ編集 edits a cell in place through TextBox4; the project name asks first.</summary>
+    ''' <summary>セルデータ編集 edits a cell in place through TextBox4; the project name asks first.</summary>
     <Fact>
     Public Sub セルを直接編集する()
         StartOnCopy()
@@ -675,7 +675,7 @@ Public Class WorkCheckTests
     End Sub
 
 
-    ''' <summary>J20: a file dropped on TextBox2 is linked to the task; a dropped shortcut (.lnk) links its target.</summary>
+    ''' <summary>A file dropped on TextBox2 is linked to the task; a dropped shortcut (.lnk) links its target.</summary>
     <Fact>
     Public Sub ファイルとショートカットをドロップする()
         StartOnCopy()
@@ -698,7 +698,7 @@ Public Class WorkCheckTests
     End Sub
 
 
-    ''' <summary>J23: the menu's No opens GroupBox4 for the years; Button20 then asks, and Yes makes the done date the new planned date.</summary>
+    ''' <summary>The menu's No opens GroupBox4 for the years; Button20 then asks, and Yes makes the done date the new planned date.</summary>
     <Fact>
     Public Sub 指定年を選んで次年度にコピーする()
         StartOnCopy()
