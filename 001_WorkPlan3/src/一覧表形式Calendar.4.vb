@@ -135,15 +135,9 @@ Partial Public Class 一覧表形式Calendar
         Dim w, maxday As Integer
         Dim kaishibi, owaribi As Date
         Dim Symday As Date
-        Dim shoribi As Date
-        Dim FirstWeekD As Integer
         Dim jikkoubi As Date
 
-        ' WeekDay counts from Sunday as 1, so shoribi is the Sunday on or before the 1st. If the
-        ' 1st is a Wednesday (4), shoribi is 3 days earlier.
-        FirstWeekD = WeekDay(DateSerial(ynen, mtuki, 1))
         Symday = DateSerial(ynen, mtuki, 1)
-        shoribi = Symday.AddDays(-FirstWeekD + 1)
 
         GetTukiPjsu = 0
         For w = 1 To UBound(EntryPJIndex)

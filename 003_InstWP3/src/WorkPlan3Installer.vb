@@ -48,7 +48,6 @@ Public Class WorkPlan3Installer
         ' continues, so the summary is still shown.
         On Error Resume Next
         di.Attributes = di.Attributes And Not IO.FileAttributes.ReadOnly
-        Dim i As Integer
         For Each f As String In Directory.GetFiles(siteifolder)
             File.SetAttributes(f, File.GetAttributes(f) And Not FileAttributes.ReadOnly)
         Next
