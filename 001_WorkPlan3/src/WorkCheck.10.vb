@@ -408,9 +408,9 @@ err_:
         OutBackupMemoFile = WP3dataBackUpFolder & "\" & WP3MemoDataFileName & ".bak"
         My.Computer.FileSystem.CopyFile(WP3MemoDataFile, OutBackupMemoFile, True)
         'Data File登録データのバックアップ
-        Dim tmpWP3DataStockFolder As String = Strings.Left(My.Computer.FileSystem.GetName(WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3DataPF), ".") - 1) & "FileDataStock"
-        Dim OutBackupDataStockFolder As String = WP3dataBackUpFolder & "\" & tmpWP3DataStockFolder & ".bak"
-        My.Computer.FileSystem.CopyFile(Application.StartupPath & "\" & tmpWP3DataStockFolder, OutBackupDataStockFolder, True)
+        Dim tmpWP3DataStockFile As String = Strings.Left(My.Computer.FileSystem.GetName(WP3DataPF), InStr(My.Computer.FileSystem.GetName(WP3DataPF), ".") - 1) & "FileDataStock"
+        Dim OutBackupDataStockFile As String = WP3dataBackUpFolder & "\" & tmpWP3DataStockFile & ".bak"
+        My.Computer.FileSystem.CopyFile(Application.StartupPath & "\" & tmpWP3DataStockFile, OutBackupDataStockFile, True)
     End Sub
 
     Private Sub セルデータ編集ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles セルデータ編集ToolStripMenuItem.Click
