@@ -254,19 +254,12 @@ L0:
         Else
             wp3MarkOnOff(DataGridView1("dataserialnumber", DataGridView1.CurrentRow.Index).Value) = False
             If Markを上に表示 = False Then
-                ' An unmarked row in the same project and Zissibi group as the row above takes
-                ' that group's back colour and that row's fore colour.
+                ' An unmarked row takes its group's back colour; in the same project and Zissibi
+                ' group as the row above it also takes that row's fore colour.
+                DataGridView1.Rows(P).DefaultCellStyle.BackColor = 行の基本カラー(P)
                 If P > 0 AndAlso (wp3Project(DataGridView1("dataserialnumber", P).Value) = wp3Project(DataGridView1("dataserialnumber", P - 1).Value) _
                     And wp3Zissibi(DataGridView1("dataserialnumber", P).Value) = wp3Zissibi(DataGridView1("dataserialnumber", P - 1).Value)) Then
-                    DataGridView1.Rows(P).DefaultCellStyle.BackColor = 行の基本カラー(P) : DataGridView1.Rows(P).DefaultCellStyle.ForeColor = DataGridView1.Rows(P - 1).DefaultCellStyle.ForeColor
-                Else
-                    Dim c As Color
-                    If P > 0 AndAlso 行の基本カラー(P - 1) = PJkogoBackcolor1 Then
-                        c = PJkogoBackcolor2
-                    Else
-                        c = PJkogoBackcolor1
-                    End If
-                    DataGridView1.Rows(P).DefaultCellStyle.BackColor = c
+                    DataGridView1.Rows(P).DefaultCellStyle.ForeColor = DataGridView1.Rows(P - 1).DefaultCellStyle.ForeColor
                 End If
                 DataGridView1.Rows(P).DefaultCellStyle.SelectionBackColor = Color.Blue : DataGridView1.Rows(P).DefaultCellStyle.SelectionForeColor = Color.White
             End If
