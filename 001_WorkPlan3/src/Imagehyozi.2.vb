@@ -14,8 +14,8 @@ Partial Public Class Imagehyozi
     Private Sub EntryPicture2_click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         CurrentEntryGroupNumber = 2
-        EntryPicture1(c).BorderStyle = BorderStyle.None
-        EntryPicture1(c).BackColor = Color.White
+        EntryPicture2(c).BorderStyle = BorderStyle.None
+        EntryPicture2(c).BackColor = Color.White
         TreeView1.Visible = False
 
         PictureBox1.Visible = True
@@ -90,8 +90,8 @@ Partial Public Class Imagehyozi
     Private Sub EntryPicture3_click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         CurrentEntryGroupNumber = 3
-        EntryPicture1(d).BorderStyle = BorderStyle.None
-        EntryPicture1(d).BackColor = Color.White
+        EntryPicture3(d).BorderStyle = BorderStyle.None
+        EntryPicture3(d).BackColor = Color.White
         TreeView1.Visible = False
 
         PictureBox1.Visible = True
@@ -384,14 +384,12 @@ L0:
         ' Errors in the highlight step are ignored, so a slot index outside 0 to 9 just leaves
         ' nothing highlighted.
         On Error Resume Next
-        ' The highlight moves one slot left, opposite to the window shift. A tag of 1 is not
-        ' moved.
+        ' The selected image keeps its number, so its highlight moves one slot left with the
+        ' window. Image 1 is not highlighted again.
         If SelectedImageTag1 > 1 Then
 
-            SelectedImageTag1 -= 1
-
-            EntryPicture1(SelectedImageTag1 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture1(SelectedImageTag1 - 1).BackColor = Color.Yellow
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BackColor = Color.Yellow
         End If
         ' The forward button is hidden once the window reaches the last image.
         If EndImgNumber1 >= 写真数 Then
@@ -417,10 +415,8 @@ L0:
         ' ignored.
         If SelectedImageTag1 > 1 Then
 
-            SelectedImageTag1 += 1
-
-            EntryPicture1(SelectedImageTag1 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture1(SelectedImageTag1 - 1).BackColor = Color.Yellow
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BackColor = Color.Yellow
         End If
         ' The back button is hidden once the window starts at image 1.
         If StartImgNumber1 <= 1 Then
@@ -443,10 +439,8 @@ L0:
         On Error Resume Next
         If SelectedImageTag2 > 1 Then
 
-            SelectedImageTag2 += 1
-
-            EntryPicture2(SelectedImageTag2 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture2(SelectedImageTag2 - 1).BackColor = Color.Yellow
+            EntryPicture2(SelectedImageTag2 - StartImgNumber2).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture2(SelectedImageTag2 - StartImgNumber2).BackColor = Color.Yellow
         End If
         If StartImgNumber2 <= 1 Then
             Button8.Visible = False
@@ -468,10 +462,8 @@ L0:
         On Error Resume Next
         If SelectedImageTag3 > 1 Then
 
-            SelectedImageTag3 += 1
-
-            EntryPicture3(SelectedImageTag3 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture3(SelectedImageTag3 - 1).BackColor = Color.Yellow
+            EntryPicture3(SelectedImageTag3 - StartImgNumber3).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture3(SelectedImageTag3 - StartImgNumber3).BackColor = Color.Yellow
         End If
         If StartImgNumber3 <= 1 Then
             Button9.Visible = False
@@ -494,10 +486,8 @@ L0:
         On Error Resume Next
         If SelectedImageTag2 > 1 Then
 
-            SelectedImageTag2 -= 1
-
-            EntryPicture2(SelectedImageTag2 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture2(SelectedImageTag2 - 1).BackColor = Color.Yellow
+            EntryPicture2(SelectedImageTag2 - StartImgNumber2).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture2(SelectedImageTag2 - StartImgNumber2).BackColor = Color.Yellow
         End If
         If EndImgNumber2 >= 写真数 Then
             Button10.Visible = False
@@ -519,10 +509,8 @@ L0:
         On Error Resume Next
         If SelectedImageTag3 > 1 Then
 
-            SelectedImageTag3 -= 1
-
-            EntryPicture3(SelectedImageTag3 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture3(SelectedImageTag3 - 1).BackColor = Color.Yellow
+            EntryPicture3(SelectedImageTag3 - StartImgNumber3).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture3(SelectedImageTag3 - StartImgNumber3).BackColor = Color.Yellow
         End If
         If EndImgNumber3 >= 写真数 Then
             Button11.Visible = False

@@ -99,16 +99,15 @@ Partial Public Class PerProjectCheck
         PictureBox2.Image = bmp1
     End Sub
     Private Sub EntryPicture1配列の作成()
-        ' The array has 11 elements, 0 to 10. The loop fills slots from StartImgNumber1 to 10
-        ' only.
+        ' The array has 11 elements, 0 to 10. The loop fills the ten slots 0 to 9, tagged 1 to 10.
         ReDim EntryPicture1(10)
         Me.SuspendLayout()
         Dim ii As Integer
         ' The width uses the same gap as the spacing in EntryPicture1表示 but with a margin of 18,
         ' so thumbnails stay narrower than their spacing.
         Dim wid As Integer = (Button2.Left - Button3.Left - Button3.Width - 18) / 10
-        For j = StartImgNumber1 To 10
-            ii = j - StartImgNumber1
+        For j = 1 To 10
+            ii = j - 1
             EntryPicture1(ii) = New PictureBox
             EntryPicture1(ii).Name = "EntryPNewPicture" & j.ToString
             EntryPicture1(ii).Tag = j.ToString
@@ -137,9 +136,8 @@ Partial Public Class PerProjectCheck
         ' drawn.
         On Error Resume Next
         If SelectedImageTag1 > 0 Then
-            SelectedImageTag1 += 1
-            EntryPicture1(SelectedImageTag1 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture1(SelectedImageTag1 - 1).BackColor = Color.Yellow
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BackColor = Color.Yellow
         End If
         ' At the first image there is nothing before it, so the previous button hides.
         If StartImgNumber1 <= 1 Then
@@ -154,9 +152,8 @@ Partial Public Class PerProjectCheck
         EntryPicture1表示()
         On Error Resume Next
         If SelectedImageTag1 > 1 Then
-            SelectedImageTag1 -= 1
-            EntryPicture1(SelectedImageTag1 - 1).BorderStyle = BorderStyle.FixedSingle
-            EntryPicture1(SelectedImageTag1 - 1).BackColor = Color.Yellow
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BorderStyle = BorderStyle.FixedSingle
+            EntryPicture1(SelectedImageTag1 - StartImgNumber1).BackColor = Color.Yellow
         End If
         ' Once the window reaches the last registered image, the next button hides.
         If EndImgNumber1 >= maxgazoSuu Then

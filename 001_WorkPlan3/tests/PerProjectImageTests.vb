@@ -57,7 +57,7 @@ Public Class PerProjectImageTests
     ''' <summary>The image data of the sample's projects: pictures as {project, file name in the image folder, memo}.</summary>
     Private Sub Registered(ParamArray pictures()() As Object)
         ReDim ImgPJgotoTorokusu(PJsu) : ReDim ImgMarkCheck(PJsu) : ReDim ImgFolder(0)
-        Maxtorokusu = 2
+        Maxtorokusu = Math.Max(2, pictures.Length)
         ReDim Img登録DataName(PJsu, Maxtorokusu) : ReDim Img撮影日時(PJsu, Maxtorokusu) : ReDim ImgEntryMemo(PJsu, Maxtorokusu)
         Directory.CreateDirectory(Path.Combine(Dir, "planImgFolder"))
         For Each p In pictures
@@ -108,6 +108,27 @@ Public Class PerProjectImageTests
         RunOn(P, "DataGridView2_KeyDown", P.DataGridView2, New KeyEventArgs(Keys.M Or Keys.Shift))
         Assert.True(wp3MarkOnOff(serial))
         Assert.True(wp3datachange)
+    End Sub
+
+    ''' <summary>Twelve pictures: the thumbnails paged on keep the chosen picture for its memo; a resize then rebuilds all ten slots.</summary>
+    <Fact>
+    Public Sub PJごとの画面でサムネイルを送ってメモを書く()
+        Registered(Enumerable.Range(1, 12).Select(Function(n) New Object() {EntryPJIndex(2), "Wp3S-" & n.ToString("00") & ".png", "m" & n}).ToArray())
+        W.Wp3ImageDataPF書込()
+        ImgPJgotoTorokusu = Nothing
+        RunOn(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
+        Dim P As PerProjectCheck = Global.WorkPlan3.My.MyProject.Forms.PerProjectCheck
+        P.DataGridView1.CurrentCell = P.DataGridView1(0, 1)
+        RunOn(P, "EntryPicture1_click", CType(Fld(P, "EntryPicture1"), PictureBox())(2), EventArgs.Empty)
+        RunOn(P, "Button2_Click", P.Button2, EventArgs.Empty)
+        P.TextBox3.Text = "新しいメモ"
+        RunOn(P, "TextBox3_Lostfocus", P.TextBox3, EventArgs.Empty)
+        Assert.Equal({"新しいメモ", "m2"}, {ImgEntryMemo(EntryPJIndex(2), 3), ImgEntryMemo(EntryPJIndex(2), 2)})
+        RunOn(P, "ReSizeSosa")
+        Dim slots = CType(Fld(P, "EntryPicture1"), PictureBox())
+        Assert.Equal(Enumerable.Range(1, 10).Select(Function(n) n.ToString()), slots.Take(10).Select(Function(s) CStr(s.Tag)))
+        RunOn(P, "EntryPicture1_click", slots(0), EventArgs.Empty)
+        Assert.Equal("Wp3S-02.png", P.Label5.Text)
     End Sub
 
     ''' <summary>The progress chart from the per-project screen, closed by a right-click on an empty row below the last
@@ -218,6 +239,25 @@ Public Class PerProjectImageTests
         Assert.Equal(1, ImgPJgotoTorokusu(EntryPJIndex(1)))
         Assert.Equal("Wp3M-x.png", Img登録DataName(EntryPJIndex(1), 1))
         Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
+    End Sub
+
+    ''' <summary>A second picture chosen in the second row takes the highlight from the first one there; the first row keeps its own.</summary>
+    <Fact>
+    Public Sub 登録画像の２段目で選び直す()
+        Registered({EntryPJIndex(1), "Wp3M-x.png", "一枚目"}, {EntryPJIndex(1), "Wp3L-y.png", "二枚目"}, {EntryPJIndex(2), "Wp3M-z.png", "別"})
+        OpenImages().Dispose()
+        I.RadioButton2.Checked = True
+        I.DataGridView1.CurrentCell = I.DataGridView1(0, 1)
+        RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+        I.CheckBox1.Checked = True
+        I.DataGridView1.CurrentCell = I.DataGridView1(0, 0)
+        RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+        Dim first = CType(Fld(I, "EntryPicture1"), PictureBox()), second = CType(Fld(I, "EntryPicture2"), PictureBox())
+        RunOn(I, "EntryPicture1_click", first(0), EventArgs.Empty)
+        RunOn(I, "EntryPicture2_click", second(0), EventArgs.Empty)
+        RunOn(I, "EntryPicture2_click", second(1), EventArgs.Empty)
+        Assert.Equal("二枚目", I.TextBox1.Text)
+        Assert.Equal({Color.Yellow, Color.White, Color.Yellow}, {first(0).BackColor, second(0).BackColor, second(1).BackColor})
     End Sub
 
     ''' <summary>A registered picture whose file is gone: a message, and the project's count goes down.</summary>
