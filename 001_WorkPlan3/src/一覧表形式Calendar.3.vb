@@ -358,7 +358,7 @@ Partial Public Class 一覧表形式Calendar
 
                                             For teisi = 0 To UBound(spday)
 
-                                                If spday(teisi) = calendarWeek And TeisiDayOfWeek = Weekday(DateSerial(HyoziStartDay.Year, HyoziStartDay.Month, k), vbSunday) Then
+                                                If spday(teisi) = calendarWeek And TeisiDayOfWeek = Weekday(Calendarday, vbSunday) Then
                                                     If weekNo > 14 Or weekNo <= 0 Then Exit For
                                                     ChkText = hyozitext(i)
 

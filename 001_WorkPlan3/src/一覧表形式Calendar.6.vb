@@ -355,6 +355,7 @@ L0:     MemoCopyMove = vbNullString
         MemoCopyMove = "MemoMove"
         On Error GoTo L0
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
+        If TukigotoMemoIndex = 0 Then GoTo L0
         Clipboard.SetDataObject(TukigotoMemoText(TukigotoMemoIndex))
         ' The source text is emptied here. The pasting click then writes a new entry from the
         ' clipboard; its index and text are kept so that cancelling restores it.
@@ -376,6 +377,7 @@ L0:     MemoCopyMove = vbNullString
         TargetYMDserial = BasisYMDserial
         On Error GoTo L0
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
+        If TukigotoMemoIndex = 0 Then GoTo L0
         ' The entry is blanked rather than removed, so array lengths and the indexes held in
         ' 日毎メモIndex stay in step.
         TukigotoMemoText(TukigotoMemoIndex) = ""
@@ -479,6 +481,7 @@ L0:     MemoCopyMove = vbNullString
     End Sub
     Private Function GetTukigotoMemoIndex(ByVal YY) As Integer
         Dim MemoGyo As Integer
+        TukigotoMemoIndex = 0
 
         If Button4.Text = "月毎表示へ" Then
             ' The memo row under the pointer is the offset inside the day cell divided by 13 px
@@ -486,8 +489,8 @@ L0:     MemoCopyMove = vbNullString
             ' Example: title 20, OneDayheight 100, YY 165 and one such line give (145 Mod 100)/13
             ' → 3, +1 −1 = row 3.
             MemoGyo = (Int(Int((YY - 列タイトル高) Mod OneDayheight) / 13) + 1 - PJkankeigyosu(DateDiff(DateInterval.Day, HyoziStartDay, TargetYMDserial) + 1))
-            ' When the pointer is on one of those leading lines, MemoGyo is 0 or less. The field
-            ' then keeps the index from the previous lookup, and that is what is returned.
+            ' When the pointer is on one of those leading lines, MemoGyo is 0 or less, and 0 (no
+            ' memo) is returned.
             If MemoGyo > 0 Then TukigotoMemoIndex = 日毎メモIndex(DateDiff(DateInterval.Day, HyoziStartDay, TargetYMDserial) + 1, MemoGyo)
         Else
             MemoGyo = (Int(Int((YY - 列タイトル高) Mod OneDayheight) / 13) + 1 - PJkankeigyosu(TargetYMDserial.Day))

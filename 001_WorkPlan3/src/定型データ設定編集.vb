@@ -76,6 +76,7 @@ Public Class 定型データ設定編集
             wp3datachange = True
 
         End If
+        定型データ整理()
         定型データ表示()
 
     End Sub
@@ -240,7 +241,7 @@ Public Class 定型データ設定編集
                 Case 1
 
                     DataGridView1.Item("指定月", i).Value.ToString.ToLower()  '小文字に変換
-                    If Asc(Strings.Right(DataGridView1.Item("指定月", i).Value, 2)) > 47 And Asc(Strings.Right(DataGridView1.Item("指定月", i).Value, 2)) < 58 Then
+                    If Asc(Strings.Right(DataGridView1.Item("指定月", i).Value, 1)) > 47 And Asc(Strings.Right(DataGridView1.Item("指定月", i).Value, 1)) < 58 Then
                         DataGridView1.Item("指定月", i).Value = CStr(DataGridView1.Item("指定月", i).Value).ToLower() + "月"  '月が付いていないときは「月」を付け加える
                         '数字があれば「月」が付いていれば、そのまま、数字がない場合
                     Else
@@ -634,13 +635,15 @@ L0:
             End If
         Next
 
-        ' Highest index first, so the remaining indices stay valid.
-        For h = EndRowIndex2 To StartRowIndex2 Step -1
-            DataGridView2.Rows.RemoveAt(h)
-        Next
-        年定型データ数 = DataGridView2.Rows.Count
-        DataGridView2.SelectionMode = DataGridViewSelectionMode.CellSelect
-        定型データ整理()
+        If Not eRowCount = 0 Then
+            ' Highest index first, so the remaining indices stay valid.
+            For h = EndRowIndex2 To StartRowIndex2 Step -1
+                DataGridView2.Rows.RemoveAt(h)
+            Next
+            年定型データ数 = DataGridView2.Rows.Count
+            DataGridView2.SelectionMode = DataGridViewSelectionMode.CellSelect
+            定型データ整理()
+        End If
 
     End Sub
 

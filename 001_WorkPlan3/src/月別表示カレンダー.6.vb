@@ -549,6 +549,7 @@ L0:
         On Error GoTo L0
         TargetYMDserial = BasisYMDserial
         TukigotoMemoIndex = GetTukigotoMemoIndex(YY)
+        If TukigotoMemoIndex = 0 Then GoTo L0
         ' Deleting only blanks the text. The slot stays in the parallel memo arrays, so indexes
         ' already returned by 日毎メモIndex still point to the same entries.
         TukigotoMemoText(TukigotoMemoIndex) = ""

@@ -272,6 +272,36 @@ Public Class CalendarTests
         Assert.True(Lines(#12/25/2026#) >= 1)          ' 月次報告 (day 25) still there
     End Sub
 
+    ''' <summary>The editor: a month list typed as the hint shows, kept across the font button; 年間の削除 with no row chosen deletes nothing.</summary>
+    <Fact>
+    Public Sub 定型データ_月の指定と書体ボタンと年間の削除()
+        Dim months As String = Nothing, text As String = Nothing, yearly As Integer = -1, yearlyBefore As Integer = 0
+        Drive(Sub(fm)
+                  Dim d As 定型データ設定編集 = CType(fm, 定型データ設定編集)
+                  Dim g As DataGridView = CType(d.GetType().GetProperty("DataGridView1", F).GetValue(d), DataGridView)
+                  Dim tb As TextBox = CType(d.GetType().GetProperty("TextBox2", F).GetValue(d), TextBox)
+                  g.CurrentCell = g("指定月", 0) : tb.Text = "5,6"
+                  RunOn(d, "TextBox2_KeyDown", tb, New KeyEventArgs(Keys.Enter))
+                  g.CurrentCell = g("表示Text", 0) : tb.Text = "月次報告書"
+                  RunOn(d, "TextBox2_KeyDown", tb, New KeyEventArgs(Keys.Enter))
+                  RunOn(d, "Button2_Click", d, EventArgs.Empty)          ' the font dialog, cancelled
+                  months = CStr(g("指定月", 0).Value) : text = CStr(g("表示Text", 0).Value)
+                  Dim g2 As DataGridView = CType(d.GetType().GetProperty("DataGridView2", F).GetValue(d), DataGridView)
+                  yearlyBefore = g2.Rows.Count
+                  g2.ClearSelection()
+                  RunOn(d, "Button3_Click", d, EventArgs.Empty)
+                  yearly = g2.Rows.Count
+                  RunOn(d, "Button4_Click", d, EventArgs.Empty)
+              End Sub,
+              Sub(fm) fm.DialogResult = DialogResult.Cancel)
+        RunOn(Cal, "定型データ表示設定ToolStripMenuItem_Click", Cal, EventArgs.Empty)
+        Assert.Equal("5,6月", months)
+        Assert.Equal("月次報告書", text)
+        Assert.Equal({"月次報告書", "5,6"}, {hyozitext(1), hyozituki(1)})
+        Assert.True(yearlyBefore > 0)
+        Assert.Equal(yearlyBefore, yearly)
+    End Sub
+
     ''' <summary>Yearly entries land on their day each year; a December grid takes January dates of the next year.</summary>
     <Fact>
     Public Sub 年定型_毎年の日と年の変わり目()
@@ -310,6 +340,34 @@ Public Class CalendarTests
 
             RunOn(c, "Button3_Click", c, EventArgs.Empty)       ' 次の週
             Assert.Equal(#12/20/2026#, CDate(Fld(c, "HyoziStartDay")))
+        End Using
+    End Sub
+
+    ''' <summary>Two weeks from Sunday 12/13: a 「第1週 月曜日」 entry is drawn on Monday 12/14; 削除 on that entry's line deletes no memo.</summary>
+    <Fact>
+    Public Sub 一覧_２週間表示の第1週月曜日とその行でのメモ削除()
+        hyozibi(1) = "" : hyozisyu(1) = "" : hyoziyobi(1) = "月" : hyoziyobinumber(1) = ""
+        Using c As New 一覧表形式Calendar
+            RunOn(c, "GListIndexSelectedをGroupSelectListに表示")
+            c.NumericUpDown1.Value = 2026 : c.NumericUpDown2.Value = 12
+            TargetYMDserial = #12/16/2026#
+            RunOn(c, "Button4_Click", c, EventArgs.Empty)
+            Dim before As Integer() = CType(Fld(c, "PJkankeigyosu"), Integer()).Clone()
+            hyozisyu(1) = "1"
+            RunOn(c, "DualWeek一覧表示")
+            Dim lines As Integer() = CType(Fld(c, "PJkankeigyosu"), Integer())
+            Assert.Equal(before(2) + 1, lines(2))                 ' 12/14
+            Assert.Equal(before(7), lines(7))                     ' 12/19
+            Dim dw As Integer = CInt(Fld(c, "OneDayWidth")), h As Integer = CInt(Fld(c, "OneDayheight"))
+            Dim at = Function(x As Integer, y As Integer) New MouseEventArgs(MouseButtons.Right, 1, x, y, 0)
+            RunOn(c, "PictureBox1_MouseDown", c.PictureBox1, at(144 + dw + dw \ 2, 20 + 4 * h + 6))    ' 12/24, its memo
+            RunOn(c, "メモのテキスト編集ToolStripMenuItem_Click", c, EventArgs.Empty)
+            RunOn(c, "TextBox1_KeyDown", c.TextBox1, New KeyEventArgs(Keys.Escape))
+            wp3datachange = False
+            RunOn(c, "PictureBox1_MouseDown", c.PictureBox1, at(72 + dw \ 2, 20 + h + 6))            ' 12/14, the entry's line
+            RunOn(c, "メモの削除ToolStripMenuItem_Click", c, EventArgs.Empty)
+            Assert.Equal({"忘年会 18:00"}, MemoAt(#12/24/2026#))
+            Assert.False(wp3datachange)
         End Using
     End Sub
 
