@@ -427,6 +427,7 @@ Partial Public Class WP3各種設定
                 rslt = ColorDialog1.ShowDialog
             End With
             PJFontArry3(x + 1) = ColorDialog1.Color
+            FontDialog1.Font = New System.Drawing.Font(PJFontArry1(x + 1), PJFontArry2(x + 1), PJFontArry4(x + 1))
         Else
             With FontDialog1
                 .AllowSimulations = True
@@ -442,6 +443,7 @@ Partial Public Class WP3各種設定
             PJFontArry1(x + 1) = FontDialog1.Font.Name
             PJFontArry2(x + 1) = FontDialog1.Font.Size
             PJFontArry4(x + 1) = FontDialog1.Font.Style
+            ColorDialog1.Color = PJFontArry3(x + 1)
         End If
         If rslt = Windows.Forms.DialogResult.OK Then
             DataGridView1.Item(0, x).Style.Font = New System.Drawing.Font(PJFontArry1(x + 1), PJFontArry2(x + 1), PJFontArry4(x + 1))
@@ -452,7 +454,7 @@ Partial Public Class WP3各種設定
             DataGridView1.Item(3, x).Style.SelectionBackColor = PJFontArry3(x + 1)
             DataGridView1.Item(4, x).Value = PJFontArry4(x + 1)
             SendKeys.Send("{Enter}") '　日本語入力確定
-            ' Dgv1fonthanei copies the dialogs' current font and colour onto this row.
+            ' Dgv1fonthanei copies the dialogs' current font and colour, both set to this row's, onto it.
             Dgv1fonthanei(x)
 
         End If

@@ -114,6 +114,23 @@ Public Class SettingsTests
         Assert.Equal(4, Tomenato)
     End Sub
 
+    ''' <summary>A project row's font changed alone keeps its colour, and its colour changed alone keeps its font, whatever the dialogs held before.</summary>
+    <Fact>
+    Public Sub PJ行の書体だけと色だけを変える()
+        F.CheckBox3.Checked = True
+        Dim colour As Color = F.DataGridView1(3, 0).Style.BackColor
+        F.ColorDialog1.Color = Color.Lime : F.FontDialog1.Font = New Font("IPAゴシック", 20)
+        F.DataGridView1.CurrentCell = F.DataGridView1(1, 0)
+        Answer(DialogResult.OK)
+        Run("DataGridView1_CellMouseDoubleClick", F.DataGridView1, New DataGridViewCellMouseEventArgs(1, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)))
+        Assert.Equal(colour.ToArgb(), F.DataGridView1(3, 0).Style.BackColor.ToArgb())
+        F.FontDialog1.Font = New Font("IPAゴシック", 20)
+        F.DataGridView1.CurrentCell = F.DataGridView1(3, 0)
+        Answer(DialogResult.OK)
+        Run("DataGridView1_CellMouseDoubleClick", F.DataGridView1, New DataGridViewCellMouseEventArgs(3, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)))
+        Assert.Equal(CSng(PJFontArry2(1)), F.DataGridView1(0, 0).Style.Font.Size)
+    End Sub
+
     ''' <summary>A favourite application added to the list alone is a change, and OK takes it.</summary>
     <Fact>
     Public Sub よく使うアプリを追加する()
