@@ -1331,7 +1331,8 @@ L0:
         FileOpen(2, Application.StartupPath & "\WP3FileDataStockFile", OpenMode.Binary)
 
         DataFileStockerGroupsu = 1
-        ToolStripComboBox1.Items(0) = "移行データ"    'グループ登録
+        ToolStripComboBox1.Items.Clear()
+        ToolStripComboBox1.Items.Add("移行データ")    'グループ登録
         ToolStripComboBox1.Text = "移行データ"        '先頭に表示
 
         FileGet(2, i)

@@ -45,7 +45,7 @@ Public Class OtherScreensTests
     Private ReadOnly Exe As String = Application.StartupPath
     ''' <summary>Files the jobs write beside the exe; removed after each test.</summary>
     Private ReadOnly Written As String() = {"TmpStockFile", "planFileDataStock", "WP3メモ帳.exe", "WP3DataFileEdit.exe",
-                                             "WorkPlan3ImgNeed.zip", "Wp3CopyFile.bat", "WP3UnZip"}
+                                             "WorkPlan3ImgNeed.zip", "Wp3CopyFile.bat", "WP3UnZip", "WP3TmpStockFile", "WP3FileDataStockFile"}
 
     ''' <summary>A first start answered Yes (WorkCheck's own Load and Show), then the data file is a copy in Dir.</summary>
     Public Sub New()
@@ -166,6 +166,24 @@ Public Class OtherScreensTests
         Assert.Equal("********", f.DataGridView1("LastUsedDay", 0).Value)
         f.ToolStripComboBox1.SelectedIndex = 1
         Assert.Equal({"Site"}, Titles(f))
+        f.Dispose()
+    End Sub
+
+    ''' <summary>Stock files of the old format (a row count, six Integers, the rows) under the older names are read into one group.</summary>
+    <Fact>
+    Public Sub ストッカー_旧形式のファイルを読み込む()
+        Dim row As New DataFileStock.StockFileData0 With {.FileTitle = "Old", .FullPathData = Path.Combine(Dir, "old.txt"), .LastUsedDay = "********", .EntryDay = #12/1/2026#}
+        For Each name In {"WP3TmpStockFile", "WP3FileDataStockFile"}
+            FileOpen(5, Path.Combine(Exe, name), OpenMode.Binary)
+            For Each v In {1, -1, -1, 200, 400, 100, 100}
+                FilePut(5, v)
+            Next
+            FilePut(5, row)
+            FileClose(5)
+        Next
+        Dim f = OpenStocker()
+        Assert.Equal({"移行データ"}, f.ToolStripComboBox1.Items.Cast(Of String)())
+        Assert.Equal({"Old"}, Titles(f))
         f.Dispose()
     End Sub
 
