@@ -513,7 +513,8 @@ Partial Public Class WorkCheck
 
         ' The search resumes after the previous hit. Every non-matching item resets the start to
         ' 0, so a search that finds nothing more reports no match, and the next press begins from
-        ' the top.
+        ' the top, as it does after a hit on the last item.
+        If Lst3SerchStart >= ListBox3.Items.Count Then Lst3SerchStart = 0
         For jj = Lst3SerchStart To ListBox3.Items.Count - 1
             If InStr(ListBox3.Items.Item(jj), TextBox5.Text) > 0 Then
 

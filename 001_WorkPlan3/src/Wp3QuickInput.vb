@@ -48,7 +48,7 @@ Public Class Wp3QuickInput
             Else
                 Groupidx = 0
             End If
-            If Groupsu = 0 Then ComboBox1.Items(0) = ""
+            If Groupsu = 0 Then ComboBox1.Items.Add("") : Groupidx = 0
             ComboBox1.Text = CStr(ComboBox1.Items(Groupidx))
             ComboBox2.Text = wp3Project(CDSN)
             TextBox1.Text = wp3Zissibi(CDSN)
@@ -265,7 +265,7 @@ L0:
         ElseIf e.KeyCode = Keys.Enter And TextBox3.Text = Nothing Then
             OderCtl = "Txt3"
             If FromWorkCheck Then
-                DateTimePicker1.Value = Strings.Left(TextBox3.Text, 10)
+                DateTimePicker1.Value = Strings.Left(wp3Sagyoyoteibi(CDSN), 10)
             Else
                 DateTimePicker1.Value = Today()
             End If

@@ -285,6 +285,14 @@ Public Class WorkCheckTests
         W.TextBox5.Text = "ホームページ"
         Click("Button15_Click")
         Assert.Contains("A社ホームページ改修", CStr(W.ListBox3.SelectedItem))
+        ' a hit on the last project, then another search starts from the top again
+        Dim last As String = Trim(Strings.Left(CStr(W.ListBox3.Items(3)), 40))
+        W.TextBox5.Text = Mid(last, InStr(last, " ") + 1)
+        Click("Button15_Click")
+        Assert.Equal(3, W.ListBox3.SelectedIndex)
+        W.TextBox5.Text = "ホームページ"
+        Click("Button15_Click")
+        Assert.Contains("A社ホームページ改修", CStr(W.ListBox3.SelectedItem))
         W.TextBox5.Text = "存在しない"
         Using m As New MsgBoxes("OK")
             Click("Button15_Click")
@@ -621,6 +629,13 @@ Public Class WorkCheckTests
         f.Text = "Data 編集"
         f.Show()
         Assert.Equal({"引越し準備", "荷造り"}, {f.ComboBox2.Text, f.TextBox2.Text})
+        ' Enter on an emptied 作業予定日 opens the calendar on the row's date
+        Dim planned As String = f.TextBox3.Text
+        f.TextBox3.Text = ""
+        RunOn(f, "TextBox3_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.True(f.DateTimePicker1.Visible)
+        Assert.Equal(CDate(planned), f.DateTimePicker1.Value.Date)
+        f.TextBox3.Text = planned
         f.TextBox2.Text = "荷造りと掃除"
         Using m As New MsgBoxes("OK")
             RunOn(f, "Button1_Click", Nothing, EventArgs.Empty)
@@ -630,6 +645,23 @@ Public Class WorkCheckTests
         Assert.Equal(11, zenwpdatasu)
         Assert.Contains("荷造りと掃除", wp3Sagyo)
         Assert.DoesNotContain("荷造り", wp3Sagyo)
+    End Sub
+
+    ''' <summary>Data 編集 in a data file without groups opens with an empty group.</summary>
+    <Fact>
+    Public Sub グループの無いデータで行データを編集する()
+        StartOnCopy()
+        Groupsu = 0 : CDSN = 9 : wp3group(9) = ""
+        Dim f = Form(Of Wp3QuickInput)("Wp3QuickInput")
+        f.Text = "Data 編集"
+        Dim errors As New List(Of String)
+        Dim record As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, record
+        f.Show()
+        RemoveHandler Application.ThreadException, record
+        Assert.Empty(errors)
+        Assert.Equal({"", "引越し準備"}, {f.ComboBox1.Text, f.ComboBox2.Text})
+        f.Close()
     End Sub
 
     ''' <summary>A copied row gets the new 実施日 and a * on its 作業予定日, and stays hidden until fixed.</summary>
