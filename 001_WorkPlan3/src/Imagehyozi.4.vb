@@ -127,7 +127,7 @@ Partial Public Class Imagehyozi
                 For k As Integer = 1 To UBound(DirSplit)
                     LastFolder &= "\" & DirSplit(k)
                     If k = 1 Then
-                        For n As Integer = 0 To nodDrv.GetNodeCount(True) - 1
+                        For n As Integer = 0 To nodDrv.GetNodeCount(False) - 1
                             If LastFolder = nodDrv.Nodes(n).FullPath Then
                                 Me.TreeView1.SelectedNode = nodDrv.Nodes(n)
                                 nodDrv.Nodes(n).Expand()
@@ -135,7 +135,7 @@ Partial Public Class Imagehyozi
                             End If
                         Next
                     Else
-                        For n As Integer = 0 To Me.TreeView1.SelectedNode.GetNodeCount(True) - 1
+                        For n As Integer = 0 To Me.TreeView1.SelectedNode.GetNodeCount(False) - 1
                             If LastFolder = Me.TreeView1.SelectedNode.Nodes(n).FullPath Then
                                 Me.TreeView1.SelectedNode = Me.TreeView1.SelectedNode.Nodes(n)
                                 Me.TreeView1.SelectedNode.Expand()

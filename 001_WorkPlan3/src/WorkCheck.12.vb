@@ -96,12 +96,10 @@ Partial Public Class WorkCheck
                 Exit Sub
             End If
         ElseIf Val(NowVer) > Val(DLVer) Then
-            If ShurusAry <> Nothing Then
-                r = MsgBox("アップロードされてるWorkPlan3+Imgは、現在ご使用中のヴァージョン（v." & Application.ProductVersion & ")よりも" & vbCrLf &
-                           "古いヴァージョン（v." & DownLoadVersion & "）です！" & vbCrLf &
-                           vbCrLf &
-                           "ヴァージョンダウンになりますが、WorkPlan3+Img(v." & DownLoadVersion & ")をダウンロードしますか　？", vbCritical + vbQuestion + vbYesNo + vbDefaultButton2)
-            End If
+            r = MsgBox("アップロードされてるWorkPlan3+Imgは、現在ご使用中のヴァージョン（v." & Application.ProductVersion & ")よりも" & vbCrLf &
+                       "古いヴァージョン（v." & DownLoadVersion & "）です！" & vbCrLf &
+                       vbCrLf &
+                       "ヴァージョンダウンになりますが、WorkPlan3+Img(v." & DownLoadVersion & ")をダウンロードしますか　？", vbCritical + vbQuestion + vbYesNo + vbDefaultButton2)
             If r = vbNo Then
                 Exit Sub
             End If

@@ -82,9 +82,9 @@ Partial Public Class WP3PJFileEdit
         Else
             Dim SS As Array
             SS = Split(bb, ",")
-            Dim SS2(UBound(SS) + 1) As Object
+            ReDim BGroupsiteiTitlemei(UBound(SS) + 1)
             For w = 0 To UBound(SS)
-                SS2(w + 1) = SS(w)
+                BGroupsiteiTitlemei(w + 1) = SS(w)
             Next
         End If
 

@@ -37,7 +37,10 @@ public partial class WP3メモ帳 : Form
 			{
 				OpenFileDialog1.Filter = "WP3メモファイル|*.wp3m";
 			}
-			OpenFileDialog1.ShowDialog();
+			if (OpenFileDialog1.ShowDialog() == DialogResult.Cancel)
+			{
+				return;
+			}
 			MemotyoBas.WP3MemoDataFile = OpenFileDialog1.FileName;
 			// The extension alone decides whether the chosen file is treated as password
 			// protected; a file without the "psw" ending resets the password to the placeholder.
@@ -79,7 +82,8 @@ public partial class WP3メモ帳 : Form
 				メモファイル切り替え();
 			}
 		}
-		// Set on every path so the new or switched data is treated as unsaved.
+		// Set on every path but a cancelled file dialog, so the new or switched data is treated as
+		// unsaved.
 		MemotyoBas.Memodatachange = true;
 	}
 

@@ -293,6 +293,30 @@ public class MemoPadTests : IDisposable
 	}
 
 	[Fact]
+	public void MissingFile_BrowsingCancelled_KeepsTheFileName()
+	{
+		string missing = Path.Combine(dir, "gone.wp3m");
+		Timer t = new Timer { Interval = 100, Enabled = true };
+		t.Tick += (s, e) =>
+		{
+			foreach (Form m in Application.OpenForms)
+			{
+				if (!m.Visible || !m.Modal) continue;
+				foreach (Control b in m.Controls)
+				{
+					if (b is Button && b.Text == "Yes") { ((Button)b).PerformClick(); return; }
+				}
+				t.Stop();
+				m.DialogResult = DialogResult.Cancel;
+				return;
+			}
+		};
+		Start(missing);
+		t.Dispose();
+		Assert.Equal(missing, MemotyoBas.WP3MemoDataFile);
+	}
+
+	[Fact]
 	public void NewFile_GroupPanelMakesTheFirstGroupsAndTheyAreSaved()
 	{
 		form = new WP3メモ帳.WP3メモ帳();
