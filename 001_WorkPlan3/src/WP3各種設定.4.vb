@@ -443,7 +443,6 @@ Partial Public Class WP3各種設定
             PJFontArry1(x + 1) = FontDialog1.Font.Name
             PJFontArry2(x + 1) = FontDialog1.Font.Size
             PJFontArry4(x + 1) = FontDialog1.Font.Style
-            ColorDialog1.Color = PJFontArry3(x + 1)
         End If
         If rslt = Windows.Forms.DialogResult.OK Then
             DataGridView1.Item(0, x).Style.Font = New System.Drawing.Font(PJFontArry1(x + 1), PJFontArry2(x + 1), PJFontArry4(x + 1))
@@ -454,7 +453,7 @@ Partial Public Class WP3各種設定
             DataGridView1.Item(3, x).Style.SelectionBackColor = PJFontArry3(x + 1)
             DataGridView1.Item(4, x).Value = PJFontArry4(x + 1)
             SendKeys.Send("{Enter}") '　日本語入力確定
-            ' Dgv1fonthanei copies the dialogs' current font and colour, both set to this row's, onto it.
+            ' Dgv1fonthanei copies the font dialog's font, set to this row's, and the row's colour onto this row.
             Dgv1fonthanei(x)
 
         End If
@@ -465,9 +464,9 @@ Partial Public Class WP3各種設定
         On Error GoTo L0
         DataGridView1.Item(0, Index).Style.Font = FontDialog1.Font
         DataGridView1.Rows(Index).Height = FontDialog1.Font.Height + 6 ' Mono draws no text that does not fit its row
-        DataGridView1.Item(0, Index).Style.ForeColor = ColorDialog1.Color
-        DataGridView1.Item(0, Index).Style.SelectionForeColor = ColorDialog1.Color
-        DataGridView1.Item(3, Index).Style.BackColor = ColorDialog1.Color
+        DataGridView1.Item(0, Index).Style.ForeColor = PJFontArry3(Index + 1)
+        DataGridView1.Item(0, Index).Style.SelectionForeColor = PJFontArry3(Index + 1)
+        DataGridView1.Item(3, Index).Style.BackColor = PJFontArry3(Index + 1)
 L0:
     End Sub
 
