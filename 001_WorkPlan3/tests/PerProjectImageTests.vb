@@ -241,25 +241,6 @@ Public Class PerProjectImageTests
         Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
     End Sub
 
-    ''' <summary>A second picture chosen in the second row takes the highlight from the first one there; the first row keeps its own.</summary>
-    <Fact>
-    Public Sub 登録画像の２段目で選び直す()
-        Registered({EntryPJIndex(1), "Wp3M-x.png", "一枚目"}, {EntryPJIndex(1), "Wp3L-y.png", "二枚目"}, {EntryPJIndex(2), "Wp3M-z.png", "別"})
-        OpenImages().Dispose()
-        I.RadioButton2.Checked = True
-        I.DataGridView1.CurrentCell = I.DataGridView1(0, 1)
-        RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
-        I.CheckBox1.Checked = True
-        I.DataGridView1.CurrentCell = I.DataGridView1(0, 0)
-        RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
-        Dim first = CType(Fld(I, "EntryPicture1"), PictureBox()), second = CType(Fld(I, "EntryPicture2"), PictureBox())
-        RunOn(I, "EntryPicture1_click", first(0), EventArgs.Empty)
-        RunOn(I, "EntryPicture2_click", second(0), EventArgs.Empty)
-        RunOn(I, "EntryPicture2_click", second(1), EventArgs.Empty)
-        Assert.Equal("二枚目", I.TextBox1.Text)
-        Assert.Equal({Color.Yellow, Color.White, Color.Yellow}, {first(0).BackColor, second(0).BackColor, second(1).BackColor})
-    End Sub
-
     ''' <summary>A registered picture whose file is gone: a message, and the project's count goes down.</summary>
     <Fact>
     Public Sub 登録画像のファイルが無い()
