@@ -286,8 +286,7 @@ Public Class WorkCheckTests
         Click("Button15_Click")
         Assert.Contains("A社ホームページ改修", CStr(W.ListBox3.SelectedItem))
         ' a hit on the last project, then another search starts from the top again
-        Dim last As String = Trim(Strings.Left(CStr(W.ListBox3.Items(3)), 40))
-        W.TextBox5.Text = Mid(last, InStr(last, " ") + 1)
+        W.TextBox5.Text = "新人研修"
         Click("Button15_Click")
         Assert.Equal(3, W.ListBox3.SelectedIndex)
         W.TextBox5.Text = "ホームページ"
