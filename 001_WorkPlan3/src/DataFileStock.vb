@@ -1055,7 +1055,7 @@ L1:
                                 ' row is chosen, so the row index refers to that group.
                                 ToolStripComboBox1.SelectedIndex = i - 1
                                 DataGridView1.CurrentCell = DataGridView1(0, j - 1)
-                                JNext = 2
+                                JNext = j + 1
                                 GoTo L0
                             End If
                         Else
@@ -1063,7 +1063,7 @@ L1:
                             If iti > 0 Then
                                 ToolStripComboBox1.SelectedIndex = i - 1
                                 DataGridView1.CurrentCell = DataGridView1(0, j - 1)
-                                JNext = 2
+                                JNext = j + 1
                                 GoTo L0
                             End If
                         End If
@@ -1085,7 +1085,7 @@ L1:
                             If iti > 0 Then
                                 ToolStripComboBox1.SelectedIndex = i - 1
                                 DataGridView1.CurrentCell = DataGridView1(0, j - 1)
-                                JNext = JNext + 1
+                                JNext = j + 1
                                 GoTo L0
                             End If
                         End If
@@ -1516,6 +1516,7 @@ L0:
                     Exit Sub
                 End If
             ElseIf ListBox3.Items.IndexOf(TextBox1.Text) >= 0 Then
+                ListBox3.SelectedIndex = ListBox3.Items.IndexOf(TextBox1.Text)
                 If ToolStripComboBox1.SelectedIndex = ListBox3.SelectedIndex Then
                     MsgBox("移動元グループと移動先グループが同じです")
                 Else

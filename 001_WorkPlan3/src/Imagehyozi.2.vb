@@ -44,8 +44,8 @@ Partial Public Class Imagehyozi
         Dim bmp As Bitmap
         ' The bitmap is cloned so it no longer depends on the stream, which can then close without
         ' leaving the file locked while the photo is shown.
-        Using fs As New System.IO.FileStream(SelectedImageFile2, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            bmp = CType(Image.FromStream(fs).Clone, Bitmap)
+        Using fs As New System.IO.FileStream(SelectedImageFile2, System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+            bmp = CType(src.Clone, Bitmap)
             PictureBox1.Image = bmp
             fs.Close()
         End Using
@@ -115,8 +115,8 @@ Partial Public Class Imagehyozi
         取出し元File = SelectedImageFile3
 
         Dim bmp As Bitmap
-        Using fs As New System.IO.FileStream(SelectedImageFile3, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            bmp = CType(Image.FromStream(fs).Clone, Bitmap)
+        Using fs As New System.IO.FileStream(SelectedImageFile3, System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+            bmp = CType(src.Clone, Bitmap)
             PictureBox1.Image = bmp
             fs.Close()
         End Using
@@ -310,10 +310,10 @@ L0:
 
                 Dim filePpath6 As String
                 filePpath6 = Wp3ImgFolder & "\" & Img登録DataName(pjnum, imgnum)
-                Using fs As New System.IO.FileStream(filePpath6, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                Using fs As New System.IO.FileStream(filePpath6, System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
 
 
-                    Dim bmp As Bitmap = CType(Image.FromStream(fs).Clone, Bitmap)
+                    Dim bmp As Bitmap = CType(src.Clone, Bitmap)
                     EntryPicture1(imgnum - StartImgNumber1).Image = bmp
                     ' Slots sit 40 px from the left edge with a 1 px gap. With a width of 80, slot
                     ' 2 lands at x = 40 + 2 * 81 = 202, just under the checkbox.
@@ -329,13 +329,24 @@ L0:
 
                 MsgBox("フォルダ" & Wp3ImgFolder & "に該当するファイルがありません")
 
-                ' A missing file lowers this job's stored image count and the grid's 登録画数 cell,
-                ' and flags the registered image data as changed.
+                ' A missing file's entry is taken out: the later entries move down one place, this
+                ' job's image count and the grid's 登録画数 cell drop, and the registered image data
+                ' is flagged as changed. The same slot is then drawn again with the next entry, or
+                ' hidden when none is left.
+                For n = imgnum To ImgPJgotoTorokusu(pjnum) - 1
+                    Img登録DataName(pjnum, n) = Img登録DataName(pjnum, n + 1)
+                    Img撮影日時(pjnum, n) = Img撮影日時(pjnum, n + 1)
+                    ImgEntryMemo(pjnum, n) = ImgEntryMemo(pjnum, n + 1)
+                Next
                 ImgPJgotoTorokusu(pjnum) -= 1
 
                 DataGridView1.Item("登録画数", DataGridView1.CurrentRow.Index).Value = ImgPJgotoTorokusu(pjnum)
 
                 登録Imgデータの変更 = True
+                EndImgNumber1 = Math.Min(EndImgNumber1, ImgPJgotoTorokusu(pjnum))
+                EntryPicture1(imgnum - StartImgNumber1).Visible = False
+                imgnum -= 1
+                Continue For
 
             End If
             ' Every slot in the window is drawn unhighlighted, so callers that page must reapply
@@ -559,8 +570,8 @@ L0:
                 Dim filePpath6 As String
                 filePpath6 = Wp3ImgFolder & "\" & Img登録DataName(pjnum, imgnum)
 
-                Using fs As New System.IO.FileStream(filePpath6, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                    Dim bmp As Bitmap = CType(Image.FromStream(fs).Clone, Bitmap)
+                Using fs As New System.IO.FileStream(filePpath6, System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                    Dim bmp As Bitmap = CType(src.Clone, Bitmap)
                     EntryPicture2(imgnum - StartImgNumber2).Image = bmp
 
                     XXposition = (imgnum - StartImgNumber2) * (EntryPictureWidth + 1)
@@ -575,11 +586,20 @@ L0:
 
                 MsgBox("フォルダ" & Wp3ImgFolder & "に該当するファイルがありません")
 
+                For n = imgnum To ImgPJgotoTorokusu(pjnum) - 1
+                    Img登録DataName(pjnum, n) = Img登録DataName(pjnum, n + 1)
+                    Img撮影日時(pjnum, n) = Img撮影日時(pjnum, n + 1)
+                    ImgEntryMemo(pjnum, n) = ImgEntryMemo(pjnum, n + 1)
+                Next
                 ImgPJgotoTorokusu(pjnum) -= 1
 
                 DataGridView1.Item("登録画数", pjnum - 1).Value = ImgPJgotoTorokusu(pjnum)
 
                 登録Imgデータの変更 = True
+                EndImgNumber2 = Math.Min(EndImgNumber2, ImgPJgotoTorokusu(pjnum))
+                EntryPicture2(imgnum - StartImgNumber2).Visible = False
+                imgnum -= 1
+                Continue For
 
             End If
             EntryPicture2(imgnum - StartImgNumber2).BorderStyle = BorderStyle.None
@@ -638,8 +658,8 @@ L0:
 
                 Dim filePpath6 As String
                 filePpath6 = Wp3ImgFolder & "\" & Img登録DataName(pjnum, imgnum)
-                Using fs As New System.IO.FileStream(filePpath6, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                    Dim bmp As Bitmap = CType(Image.FromStream(fs).Clone, Bitmap)
+                Using fs As New System.IO.FileStream(filePpath6, System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                    Dim bmp As Bitmap = CType(src.Clone, Bitmap)
                     EntryPicture3(imgnum - StartImgNumber3).Image = bmp
 
                     XXposition = (imgnum - StartImgNumber3) * (EntryPictureWidth + 1)
@@ -655,11 +675,20 @@ L0:
 
                 MsgBox("フォルダ" & Wp3ImgFolder & "に該当するファイルがありません")
 
+                For n = imgnum To ImgPJgotoTorokusu(pjnum) - 1
+                    Img登録DataName(pjnum, n) = Img登録DataName(pjnum, n + 1)
+                    Img撮影日時(pjnum, n) = Img撮影日時(pjnum, n + 1)
+                    ImgEntryMemo(pjnum, n) = ImgEntryMemo(pjnum, n + 1)
+                Next
                 ImgPJgotoTorokusu(pjnum) -= 1
 
                 DataGridView1.Item("登録画数", pjnum - 1).Value = ImgPJgotoTorokusu(pjnum)
 
                 登録Imgデータの変更 = True
+                EndImgNumber3 = Math.Min(EndImgNumber3, ImgPJgotoTorokusu(pjnum))
+                EntryPicture3(imgnum - StartImgNumber3).Visible = False
+                imgnum -= 1
+                Continue For
 
             End If
 

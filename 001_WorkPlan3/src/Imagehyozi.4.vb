@@ -54,8 +54,8 @@ Partial Public Class Imagehyozi
             Exit Sub
         End If
         ' Only Shift held alone counts, because ModifierKeys must equal Keys.Shift exactly, so
-        ' Ctrl+Shift+Del removes nothing.
-        If e.KeyCode = Keys.Delete And Control.ModifierKeys = Keys.Shift Then
+        ' Ctrl+Shift+Del removes nothing; nor does it with no entry selected.
+        If e.KeyCode = Keys.Delete And Control.ModifierKeys = Keys.Shift And ListBox2.SelectedIndex >= 0 Then
             ListBox2.Items.RemoveAt(ListBox2.SelectedIndex)
             ' ImgFolder is rebuilt 1-based from the list: 3 items give ImgFolder(1..3), and slot 0
             ' stays empty.

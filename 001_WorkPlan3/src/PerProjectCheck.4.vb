@@ -14,10 +14,10 @@ Partial Public Class PerProjectCheck
         SelectedImageFile1 = Wp3ImgFolder & "\" & Img登録DataName(SelectedPJIndex, SelectedImageTag1)
         Dim bmp1 As System.Drawing.Bitmap
         Dim fls As Object
-        Using fs As New System.IO.FileStream(SelectedImageFile1, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+        Using fs As New System.IO.FileStream(SelectedImageFile1, System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
             ' FromStream needs its stream open for the image's whole life, so the clone is what
             ' lets the Using block close the file and leave it unlocked.
-            bmp1 = CType(System.Drawing.Image.FromStream(fs).Clone(), System.Drawing.Bitmap)
+            bmp1 = CType(src.Clone(), System.Drawing.Bitmap)
             PictureBox1.Image = bmp1
             GroupBox2.Visible = True
             fs.Close()
@@ -70,8 +70,8 @@ Partial Public Class PerProjectCheck
             If ImgNum > EndImgNumber1 Then Exit For
 
             If My.Computer.FileSystem.FileExists(Wp3ImgFolder & "\" & Img登録DataName(SelectedProject, ImgNum)) Then
-                Using fs As New System.IO.FileStream(Wp3ImgFolder & "\" & Img登録DataName(SelectedProject, ImgNum), System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                    bmp = CType(System.Drawing.Image.FromStream(fs).Clone(), System.Drawing.Bitmap)
+                Using fs As New System.IO.FileStream(Wp3ImgFolder & "\" & Img登録DataName(SelectedProject, ImgNum), System.IO.FileMode.Open, System.IO.FileAccess.Read), src As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                    bmp = CType(src.Clone(), System.Drawing.Bitmap)
                     EntryPicture1(ImgNum - StartImgNumber1).Image = bmp
                     posX = (ImgNum - StartImgNumber1) * (yohaku + 1)
                     EntryPicture1(ImgNum - StartImgNumber1).Location = New Point(40 + posX, Label9.Top + Label9.Height + 2)
@@ -80,10 +80,20 @@ Partial Public Class PerProjectCheck
                 End Using
             Else
                 MsgBox("フォルダ" & Wp3ImgFolder & "に該当するファイル(" & Img登録DataName(SelectedProject, ImgNum) & "がありません")
-                ' A missing file lowers the project's image count and flags the image data as
-                ' changed, so the reduced count is kept.
+                ' A missing file's entry is taken out: the later entries move down one place, the
+                ' count drops and the image data is flagged as changed. The same slot is then
+                ' drawn again with the next entry, or hidden when none is left.
+                For n = ImgNum To ImgPJgotoTorokusu(SelectedProject) - 1
+                    Img登録DataName(SelectedProject, n) = Img登録DataName(SelectedProject, n + 1)
+                    Img撮影日時(SelectedProject, n) = Img撮影日時(SelectedProject, n + 1)
+                    ImgEntryMemo(SelectedProject, n) = ImgEntryMemo(SelectedProject, n + 1)
+                Next
                 ImgPJgotoTorokusu(SelectedProject) -= 1
                 登録Imgデータの変更 = True
+                EndImgNumber1 = Math.Min(EndImgNumber1, ImgPJgotoTorokusu(SelectedProject))
+                EntryPicture1(ImgNum - StartImgNumber1).Visible = False
+                ImgNum -= 1
+                Continue For
             End If
             EntryPicture1(ImgNum - StartImgNumber1).BorderStyle = BorderStyle.None
             EntryPicture1(ImgNum - StartImgNumber1).BackColor = Color.Transparent

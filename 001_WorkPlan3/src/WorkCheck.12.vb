@@ -235,6 +235,7 @@ errrtn:
     End Sub
 
     Private Sub PJごとWorkCheckToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PJごとWorkCheckToolStripMenuItem.Click
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         CurrentPJindex = DataGridView1("PJIndex", DataGridView1.CurrentRow.Index).Value
         CurrentHyoziPJIndex = DataGridView1("HyoziPJNum", DataGridView1.CurrentRow.Index).Value
         If Hyozimode <> 1 Then Hyozimode = 1 : プロジェクト順表示()
@@ -380,6 +381,7 @@ err0:
         Exit Sub
 errtn:
         FileClose(3)
+        MsgBox("画像登録データを記録できませんでした。" & vbCrLf & WP3ImageDataPF & vbCrLf & Err.Description)
     End Sub
 
     Private Sub StockDataFile書込()

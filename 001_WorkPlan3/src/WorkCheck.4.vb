@@ -421,8 +421,8 @@ L100:
 
         ElseIf e.KeyCode = Keys.Delete AndAlso e.Shift Then  '選択範囲のデータを削除
 
-            ' Everything from the first to the last selected row is processed, including
-            ' unselected rows in between.
+            ' The rows from the first to the last selected row are walked; unselected rows in
+            ' between (Ctrl+click) are skipped.
             StartRowIndex = DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected)         '選択範囲の始まりのインデックス番号を取得
             EndRowIndex = DataGridView1.Rows.GetLastRow(DataGridViewElementStates.Selected)           '選択範囲の終わりのインデックス番号を取得
 
@@ -434,6 +434,8 @@ L100:
             Dim DataSNo As Integer
 
             Row = DataGridView1.Rows.GetRowCount(DataGridViewElementStates.Selected)
+            ' The rows picked now: when a question closes, Activated may draw the table again.
+            Dim 選択行 As New List(Of Integer)(From r As DataGridViewRow In DataGridView1.SelectedRows Select r.Index)
 
             If Hyozimode < 5 Then
 
@@ -457,11 +459,13 @@ L100:
                 ' deleted-data view (mode 5) lists.
                 If SelectHantei2 = MsgBoxResult.No Then
                     For i = StartRowIndex To EndRowIndex
+                        If Not 選択行.Contains(i) Then Continue For
                         DataSNo = DataGridView1.Item("dataserialnumber", i).Value
                         WP3DelKill(DataSNo) = "Kill"
                     Next
                 ElseIf SelectHantei2 = MsgBoxResult.Yes Then
                     For i = StartRowIndex To EndRowIndex
+                        If Not 選択行.Contains(i) Then Continue For
                         DataSNo = DataGridView1.Item("dataserialnumber", i).Value
                         WP3DelKill(DataSNo) = "Del"
                     Next
@@ -470,6 +474,7 @@ L100:
                 DataGridView1.AllowUserToDeleteRows = True
                 ' Removing from the bottom up keeps the lower indices valid.
                 For eRow = EndRowIndex To StartRowIndex Step -1
+                    If Not 選択行.Contains(eRow) Then Continue For
                     DataGridView1.Rows.RemoveAt(eRow)
                 Next
                 DataGridView1.AllowUserToDeleteRows = False
@@ -514,6 +519,7 @@ L100:
                     ' In mode 5 entries are only ever marked "Kill", so they are not kept as
                     ' deleted data.
                     For i = EndRowIndex To StartRowIndex Step -1
+                        If Not 選択行.Contains(i) Then Continue For
                         DataSNo = DataGridView1.Item("dataserialnumber", i).Value
                         WP3DelKill(DataSNo) = "Kill"
                         DataGridView1.Rows.RemoveAt(i)
@@ -559,7 +565,7 @@ L100:
             ' The change flag is cleared only after saving.
             wp3datachange = False
 
-        ElseIf e.KeyCode = Keys.M AndAlso e.Shift Then  'Ctrl+Shift+Mですべてのマークを解除
+        ElseIf e.KeyCode = Keys.M AndAlso e.Shift Then  'Shift+Mで現在行のマークを設定/解除
             マーク行設定解除()
 
         ElseIf e.KeyCode = Keys.Tab Then

@@ -366,24 +366,24 @@ Partial Public Class WorkCheck
             StartRowIndex = DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Selected)
             EndRowIndex = DataGridView1.Rows.GetLastRow(DataGridViewElementStates.Selected)
             Label15.Text = StartRowIndex.ToString + "～" + EndRowIndex.ToString
-            ' Clearing WP3DelKill for each selected serial marks the data as restored. Idx is left
-            ' holding the last row's serial.
+            ' Clearing WP3DelKill for each selected serial marks the data as restored; unselected
+            ' rows in between (Ctrl+click) are skipped. Idx is left holding the last row's serial.
             For I = StartRowIndex To EndRowIndex
+                If Not DataGridView1.Rows(I).Selected Then Continue For
                 Idx = DataGridView1.Item("dataserialnumber", I).Value
                 WP3DelKill(Idx) = ""
             Next
 
             DataGridView1.AllowUserToDeleteRows = True
-            ' Each pass removes the row at StartRowIndex because the rows below shift up after
-            ' every removal, so the loop runs EndRowIndex - StartRowIndex + 1 times. For example,
-            ' selecting rows 3 to 5 removes the row at index 3 three times.
+            ' Each selected row is removed from the bottom up, so the lower indices stay valid.
             For I = EndRowIndex To StartRowIndex Step -1
+                If Not DataGridView1.Rows(I).Selected Then Continue For
                 ' When only one row is left, the grid is cleared instead of removing that row by
                 ' index.
                 If DataGridView1.Rows.Count = 1 Then
                     DataGridView1.Rows.Clear()
                 Else
-                    DataGridView1.Rows.RemoveAt(StartRowIndex)
+                    DataGridView1.Rows.RemoveAt(I)
                 End If
             Next
             DataGridView1.AllowUserToDeleteRows = False

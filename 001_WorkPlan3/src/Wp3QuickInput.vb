@@ -144,13 +144,13 @@ Public Class Wp3QuickInput
                 TextBox1.Select()
             Else
                 NewPj = False
-                ' The record of the grid's current row is marked "Edited" here, when the project
-                ' is confirmed, not when OK is pressed.
-                WP3TmpDataSelialNumber(WorkCheck.DataGridView1("dataserialnumber", WorkCheck.DataGridView1.CurrentRow.Index).Value) = "Edited"
-                ' The project index comes from the grid's current row, not from the ComboBox2
-                ' selection.
-                Dim pjIdx As Integer = CInt(WorkCheck.DataGridView1("PJIndex", WorkCheck.DataGridView1.CurrentRow.Index).Value)
+                ' The record being edited or copied (CDSN) is marked "Edited" here, when the
+                ' project is confirmed, not when OK is pressed; quick input adds its own record.
+                If Me.Text <> "Quick Data Input" Then WP3TmpDataSelialNumber(CDSN) = "Edited"
+                ' Item i of ComboBox2 is read as project i + 1, as in ListBox1_MouseClick.
+                Dim pjIdx As Integer = i + 1
                 If RadioButton2.Checked = True Then
+                    ListBox1.Items.Clear()
                     For j As Integer = 1 To PjSiwakeDatasu(pjIdx)
                         ListBox1.Items.Add(wp3Sagyoyoteibi(PjSiwakeData(pjIdx, j)) + " " + wp3Sagyo(PjSiwakeData(pjIdx, j)))
                     Next j
@@ -218,9 +218,9 @@ L0:
                 DateTimePicker1.Visible = True
                 DateTimePicker1.Select()
             ElseIf DateTime.TryParse(TextBox1.Text, y) Then
-                ' A valid date on Enter also marks the current grid row's record as "Edited"; an
-                ' invalid one only clears the field.
-                WP3TmpDataSelialNumber(WorkCheck.DataGridView1("dataserialnumber", WorkCheck.DataGridView1.CurrentRow.Index).Value) = "Edited"
+                ' A valid date on Enter also marks the record being edited or copied (CDSN) as
+                ' "Edited"; an invalid one only clears the field.
+                If Me.Text <> "Quick Data Input" Then WP3TmpDataSelialNumber(CDSN) = "Edited"
                 TextBox3.Select()
             Else
                 TextBox1.Text = ""
@@ -709,6 +709,7 @@ L0:
                 ComboBox2.Text = WP3bas.PjSyurui(i + 1)
                 ' The group is taken from the project's first record.
                 ComboBox1.Text = WP3bas.wp3group(WP3bas.PjSiwakeData(i + 1, 1))
+                ListBox1.Items.Clear()
                 For j As Integer = 1 To WP3bas.PjSiwakeDatasu(i + 1)
                     ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(i + 1, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(i + 1, j)))
                 Next j
@@ -734,7 +735,8 @@ L0:
                 ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(i + 1, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(i + 1, j)))
             Next j
             ListBox1.Visible = True
-            ListBox1.SelectedIndex = 0
+            ' A new project has no tasks to choose from.
+            If ListBox1.Items.Count > 0 Then ListBox1.SelectedIndex = 0
             ListBox1.Select()
         End If
 

@@ -187,9 +187,9 @@ Partial Public Class 一覧表形式Calendar
             If hyozibi(TeikeiIndex) <> Nothing Then ''日付を指定した定型データ
                 Dim Days As Array = Split(hyozibi(TeikeiIndex), ",", -1, CompareMethod.Binary)
                 For T1 As Integer = 0 To UBound(Days, 1)   '1から年間30日なら30回ループする
-                    ' DateSerial rolls an out-of-range day into the next month. Day 31 in a 30-day
-                    ' month gives the 1st of the next month, whose Day is 1, so the entry lands in
-                    ' the cell for the 1st.
+                    ' A day past the end of the printed month (31 in a 30-day month) is skipped, as
+                    ' DateSerial would roll it into the cell for the 1st.
+                    If CInt(Days(T1)) > Date.DaysInMonth(ynen, mtuki) Then Continue For
                     HalabDate = DateSerial(ynen, mtuki, Days(T1))
                     Calendarday = HalabDate ''月表示の設定
                     PrintPageIndentStart = GetPrintPageIndentWidth(Calendarday.Day, OneDayWidth, PrintPageIndentStart) + X

@@ -309,7 +309,8 @@ Public Class 定型データ設定編集
         If Not 定型データ数 = 0 Then
             For i = 0 To 定型データ数 - 1
                 DataGridView1.Rows.Add(1)  '最後の行
-                fnt = New Font(定型FntName(i + 1), 定型FntSize(i + 1), 定型FntStyle(i + 1))
+                ' A row added without a font choice keeps no font; the calendars draw it in their default.
+                fnt = If(定型FntName(i + 1) = Nothing Or 定型FntSize(i + 1) = 0, Nothing, New Font(定型FntName(i + 1), 定型FntSize(i + 1), 定型FntStyle(i + 1)))
                 DataGridView1.Item("表示Text", i).Style.Font = fnt
                 DataGridView1.Item("表示Text", i).Style.ForeColor = 定型FntColor(i + 1)
                 DataGridView1.Item("表示Text", i).Style.SelectionForeColor = 定型FntColor(i + 1)
@@ -358,7 +359,7 @@ Public Class 定型データ設定編集
 
         For i = 0 To 年定型データ数 - 1
             DataGridView2.Rows.Add(1)  '最後の行
-            fnt = New Font(年定型FntName(i + 1), 年定型FntSize(i + 1), 年定型FntStyle(i + 1))
+            fnt = If(年定型FntName(i + 1) = Nothing Or 年定型FntSize(i + 1) = 0, Nothing, New Font(年定型FntName(i + 1), 年定型FntSize(i + 1), 年定型FntStyle(i + 1)))
             DataGridView2.Item(0, i).Value = 年表示DataType(i + 1)
             DataGridView2.Item(1, i).Style.Font = fnt
             DataGridView2.Item(1, i).Style.ForeColor = 年定型FntColor(i + 1)
@@ -786,9 +787,8 @@ L0:
         'セルへの表示起点日入力と同時に表示
         If e.RowIndex >= 0 AndAlso Not (DataGridView2.Item(0, e.RowIndex).Value = "" Or
                              DataGridView2.Item(2, e.RowIndex).Value = "") Then
-            ' Reads the year as the first four characters of the 起点日 text. For a yyyy/MM/dd value
-            ' those are the year.
-            kitenyear = Strings.Left(DataGridView2.Item(2, e.RowIndex).Value, 4)
+            ' The year of the 起点日, read as a date in whatever form it was typed or shown.
+            kitenyear = Year(DataGridView2.Item(2, e.RowIndex).Value)
             ' Whole years only, ignoring month and day. A start year 20 years back gives 20, and a
             ' future one gives a negative number.
             kizyyear = Today.Year - kitenyear
@@ -900,12 +900,15 @@ L0:
                 End If
             Next
 
-            For h = EndRowIndex2 To StartRowIndex2 Step -1
-                DataGridView2.Rows.RemoveAt(h)
-            Next
-            年定型データ数 = DataGridView2.Rows.Count
-            定型データ整理()
-            wp3datachange = True
+            '対象行があったら
+            If Not eRowCount = 0 Then
+                For h = EndRowIndex2 To StartRowIndex2 Step -1
+                    DataGridView2.Rows.RemoveAt(h)
+                Next
+                年定型データ数 = DataGridView2.Rows.Count
+                定型データ整理()
+                wp3datachange = True
+            End If
 
             Exit Sub
         ElseIf (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up) And Control.ModifierKeys = Keys.Shift Then
@@ -990,8 +993,10 @@ L0:
         ' Mono keeps the box behind the grid, though it comes first in the layout.
         TextBox2.BringToFront()
         Label7.Visible = True
-        ' Resume Next keeps the editor opening for new-row cells that still hold Nothing.
+        ' Resume Next keeps the editor opening for new-row cells that still hold Nothing. The box
+        ' starts empty, so a cell without a value does not take the previous cell's text.
         On Error Resume Next
+        TextBox2.Text = ""
         Select Case DataGridView1.CurrentCell.ColumnIndex
             Case 0
                 ' IME input is on for free text and weekday characters and off for the numeric

@@ -272,10 +272,11 @@ Public Class CalendarTests
         Assert.True(Lines(#12/25/2026#) >= 1)          ' 月次報告 (day 25) still there
     End Sub
 
-    ''' <summary>The editor: a month list typed as the hint shows, kept across the font button; 年間の削除 with no row chosen deletes nothing.</summary>
+    ''' <summary>The editor: a month list typed as the hint shows, kept across the font button, also with a new row without a font;
+    ''' an empty cell opens an empty edit box; a start date in another form; 年間の削除 with no row chosen deletes nothing.</summary>
     <Fact>
     Public Sub 定型データ_月の指定と書体ボタンと年間の削除()
-        Dim months As String = Nothing, text As String = Nothing, yearly As Integer = -1, yearlyBefore As Integer = 0
+        Dim months As String = Nothing, text As String = Nothing, yearly As Integer = -1, yearlyBefore As Integer = 0, edit As String = Nothing
         Drive(Sub(fm)
                   Dim d As 定型データ設定編集 = CType(fm, 定型データ設定編集)
                   Dim g As DataGridView = CType(d.GetType().GetProperty("DataGridView1", F).GetValue(d), DataGridView)
@@ -284,9 +285,19 @@ Public Class CalendarTests
                   RunOn(d, "TextBox2_KeyDown", tb, New KeyEventArgs(Keys.Enter))
                   g.CurrentCell = g("表示Text", 0) : tb.Text = "月次報告書"
                   RunOn(d, "TextBox2_KeyDown", tb, New KeyEventArgs(Keys.Enter))
+                  g.CurrentCell = g("第週指定", 0) : RunOn(d, "CellEdit") : Application.DoEvents()   ' the editor's {End} key
+                  edit = tb.Text
+                  RunOn(d, "TextBox2_KeyDown", tb, New KeyEventArgs(Keys.Escape))
+                  RunOn(d, "Button6_Click", d, EventArgs.Empty)          ' a new row, no font chosen
+                  g.CurrentCell = g("表示Text", 0)
                   RunOn(d, "Button2_Click", d, EventArgs.Empty)          ' the font dialog, cancelled
                   months = CStr(g("指定月", 0).Value) : text = CStr(g("表示Text", 0).Value)
+                  g("表示Text", 1).Value = "追加" : g("指定日付", 1).Value = "10日"
                   Dim g2 As DataGridView = CType(d.GetType().GetProperty("DataGridView2", F).GetValue(d), DataGridView)
+                  Dim start As Object = g2(2, 0).Value
+                  g2(2, 0).Value = "4/1/2000"
+                  RunOn(d, "DataGridView2_CellMouseMove", g2, New DataGridViewCellMouseEventArgs(3, 0, 0, 0, New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)))
+                  g2(2, 0).Value = start
                   yearlyBefore = g2.Rows.Count
                   g2.ClearSelection()
                   RunOn(d, "Button3_Click", d, EventArgs.Empty)
@@ -297,7 +308,9 @@ Public Class CalendarTests
         RunOn(Cal, "定型データ表示設定ToolStripMenuItem_Click", Cal, EventArgs.Empty)
         Assert.Equal("5,6月", months)
         Assert.Equal("月次報告書", text)
+        Assert.Equal("", edit)
         Assert.Equal({"月次報告書", "5,6"}, {hyozitext(1), hyozituki(1)})
+        Assert.Equal({"追加", "10"}, {hyozitext(2), hyozibi(2)})
         Assert.True(yearlyBefore > 0)
         Assert.Equal(yearlyBefore, yearly)
     End Sub

@@ -265,6 +265,15 @@ Public Class OtherScreensTests
         Click(f, "削除ToolStripMenuItem_Click")
         Assert.Equal({"Plan"}, Titles(f))
         Assert.True(StockFileDataChange)
+
+        ' a group typed by name, not chosen in the list, takes the row
+        f.DataGridView1.Rows(0).Selected = True
+        Click(f, "他グループへの移動ToolStripMenuItem_Click")
+        f.TextBox1.Text = "Docs"
+        RunOn(f, "MoveWithText1")
+        Assert.Empty(Titles(f))
+        f.ToolStripComboBox1.SelectedIndex = 0
+        Assert.Equal({"Memo", "Plan"}, Titles(f))
         f.Dispose()
     End Sub
 
@@ -309,6 +318,24 @@ Public Class OtherScreensTests
         Ended(W.Process1)
         Assert.True(Ran("tool.sh"))
         Assert.IsType(Of Date)(f.DataGridView1("LastUsedDay", 0).Value)
+
+        ' a continued search goes on after its hit: by title from row 3, by path over a gap
+        AddRow(f, "memo.txt", "/x/memo.txt")
+        AddRow(f, "tool2.sh", "/x/tool2.sh")
+        Using m As New MsgBoxes()
+            f.ComboBox1.Text = "tool2"
+            Click(f, "Button1_Click")
+            Assert.Equal(2, f.DataGridView1.CurrentCell.RowIndex)
+            Click(f, "Button1_Click")
+            Assert.Equal(1, m.Texts.Count)
+            f.RadioButton2.Checked = True
+            f.ComboBox1.Text = "tool"
+            Click(f, "Button1_Click")
+            Click(f, "Button1_Click")
+            Assert.Equal(2, f.DataGridView1.CurrentCell.RowIndex)
+            Click(f, "Button1_Click")
+            Assert.Equal(2, m.Texts.Count)
+        End Using
         f.Dispose()
     End Sub
 

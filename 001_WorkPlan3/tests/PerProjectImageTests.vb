@@ -108,6 +108,9 @@ Public Class PerProjectImageTests
         RunOn(P, "DataGridView2_KeyDown", P.DataGridView2, New KeyEventArgs(Keys.M Or Keys.Shift))
         Assert.True(wp3MarkOnOff(serial))
         Assert.True(wp3datachange)
+        ' with no row in WorkCheck's table the menu item does nothing
+        W.DataGridView1.Rows.Clear()
+        RunOn(W, "PJごとWorkCheckToolStripMenuItem_Click", W, EventArgs.Empty)
     End Sub
 
     ''' <summary>Twelve pictures: the thumbnails paged on keep the chosen picture for its memo; a resize then rebuilds all ten slots.</summary>
@@ -241,19 +244,22 @@ Public Class PerProjectImageTests
         Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
     End Sub
 
-    ''' <summary>A registered picture whose file is gone: a message, and the project's count goes down.</summary>
+    ''' <summary>A registered picture whose file is gone: a message, its entry is taken out and the project's count goes down, once.</summary>
     <Fact>
     Public Sub 登録画像のファイルが無い()
-        Registered({EntryPJIndex(1), "Wp3M-x.png", "m"})
+        Registered({EntryPJIndex(1), "Wp3M-x.png", "m"}, {EntryPJIndex(1), "Wp3N-y.png", "n"})
         File.Delete(Path.Combine(Dir, "planImgFolder", "Wp3M-x.png"))
         OpenImages().Dispose()
         I.RadioButton2.Checked = True
         Using m As New MsgBoxes()
             RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
             Assert.Equal("フォルダ" & Dir & "\planImgFolderに該当するファイルがありません", m.Texts.Single())
+            RunOn(I, "RadioButton2_Click", I.RadioButton2, EventArgs.Empty)
+            Assert.Single(m.Texts)
         End Using
-        Assert.Equal(0, ImgPJgotoTorokusu(EntryPJIndex(1)))
-        Assert.Equal(0, I.DataGridView1("登録画数", 0).Value)
+        Assert.Equal(1, ImgPJgotoTorokusu(EntryPJIndex(1)))
+        Assert.Equal({"Wp3N-y.png", "n"}, {Img登録DataName(EntryPJIndex(1), 1), ImgEntryMemo(EntryPJIndex(1), 1)})
+        Assert.Equal(1, I.DataGridView1("登録画数", 0).Value)
         Assert.True(登録Imgデータの変更)
     End Sub
 
@@ -324,6 +330,12 @@ Public Class PerProjectImageTests
         Assert.Equal("2026/12/01 10:00:00", Img撮影日時(EntryPJIndex(3), 1))
         Assert.True(ImgMarkCheck(EntryPJIndex(3)))
         Assert.Equal(PJsu, UBound(ImgPJgotoTorokusu))
+        ' a file that cannot be written is reported
+        WP3ImageDataPF = Path.Combine(Dir, "none", "planImage.dat")
+        Using m As New MsgBoxes("OK")
+            W.Wp3ImageDataPF書込()
+            Assert.StartsWith("画像登録データを記録できませんでした。", m.Texts.Single())
+        End Using
     End Sub
 
     ''' <summary>The reader: no file means no images; image data not yet written is kept; a file for more projects stops at PJsu.</summary>

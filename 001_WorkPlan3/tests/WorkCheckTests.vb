@@ -499,17 +499,34 @@ Public Class WorkCheckTests
             Key("DataGridView1_KeyDown", Keys.Delete Or Keys.Shift)
         End Using
         Assert.Equal(6, Rows())
+        ' rows picked apart with Ctrl+click: the row between them stays
+        Dim between As Integer = W.DataGridView1("dataserialnumber", 1).Value
+        SelectRows(0, 0) : W.DataGridView1.Rows(2).Selected = True
+        Using New MsgBoxes("OK", "Yes")
+            Key("DataGridView1_KeyDown", Keys.Delete Or Keys.Shift)
+        End Using
+        Assert.Equal(4, Rows())
+        Assert.True(WP3DelKill(between) = "")
         SaveAndReload()
         Assert.Equal(9, zenwpdatasu)
         Assert.DoesNotContain("引越し準備", wp3Project)
-        Assert.Equal(3, WP3DelKill.Count(Function(d) d = "Del"))
+        Assert.Equal(5, WP3DelKill.Count(Function(d) d = "Del"))
     End Sub
 
     ''' <summary>In mode 5, Button11 (Data復活) brings the kept row back; with none left it says so and returns to mode 1.</summary>
     <Fact>
     Public Sub 削除データを復活する()
         StartOnCopy()
+        WP3DelKill(2) = "Del" : WP3DelKill(3) = "Del"
         Click("Button5_Click")
+        ' rows picked apart with Ctrl+click: the row between them stays deleted
+        Dim between As Integer = W.DataGridView1("dataserialnumber", 1).Value
+        SelectRows(0, 0) : W.DataGridView1.Rows(2).Selected = True
+        Using New MsgBoxes("Yes")
+            Click("Button11_Click")
+        End Using
+        Assert.Equal("Del", WP3DelKill(between))
+        Assert.Equal(1, Rows())
         SelectRows(0, 0)
         Using m As New MsgBoxes("Yes", "OK")
             Click("Button11_Click")
@@ -606,9 +623,22 @@ Public Class WorkCheckTests
     <Fact>
     Public Sub 簡易入力で作業を追加する()
         StartOnCopy()
+        Dim current As Integer = W.DataGridView1("dataserialnumber", W.DataGridView1.CurrentRow.Index).Value
         Dim f = Form(Of Wp3QuickInput)("Wp3QuickInput")
         f.Text = "Quick Data Input"
         f.Show()
+        ' a new project has no tasks to list
+        f.ComboBox2.Text = "新規" : f.RadioButton2.Checked = True
+        Assert.Empty(f.ListBox1.Items)
+        ' a project confirmed with Enter, twice, lists its own tasks once; no other row is marked
+        f.RadioButton1.Checked = True : f.ComboBox2.Text = "新人研修" : f.RadioButton2.Checked = True
+        Dim tasks = f.ListBox1.Items.Cast(Of String).ToArray()
+        RunOn(f, "ComboBox2_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        RunOn(f, "ComboBox2_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(tasks, f.ListBox1.Items.Cast(Of String).ToArray())
+        f.TextBox1.Text = "2027/04/01"
+        RunOn(f, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Assert.NotEqual("Edited", WP3TmpDataSelialNumber(current))
         f.ComboBox1.Text = "社内" : f.ComboBox2.Text = "新人研修" : f.RadioButton1.Checked = True
         f.TextBox1.Text = "2027/04/01" : f.TextBox2.Text = "会場準備" : f.TextBox3.Text = "2027/03/25"
         RunOn(f, "Button1_Click", Nothing, EventArgs.Empty)

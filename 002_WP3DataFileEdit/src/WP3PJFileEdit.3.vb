@@ -46,12 +46,12 @@ Partial Public Class WP3PJFileEdit
             読込fromB = True
         ElseIf sourcelist = "List3" And ListBox3.SelectedItems.Count > 0 Then
             ASelectIdxS = ListBox3.SelectedIndices(0)
-            ASelectIdxE = ASelectIdxS + ListBox3.SelectedItems.Count - 1
+            ASelectIdxE = ListBox3.SelectedIndices(ListBox3.SelectedIndices.Count - 1)
             Dim cnt As Integer
             For idx As Integer = ASelectIdxS To ASelectIdxE
-                ' Lines starting with "----" are separators, not data, and would not convert with
-                ' CInt.
-                If Strings.Left(CStr(ListBox3.Items(idx)), 4) <> "----" Then
+                ' Only selected lines (Ctrl+click may pick them apart). Lines starting with "----"
+                ' are separators, not data, and would not convert with CInt.
+                If ListBox3.GetSelected(idx) And Strings.Left(CStr(ListBox3.Items(idx)), 4) <> "----" Then
                     DataGridView1.Rows.Add(1)
                     c = CInt(Strings.Right(CStr(ListBox3.Items(idx)), 4))
                     FromAtoDataGridview(c)
@@ -98,10 +98,10 @@ Partial Public Class WP3PJFileEdit
             On Error GoTo 0
         ElseIf sourcelist = "List4" And ListBox4.SelectedItems.Count > 0 Then
             BSelectIdxS = ListBox4.SelectedIndices(0)
-            BSelectIdxE = BSelectIdxS + ListBox4.SelectedItems.Count - 1
+            BSelectIdxE = ListBox4.SelectedIndices(ListBox4.SelectedIndices.Count - 1)
             Dim cnt As Integer
             For idx As Integer = BSelectIdxS To BSelectIdxE
-                If Strings.Left(CStr(ListBox4.Items(idx)), 4) <> "----" Then
+                If ListBox4.GetSelected(idx) And Strings.Left(CStr(ListBox4.Items(idx)), 4) <> "----" Then
                     DataGridView1.Rows.Add(1)
                     c = CInt(Strings.Right(CStr(ListBox4.Items(idx)), 4))
                     FromBtoDatagridview(c)

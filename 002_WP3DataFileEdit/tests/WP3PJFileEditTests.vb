@@ -427,7 +427,7 @@ Public Class WP3PJFileEditTests
         End Try
     End Sub
 
-    ''' <summary>Projects picked apart with Ctrl+click in list A: exactly those move.</summary>
+    ''' <summary>Projects, then tasks, picked apart with Ctrl+click in list A: exactly those move.</summary>
     <Fact>
     Public Sub 離れたプロジェクトを選んで移す()
         LoadInto(f.Button1, A)
@@ -437,6 +437,15 @@ Public Class WP3PJFileEditTests
         Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Assert.Equal({"年末棚卸し", "引越し準備"}, Enumerable.Range(0, f.DataGridView1.Rows.Count).Select(Function(r) CStr(f.DataGridView1("プロジェクト名", r).Value)).Distinct())
         Assert.Equal({"2027/01/31  A社ホームページ改修", "2027/04/01  新人研修"}, f.ListBox1.Items.Cast(Of String).Select(Function(s) Left(s, InStr(s, "   ") - 1)))
+        Dim moved = f.DataGridView1.Rows.Count
+        f.ListBox1.SetSelected(0, True)
+        Run("ListBox1_MouseUp", f.ListBox1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        f.ListBox3.SetSelected(0, True)
+        f.ListBox3.SetSelected(2, True)
+        Run("ListBox3_MouseUp", f.ListBox3, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Run("Button4_MouseClick", f.Button4, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal({"要件ヒアリング", "公開作業"}, Enumerable.Range(moved, f.DataGridView1.Rows.Count - moved).Select(Function(r) CStr(f.DataGridView1("作業内容", r).Value)))
+        Assert.Equal({"2027/01/10  デザイン案提出"}, f.ListBox3.Items.Cast(Of String).Select(Function(s) Trim(Left(s, Len(s) - 4))))
     End Sub
 
     ''' <summary>A task moved after a project: the moved project stays out of list A; the task's own project moved later brings the task once.</summary>
