@@ -375,9 +375,9 @@ Partial Public Class WorkCheck
             Next
 
             DataGridView1.AllowUserToDeleteRows = True
-            ' Each selected row is removed from the bottom up, so the lower indices stay valid.
+            ' Each restored row is removed from the bottom up, so the lower indices stay valid.
             For I = EndRowIndex To StartRowIndex Step -1
-                If Not DataGridView1.Rows(I).Selected Then Continue For
+                If WP3DelKill(DataGridView1.Item("dataserialnumber", I).Value) <> "" Then Continue For
                 ' When only one row is left, the grid is cleared instead of removing that row by
                 ' index.
                 If DataGridView1.Rows.Count = 1 Then

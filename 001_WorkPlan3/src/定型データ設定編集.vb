@@ -173,8 +173,8 @@ Public Class 定型データ設定編集
     End Sub
 
     ''' <summary>
-    ''' Deletes every row from the first to the last row whose column 0 cell is selected, including
-    ''' unselected rows in between.
+    ''' Deletes every row whose column 0 cell is selected, from the first to the last of them; rows
+    ''' in between that are not selected stay.
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         Dim j, h As Integer
@@ -182,11 +182,12 @@ Public Class 定型データ設定編集
         StartRowIndex1 = 0
         EndRowIndex1 = 0
         Dim eRowCount As Integer = 0
+        Dim 選択行 As New List(Of Integer)   ' read before any row is removed: Mono then selects the row moved to
         ' FullRowSelect selects column 0 together with the row. In CellSelect a row counts only if
         ' its first cell is selected.
         For j = 0 To DataGridView1.RowCount - 1 '行カウントでループ
             If DataGridView1.Item(0, j).Selected = True Then '選択行だったら
-                eRowCount += 1
+                eRowCount += 1 : 選択行.Add(j)
                 If eRowCount = 1 Then '選択行の最初の行だったら
 
                     StartRowIndex1 = j
@@ -201,7 +202,7 @@ Public Class 定型データ設定編集
         If Not eRowCount = 0 Then
             ' Removing from the highest index down keeps the lower indices valid.
             For h = EndRowIndex1 To StartRowIndex1 Step -1
-                DataGridView1.Rows.RemoveAt(h)
+                If 選択行.Contains(h) Then DataGridView1.Rows.RemoveAt(h)
             Next
             定型データ数 = DataGridView1.Rows.Count
             定型データ整理()
@@ -622,10 +623,11 @@ L0:
         StartRowIndex2 = 0
         EndRowIndex2 = 0
         Dim eRowCount As Integer = 0
+        Dim 選択行 As New List(Of Integer)   ' read before any row is removed: Mono then selects the row moved to
 
         For j = 0 To DataGridView2.RowCount - 1 '行カウントでループ
             If DataGridView2.Item(0, j).Selected = True Then '選択行だったら
-                eRowCount += 1
+                eRowCount += 1 : 選択行.Add(j)
                 If eRowCount = 1 Then '選択行の最初の行だったら
 
                     StartRowIndex2 = j
@@ -639,7 +641,7 @@ L0:
         If Not eRowCount = 0 Then
             ' Highest index first, so the remaining indices stay valid.
             For h = EndRowIndex2 To StartRowIndex2 Step -1
-                DataGridView2.Rows.RemoveAt(h)
+                If 選択行.Contains(h) Then DataGridView2.Rows.RemoveAt(h)
             Next
             年定型データ数 = DataGridView2.Rows.Count
             DataGridView2.SelectionMode = DataGridViewSelectionMode.CellSelect
@@ -842,9 +844,10 @@ L0:
             StartRowIndex1 = 0
             EndRowIndex1 = 0
             Dim eRowCount As Integer = 0
+            Dim 選択行 As New List(Of Integer)   ' read before any row is removed: Mono then selects the row moved to
             For j = 0 To DataGridView1.RowCount - 1 '行カウントでループ
                 If DataGridView1.Item(0, j).Selected = True Then '選択行だったら
-                    eRowCount += 1
+                    eRowCount += 1 : 選択行.Add(j)
                     If eRowCount = 1 Then '選択行の最初の行だったら
 
                         StartRowIndex1 = j
@@ -858,7 +861,7 @@ L0:
             '対象行があったら
             If Not eRowCount = 0 Then
                 For h = EndRowIndex1 To StartRowIndex1 Step -1
-                    DataGridView1.Rows.RemoveAt(h)
+                    If 選択行.Contains(h) Then DataGridView1.Rows.RemoveAt(h)
                 Next
                 定型データ数 = DataGridView1.Rows.Count
                 定型データ整理()
@@ -888,9 +891,10 @@ L0:
             StartRowIndex2 = 0
             EndRowIndex2 = 0
             Dim eRowCount As Integer = 0
+            Dim 選択行 As New List(Of Integer)   ' read before any row is removed: Mono then selects the row moved to
             For j = 0 To DataGridView2.RowCount - 1 '行カウントでループ
                 If DataGridView2.Item(0, j).Selected = True Then '選択行だったら
-                    eRowCount += 1
+                    eRowCount += 1 : 選択行.Add(j)
                     If eRowCount = 1 Then '選択行の最初の行だったら
                         StartRowIndex2 = j
                         EndRowIndex2 = j
@@ -903,7 +907,7 @@ L0:
             '対象行があったら
             If Not eRowCount = 0 Then
                 For h = EndRowIndex2 To StartRowIndex2 Step -1
-                    DataGridView2.Rows.RemoveAt(h)
+                    If 選択行.Contains(h) Then DataGridView2.Rows.RemoveAt(h)
                 Next
                 年定型データ数 = DataGridView2.Rows.Count
                 定型データ整理()

@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Reflection
 Imports Xunit
 Imports WorkPlan3
@@ -273,7 +273,7 @@ Public Class CalendarTests
     End Sub
 
     ''' <summary>The editor: a month list typed as the hint shows, kept across the font button, also with a new row without a font;
-    ''' an empty cell opens an empty edit box; a start date in another form; 年間の削除 with no row chosen deletes nothing.</summary>
+    ''' an empty cell opens an empty edit box; rows picked apart are deleted alone; a start date in another form; 年間の削除 with no row chosen deletes nothing.</summary>
     <Fact>
     Public Sub 定型データ_月の指定と書体ボタンと年間の削除()
         Dim months As String = Nothing, text As String = Nothing, yearly As Integer = -1, yearlyBefore As Integer = 0, edit As String = Nothing
@@ -289,11 +289,16 @@ Public Class CalendarTests
                   edit = tb.Text
                   RunOn(d, "TextBox2_KeyDown", tb, New KeyEventArgs(Keys.Escape))
                   RunOn(d, "Button6_Click", d, EventArgs.Empty)          ' a new row, no font chosen
+                  RunOn(d, "Button1_Click", d, EventArgs.Empty)          ' a new yearly row, no font chosen
                   g.CurrentCell = g("表示Text", 0)
                   RunOn(d, "Button2_Click", d, EventArgs.Empty)          ' the font dialog, cancelled
                   months = CStr(g("指定月", 0).Value) : text = CStr(g("表示Text", 0).Value)
-                  g("表示Text", 1).Value = "追加" : g("指定日付", 1).Value = "10日"
+                  RunOn(d, "Button6_Click", d, EventArgs.Empty) : RunOn(d, "Button6_Click", d, EventArgs.Empty)
+                  g("表示Text", 2).Value = "追加" : g("指定日付", 2).Value = "10日"
+                  g.ClearSelection() : g(0, 1).Selected = True : g(0, 3).Selected = True
+                  RunOn(d, "Button7_Click", d, EventArgs.Empty)          ' rows 2 and 4 picked apart: row 3 stays
                   Dim g2 As DataGridView = CType(d.GetType().GetProperty("DataGridView2", F).GetValue(d), DataGridView)
+                  g2(0, 1).Value = "記念日" : g2(2, 1).Value = "2001/05/05"
                   Dim start As Object = g2(2, 0).Value
                   g2(2, 0).Value = "4/1/2000"
                   RunOn(d, "DataGridView2_CellMouseMove", g2, New DataGridViewCellMouseEventArgs(3, 0, 0, 0, New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)))
@@ -311,6 +316,7 @@ Public Class CalendarTests
         Assert.Equal("", edit)
         Assert.Equal({"月次報告書", "5,6"}, {hyozitext(1), hyozituki(1)})
         Assert.Equal({"追加", "10"}, {hyozitext(2), hyozibi(2)})
+        Assert.Equal(#5/5/2001#, 年表示起点日(2))
         Assert.True(yearlyBefore > 0)
         Assert.Equal(yearlyBefore, yearly)
     End Sub
@@ -331,7 +337,8 @@ Public Class CalendarTests
 
     ' ---------------------------------------------------------------- list calendar
 
-    ''' <summary>A click picks day column*10+row in the month list; 「２週間表示へ」 starts the two weeks on the target's Sunday and draws each memo in its own day's row.</summary>
+    ''' <summary>A click picks day column*10+row in the month list; 「２週間表示へ」 starts the two weeks on the target's Sunday and draws each memo in its own day's row;
+    ''' the month print leaves out a recurring day past the month's end.</summary>
     <Fact>
     Public Sub 一覧_月毎と２週間表示()
         Using c As New 一覧表形式Calendar
@@ -353,6 +360,18 @@ Public Class CalendarTests
 
             RunOn(c, "Button3_Click", c, EventArgs.Empty)       ' 次の週
             Assert.Equal(#12/20/2026#, CDate(Fld(c, "HyoziStartDay")))
+
+            ' the month print of November, recurring entries chosen: one on day 31 is not drawn (on the 1st)
+            hyozibi(1) = "31" : 定型FntColor(1) = Color.DarkGreen : 定型データ表示 = True
+            c.GetType().GetField("TeikeiDataPrint", F).SetValue(c, True)
+            RunOn(c, "Button4_Click", c, EventArgs.Empty)       ' 月毎表示へ
+            c.NumericUpDown2.Value = 11
+            RunOn(c, "一覧表示")
+            Using p As New Bitmap(1200, 850), g As Graphics = Graphics.FromImage(p)
+                g.Clear(Color.White)
+                RunOn(c, "PrintDocument1_PrintPage", c.PrintDocument1, New Printing.PrintPageEventArgs(g, New Rectangle(0, 0, 1100, 800), New Rectangle(0, 0, 1200, 850), Nothing))
+                Assert.DoesNotContain(Enumerable.Range(0, p.Width * p.Height).Select(Function(i) p.GetPixel(i Mod p.Width, i \ p.Width)), Function(px) px.G > 70 AndAlso px.R < 40 AndAlso px.B < 40)
+            End Using
         End Using
     End Sub
 
