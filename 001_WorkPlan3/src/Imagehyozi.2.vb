@@ -333,12 +333,7 @@ L0:
                 ' job's image count and the grid's 登録画数 cell drop, and the registered image data
                 ' is flagged as changed. The same slot is then drawn again with the next entry, or
                 ' hidden when none is left.
-                For n = imgnum To ImgPJgotoTorokusu(pjnum) - 1
-                    Img登録DataName(pjnum, n) = Img登録DataName(pjnum, n + 1)
-                    Img撮影日時(pjnum, n) = Img撮影日時(pjnum, n + 1)
-                    ImgEntryMemo(pjnum, n) = ImgEntryMemo(pjnum, n + 1)
-                Next
-                ImgPJgotoTorokusu(pjnum) -= 1
+                登録画像を詰める(pjnum, imgnum)
 
                 DataGridView1.Item("登録画数", DataGridView1.CurrentRow.Index).Value = ImgPJgotoTorokusu(pjnum)
 
@@ -586,12 +581,7 @@ L0:
 
                 MsgBox("フォルダ" & Wp3ImgFolder & "に該当するファイルがありません")
 
-                For n = imgnum To ImgPJgotoTorokusu(pjnum) - 1
-                    Img登録DataName(pjnum, n) = Img登録DataName(pjnum, n + 1)
-                    Img撮影日時(pjnum, n) = Img撮影日時(pjnum, n + 1)
-                    ImgEntryMemo(pjnum, n) = ImgEntryMemo(pjnum, n + 1)
-                Next
-                ImgPJgotoTorokusu(pjnum) -= 1
+                登録画像を詰める(pjnum, imgnum)
 
                 DataGridView1.Item("登録画数", pjnum - 1).Value = ImgPJgotoTorokusu(pjnum)
 
@@ -675,12 +665,7 @@ L0:
 
                 MsgBox("フォルダ" & Wp3ImgFolder & "に該当するファイルがありません")
 
-                For n = imgnum To ImgPJgotoTorokusu(pjnum) - 1
-                    Img登録DataName(pjnum, n) = Img登録DataName(pjnum, n + 1)
-                    Img撮影日時(pjnum, n) = Img撮影日時(pjnum, n + 1)
-                    ImgEntryMemo(pjnum, n) = ImgEntryMemo(pjnum, n + 1)
-                Next
-                ImgPJgotoTorokusu(pjnum) -= 1
+                登録画像を詰める(pjnum, imgnum)
 
                 DataGridView1.Item("登録画数", pjnum - 1).Value = ImgPJgotoTorokusu(pjnum)
 

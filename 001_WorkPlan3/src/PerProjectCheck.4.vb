@@ -83,12 +83,7 @@ Partial Public Class PerProjectCheck
                 ' A missing file's entry is taken out: the later entries move down one place, the
                 ' count drops and the image data is flagged as changed. The same slot is then
                 ' drawn again with the next entry, or hidden when none is left.
-                For n = ImgNum To ImgPJgotoTorokusu(SelectedProject) - 1
-                    Img登録DataName(SelectedProject, n) = Img登録DataName(SelectedProject, n + 1)
-                    Img撮影日時(SelectedProject, n) = Img撮影日時(SelectedProject, n + 1)
-                    ImgEntryMemo(SelectedProject, n) = ImgEntryMemo(SelectedProject, n + 1)
-                Next
-                ImgPJgotoTorokusu(SelectedProject) -= 1
+                登録画像を詰める(SelectedProject, ImgNum)
                 登録Imgデータの変更 = True
                 EndImgNumber1 = Math.Min(EndImgNumber1, ImgPJgotoTorokusu(SelectedProject))
                 EntryPicture1(ImgNum - StartImgNumber1).Visible = False

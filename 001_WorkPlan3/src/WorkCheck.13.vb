@@ -386,6 +386,15 @@ Module WP3bas
     Public Function RegistryKeyName() As String
         Return Application.StartupPath.TrimStart("/"c)
     End Function
+    ''' <summary>Takes image num of project pj out of the registration: the later entries move down one place and the count drops.</summary>
+    Public Sub 登録画像を詰める(pj As Integer, num As Integer)
+        For n = num To ImgPJgotoTorokusu(pj) - 1
+            Img登録DataName(pj, n) = Img登録DataName(pj, n + 1)
+            Img撮影日時(pj, n) = Img撮影日時(pj, n + 1)
+            ImgEntryMemo(pj, n) = ImgEntryMemo(pj, n + 1)
+        Next
+        ImgPJgotoTorokusu(pj) -= 1
+    End Sub
     Public QuickInpEdt As String = Nothing
     Public 起動時表示行NearToday As Boolean = True
     Public NewWP3DataPF As Boolean = False
