@@ -35,7 +35,7 @@ Public Class DataFileStock
 
     ''' <summary>
     ''' Upper bound of the group dimension. It is 5 only until a file is read; StockData読込 resets it
-    ''' to the group count plus 5.
+    ''' to the group count plus 5, and グループ枠の追加 adds 5 when a new group passes it.
     ''' </summary>
     Dim DefoltArrysu As Integer = 5 'グループの初期値の配列の添え字数  （Excelのシート数　Sheet1,2,3... = 1,2,3...)
 
@@ -80,7 +80,8 @@ Public Class DataFileStock
             If My.Computer.FileSystem.FileExists(Application.StartupPath & "\WP3TmpStockFile") Then
                 My.Computer.FileSystem.CopyFile(Application.StartupPath & "\WP3TmpStockFile", FileDataStockFile)
                 My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\WP3TmpStockFile")
-            Else
+            ElseIf Not My.Computer.FileSystem.FileExists(TmpStockFile) Then
+                ' No stock file and no working copy from this session: a group is asked for first.
                 Me.Visible = True
                 フルパスファイルデータ入力ToolStripMenuItem.Enabled = False
                 起動ToolStripMenuItem.Enabled = False
@@ -231,8 +232,10 @@ L2:
             DataGridView1("TitleName", DataGridView1.RowCount - 1).Value = "WebUrl"
             DataGridView1.CurrentCell = DataGridView1("TitleName", DataGridView1.RowCount - 1)
         End If
-        ' Only the count is updated here; the rows reach the arrays at the next グループ毎データを配列に call.
+        ' The count is updated and the data marked changed, as 行追加 does; the rows reach the arrays
+        ' at the next グループ毎データを配列に call, which closing makes.
         GroupgotoDatasu(ToolStripComboBox1.SelectedIndex + 1) = DataGridView1.Rows.Count
+        StockFileDataChange = True
     End Sub
 
     Private Sub DataGridView1_DragEnter(sender As Object, e As DragEventArgs) Handles DataGridView1.DragEnter
@@ -737,12 +740,14 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' The new group's number is the item count after Add, and it must not exceed DefoltArrysu.
+    ''' The new group's number is the item count after Add; past DefoltArrysu the group slots are
+    ''' enlarged first.
     ''' </summary>
     Private Sub 新グループの登録ToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles 新グループの登録ToolStripMenuItem.Click
         Dim Ingrp As String = InputBox("新しいグループ名　？")
         If Ingrp <> "" Then
             ToolStripComboBox1.Items.Add(Ingrp)
+            If ToolStripComboBox1.Items.Count > DefoltArrysu Then グループ枠の追加()
             GroupColumnWidth(ToolStripComboBox1.Items.Count, 0) = DataGridView1.Width * 0.25  '初期値　一応の設定
             GroupColumnWidth(ToolStripComboBox1.Items.Count, 1) = DataGridView1.Width * 0.5   '初期値　一応の設定
             GroupColumnWidth(ToolStripComboBox1.Items.Count, 2) = DataGridView1.Width * 0.13   '初期値　一応の設定
@@ -1350,6 +1355,8 @@ L0:
         For k As Integer = 0 To 3
             FileGet(2, j)
         Next
+        ' The group dimension is 5 here, whatever StockData読込 had set from the first Integer.
+        DefoltArrysu = 5
         ReDim DFSDataTitle(5, i)       'タイトル名
         ReDim DFSDataFullPathData(5, i)    '実行ファイル名（フルパス名）
         ReDim DFSDataLastUsedDay(5, i)     '最終起動使用日時
@@ -1528,10 +1535,11 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Prepares slots for the group just added as the last item. Its number must not exceed
-    ''' DefoltArrysu.
+    ''' Prepares slots for the group just added as the last item; past DefoltArrysu the group slots
+    ''' are enlarged first.
     ''' </summary>
     Private Sub NewGroupAdd()
+        If ToolStripComboBox1.Items.Count > DefoltArrysu Then グループ枠の追加()
         GroupColumnWidth(ToolStripComboBox1.Items.Count, 0) = DataGridView1.Width * 0.25  '初期値　一応の設定
         GroupColumnWidth(ToolStripComboBox1.Items.Count, 1) = DataGridView1.Width * 0.5   '初期値　一応の設定
         GroupColumnWidth(ToolStripComboBox1.Items.Count, 2) = DataGridView1.Width * 0.13   '初期値　一応の設定
@@ -1543,6 +1551,29 @@ L0:
         ReDim Preserve GroupselectTopgyo(ToolStripComboBox1.Items.Count)
         DataFileStockerGroupsu = ToolStripComboBox1.Items.Count
     End Sub
+
+    ''' <summary>
+    ''' Five more group slots. ReDim Preserve cannot grow the group dimension, so each array is
+    ''' copied into a larger one. Array.Copy runs through a two-dimensional array row by row, and
+    ''' the row dimension stays the same, so every (group, row) keeps its place. An array not made
+    ''' yet stays so.
+    ''' </summary>
+    Private Sub グループ枠の追加()
+        DefoltArrysu += 5
+        GroupColumnWidth = グループ枠を広げる(GroupColumnWidth)
+        DFSDataTitle = グループ枠を広げる(DFSDataTitle)
+        DFSDataFullPathData = グループ枠を広げる(DFSDataFullPathData)
+        DFSDataLastUsedDay = グループ枠を広げる(DFSDataLastUsedDay)
+        DFSDataEntryDay = グループ枠を広げる(DFSDataEntryDay)
+        DFSDataMarkONoff = グループ枠を広げる(DFSDataMarkONoff)
+    End Sub
+
+    Private Function グループ枠を広げる(Of T)(a As T(,)) As T(,)
+        If a Is Nothing Then Return Nothing
+        Dim b(DefoltArrysu, a.GetUpperBound(1)) As T
+        Array.Copy(a, b, a.Length)
+        Return b
+    End Function
 
     Private Sub レコード行追加CtrlSpaceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles レコード行追加CtrlSpaceToolStripMenuItem.Click
         行追加()

@@ -147,8 +147,8 @@ Public Class Wp3QuickInput
                 ' The record being edited or copied (CDSN) is marked "Edited" here, when the
                 ' project is confirmed, not when OK is pressed; quick input adds its own record.
                 If Me.Text <> "Quick Data Input" Then WP3TmpDataSelialNumber(CDSN) = "Edited"
-                ' Item i of ComboBox2 is read as project i + 1, as in ListBox1_MouseClick.
-                Dim pjIdx As Integer = i + 1
+                ' The project is looked up by its name, as in ListBox1_MouseClick.
+                Dim pjIdx As Integer = コンボ2のプロジェクト()
                 If RadioButton2.Checked = True Then
                     ListBox1.Items.Clear()
                     For j As Integer = 1 To PjSiwakeDatasu(pjIdx)
@@ -178,9 +178,7 @@ Public Class Wp3QuickInput
     End Sub
 
     Private Sub ListBox1_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListBox1.MouseClick
-        ' ComboBox2 index + 1 is taken as the project index. This holds only while the combo items
-        ' follow PjSyurui(1..PJsu) in order.
-        Dim pjidxs As Integer = ComboBox2.SelectedIndex + 1
+        Dim pjidxs As Integer = コンボ2のプロジェクト()
         Dim datasno As Integer = ListBox1.SelectedIndex + 1
         TextBox3.Text = wp3Sagyoyoteibi(PjSiwakeData(pjidxs, datasno))
         TextBox2.Text = wp3Sagyo(PjSiwakeData(pjidxs, datasno))
@@ -426,8 +424,8 @@ L0:
             ReDim Preserve wp3MarkOnOff(zenwpdatasu)
         Else            '新規プロジェクトでなく、既存プロジェクトの作業の編集を行う場合
             ' Editing an existing task: the record index comes from the project's record table,
-            ' keyed by the project (combo index + 1) and the list row (list index + 1).
-            zenwpcnt = PjSiwakeData(ComboBox2.SelectedIndex + 1, ListBox1.SelectedIndex + 1)
+            ' keyed by the project of the combo's name and the list row (list index + 1).
+            zenwpcnt = PjSiwakeData(コンボ2のプロジェクト(), ListBox1.SelectedIndex + 1)
         End If
 
         wp3group(zenwpcnt) = ComboBox1.Text
@@ -685,6 +683,14 @@ L0:
         Next i
     End Sub
 
+    ''' <summary>
+    ''' The project of the name in ComboBox2, the first one of that name, as the combo lists it; 0,
+    ''' which has no tasks, for a name not registered yet.
+    ''' </summary>
+    Private Function コンボ2のプロジェクト() As Integer
+        Return Math.Max(0, Array.IndexOf(PjSyurui, ComboBox2.Text))
+    End Function
+
     Private Sub ComboBox2_MouseEnter(sender As Object, e As System.EventArgs) Handles ComboBox2.MouseEnter
         Label7.Text = "既存のプロジェクト内容を追加・修正す" & "るには，ドロップダウンして選択してください 。" & "        Enter=>確定"
     End Sub
@@ -703,15 +709,15 @@ L0:
                 TextBox1.Select()
             Else
                 NewPj = False
-                ' Same index rule as ListBox1_MouseClick: item i of ComboBox2 is read as project i
-                ' + 1.
-                TextBox1.Text = WP3bas.PjZissibi(i + 1)
-                ComboBox2.Text = WP3bas.PjSyurui(i + 1)
+                ' The project is looked up by its name, as in ListBox1_MouseClick.
+                Dim pj As Integer = コンボ2のプロジェクト()
+                TextBox1.Text = WP3bas.PjZissibi(pj)
+                ComboBox2.Text = WP3bas.PjSyurui(pj)
                 ' The group is taken from the project's first record.
-                ComboBox1.Text = WP3bas.wp3group(WP3bas.PjSiwakeData(i + 1, 1))
+                ComboBox1.Text = WP3bas.wp3group(WP3bas.PjSiwakeData(pj, 1))
                 ListBox1.Items.Clear()
-                For j As Integer = 1 To WP3bas.PjSiwakeDatasu(i + 1)
-                    ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(i + 1, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(i + 1, j)))
+                For j As Integer = 1 To WP3bas.PjSiwakeDatasu(pj)
+                    ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(pj, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(pj, j)))
                 Next j
                 ListBox1.Visible = True
                 TextBox3.Select()
@@ -729,10 +735,10 @@ L0:
     Private Sub RadioButton2_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked Then
             ListBox1.Items.Clear()
-            Dim i As Integer = ComboBox2.Items.IndexOf(ComboBox2.Text)
+            Dim i As Integer = コンボ2のプロジェクト()
 
-            For j As Integer = 1 To WP3bas.PjSiwakeDatasu(i + 1)
-                ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(i + 1, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(i + 1, j)))
+            For j As Integer = 1 To WP3bas.PjSiwakeDatasu(i)
+                ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(i, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(i, j)))
             Next j
             ListBox1.Visible = True
             ' A new project has no tasks to choose from.

@@ -151,6 +151,13 @@ Public Class OtherScreensTests
             Click(f, "新グループの登録ToolStripMenuItem_Click_1")
         End Using
         AddRow(f, "Site", "https://www.example.com/")
+        ' more new groups than the five spare slots of a first start
+        Using New InputAnswers("G3", "G4", "G5", "G6")
+            For n = 3 To 6
+                Click(f, "新グループの登録ToolStripMenuItem_Click_1")
+            Next
+        End Using
+        AddRow(f, "Last", "/x/last.txt")
         f.Close()
         Assert.True(File.Exists(Exe & "\TmpStockFile"))
         ' the save (and the exit) of the main window puts the working copy in place as <exe>\<data name>FileDataStock
@@ -159,7 +166,9 @@ Public Class OtherScreensTests
         Assert.False(File.Exists(Exe & "\TmpStockFile"))
 
         f = OpenStocker()
-        Assert.Equal({"Docs", "Web"}, f.ToolStripComboBox1.Items.Cast(Of String)())
+        Assert.Equal({"Docs", "Web", "G3", "G4", "G5", "G6"}, f.ToolStripComboBox1.Items.Cast(Of String)())
+        f.ToolStripComboBox1.SelectedIndex = 5
+        Assert.Equal({"Last"}, Titles(f))
         f.ToolStripComboBox1.SelectedIndex = 0
         Assert.Equal({"Memo"}, Titles(f))
         Assert.Equal(Path.Combine(Dir, "a.txt"), f.DataGridView1("FullPathFileName", 0).Value)
@@ -184,6 +193,10 @@ Public Class OtherScreensTests
         Dim f = OpenStocker()
         Assert.Equal({"移行データ"}, f.ToolStripComboBox1.Items.Cast(Of String)())
         Assert.Equal({"Old"}, Titles(f))
+        AddRow(f, "New", "/x/new.txt")
+        f.Close()
+        f = OpenStocker()
+        Assert.Equal({"Old", "New"}, Titles(f))
         f.Dispose()
     End Sub
 
@@ -294,6 +307,10 @@ Public Class OtherScreensTests
         RunOn(f, "DataGridView1_DragDrop", Nothing, New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
         Assert.Equal(target, f.DataGridView1("FullPathFileName", 0).Value)
         Assert.Equal("tool.sh", f.DataGridView1("TitleName", 0).Value)
+        ' closed with no other edit, the window keeps the dropped row
+        f.Close()
+        f = OpenStocker()
+        Assert.Equal(target, f.DataGridView1("FullPathFileName", 0).Value)
         RunOn(f, "グループ毎データを配列に")
 
         ' search: a group must be chosen; " All Group" finds the title, the next search ends

@@ -647,6 +647,19 @@ Public Class WorkCheckTests
         Assert.Equal(12, zenwpdatasu)
         Dim i = Array.IndexOf(wp3Sagyo, "会場準備")
         Assert.Equal({"社内", "2027/04/01", "新人研修", "2027/03/25"}, {wp3group(i), wp3Zissibi(i), wp3Project(i), wp3Sagyoyoteibi(i)})
+        ' a second project named 年末棚卸し, listed once, comes before 新人研修: its own task is listed and edited
+        wp3Project(Array.IndexOf(wp3Sagyo, "業者の見積もり")) = "年末棚卸し"
+        W.プロジェクト種類()
+        f = Form(Of Wp3QuickInput)("Wp3QuickInput")
+        f.Text = "Quick Data Input"
+        f.Show()
+        f.ComboBox1.Text = "社内" : f.ComboBox2.Text = "新人研修" : f.RadioButton2.Checked = True
+        Assert.Equal("2027/03/15 研修資料作成", f.ListBox1.Items(0))
+        f.TextBox1.Text = "2027/04/01" : f.TextBox2.Text = "資料の印刷" : f.TextBox3.Text = "2027/03/15"
+        RunOn(f, "Button1_Click", Nothing, EventArgs.Empty)
+        Assert.Contains("業者の見積もり", wp3Sagyo)
+        Assert.Equal("新人研修", wp3Project(Array.IndexOf(wp3Sagyo, "資料の印刷")))
+        Assert.DoesNotContain("研修資料作成", wp3Sagyo)
     End Sub
 
     ''' <summary>Data 編集 changes the chosen row only, after its confirmation.</summary>
