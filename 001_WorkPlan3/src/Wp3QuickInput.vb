@@ -735,10 +735,10 @@ L0:
     Private Sub RadioButton2_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked Then
             ListBox1.Items.Clear()
-            Dim i As Integer = コンボ2のプロジェクト()
+            Dim pj As Integer = コンボ2のプロジェクト()
 
-            For j As Integer = 1 To WP3bas.PjSiwakeDatasu(i)
-                ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(i, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(i, j)))
+            For j As Integer = 1 To WP3bas.PjSiwakeDatasu(pj)
+                ListBox1.Items.Add(WP3bas.wp3Sagyoyoteibi(WP3bas.PjSiwakeData(pj, j)) + " " + WP3bas.wp3Sagyo(WP3bas.PjSiwakeData(pj, j)))
             Next j
             ListBox1.Visible = True
             ' A new project has no tasks to choose from.
